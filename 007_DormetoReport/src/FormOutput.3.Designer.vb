@@ -1,0 +1,70 @@
+Partial Class FormOutput
+    Inherits C1.Win.Ribbon.C1RibbonForm
+
+    Friend WithEvents RibbonButtonElencoNumerato As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonSplitButtonSeleziona As C1.Win.Ribbon.RibbonSplitButton
+    Friend WithEvents RibbonSelezionaTutto As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonSelezionaOggetto As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonButtonsegnalibro As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonSplitButtonTabella As C1.Win.Ribbon.RibbonSplitButton
+    Friend WithEvents RibbonGroup9 As C1.Win.Ribbon.RibbonGroup
+    Friend WithEvents RibbonInserisciTabella As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonInserisciRiga As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonInserisciColonna As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonSelezioneTabella As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonCancellaTabella As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonPriprietaTabella As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonGroup10 As C1.Win.Ribbon.RibbonGroup
+    Friend WithEvents RibbonGroup11 As C1.Win.Ribbon.RibbonGroup
+    Friend WithEvents RibbonBarraDiStato As C1.Win.Ribbon.RibbonCheckBox
+    Friend WithEvents RibbonRighello As C1.Win.Ribbon.RibbonCheckBox
+    Friend WithEvents RibbonZoom100 As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonZoom As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonGroup12 As C1.Win.Ribbon.RibbonGroup
+    Friend WithEvents RibbonMargini As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents RibbonSeparator1 As C1.Win.Ribbon.RibbonSeparator
+    Friend WithEvents RibbonMarginSup As C1.Win.Ribbon.RibbonNumericBox
+    Friend WithEvents RibbonMarginInf As C1.Win.Ribbon.RibbonNumericBox
+    Friend WithEvents RibbonSeparator8 As C1.Win.Ribbon.RibbonSeparator
+    Friend WithEvents RibbonMarginSin As C1.Win.Ribbon.RibbonNumericBox
+    Friend WithEvents RibbonMarginDx As C1.Win.Ribbon.RibbonNumericBox
+    Friend WithEvents RibbonGroup13 As C1.Win.Ribbon.RibbonGroup
+    Friend WithEvents RibbonRientroSin As C1.Win.Ribbon.RibbonNumericBox
+    Friend WithEvents RibbonRientroDx As C1.Win.Ribbon.RibbonNumericBox
+    Friend WithEvents RibbonSeparator12 As C1.Win.Ribbon.RibbonSeparator
+    Friend WithEvents RibbonspaziaturaSup As C1.Win.Ribbon.RibbonNumericBox
+    Friend WithEvents RibbonspaziaturaInf As C1.Win.Ribbon.RibbonNumericBox
+    Friend WithEvents RibbonTableGrid As C1.Win.Ribbon.RibbonButton
+    Friend WithEvents C1CommandLink2 As C1.Win.Command.C1CommandLink
+    Friend WithEvents C1CommandLink3 As C1.Win.Command.C1CommandLink
+    Friend WithEvents C1CommandLink4 As C1.Win.Command.C1CommandLink
+    Friend WithEvents C1CommandLink5 As C1.Win.Command.C1CommandLink
+    Friend WithEvents C1CommandHolder1 As C1.Win.Command.C1CommandHolder
+
+    Private WithEvents RibbonConfigToolBar1 As C1.Win.Ribbon.RibbonConfigToolBar
+    Private WithEvents RibbonQat1 As C1.Win.Ribbon.RibbonQat
+    Private WithEvents TabTable As C1.Win.Ribbon.RibbonTab
+    Private WithEvents RibbonToolBar1 As C1.Win.Ribbon.RibbonToolBar
+    Private WithEvents RibbonToolBar2 As C1.Win.Ribbon.RibbonToolBar
+    Private WithEvents RibbonTab2 As C1.Win.Ribbon.RibbonTab
+    Private WithEvents TabTabella_ As C1.Win.Ribbon.RibbonTab
+    Private WithEvents RibbonLabel1 As C1.Win.Ribbon.RibbonLabel
+    Private WithEvents RibbonLabel2 As C1.Win.Ribbon.RibbonLabel
+    Private WithEvents RibbonToolBar3 As C1.Win.Ribbon.RibbonToolBar
+    Private WithEvents ZoomTracker As C1.Win.Ribbon.RibbonTrackBar
+    Private WithEvents C1ThemeController1 As C1.Win.Themes.C1ThemeController
+    Private WithEvents RibbonToolBar5 As C1.Win.Ribbon.RibbonToolBar
+    Private WithEvents RibbonToolBar4 As C1.Win.Ribbon.RibbonToolBar
+    Private WithEvents RibbonTab1 As C1.Win.Ribbon.RibbonTab
+    Private WithEvents Timer1 As Timer
+    Private WithEvents MenuButtonTaglia As C1.Win.Command.C1Command
+    Private WithEvents MenuCopia As C1.Win.Command.C1Command
+    Private WithEvents MenuIncolla As C1.Win.Command.C1Command
+    Private WithEvents MenuElenchiPuntati As C1.Win.Command.C1Command
+    Friend WithEvents C1ToolBar1 As C1.Win.Command.C1ToolBar
+    Friend WithEvents C1CommandControl1 As C1.Win.Command.C1CommandControl
+
+    Friend WithEvents ComboBoxFontH As System.Windows.Forms.ComboBox
+    Friend WithEvents C1CommandControl2 As C1.Win.Command.C1CommandControl
+    Friend WithEvents ComboBoxFont As System.Windows.Forms.ComboBox
+End Class
