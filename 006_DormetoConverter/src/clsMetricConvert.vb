@@ -692,6 +692,8 @@ Public Class clsMetricConvert
                     nReturn = nVal * 2048161.4
                 Case sdConversionTypePressure.TonnCentimetriQuadri_To_LibbreIncQuadri
                     nReturn = nVal * 14223
+                Case sdConversionTypePressure.TonnCentimetriQuadri_To_daN
+                    nReturn = nVal * 980.665
                 Case sdConversionTypePressure.TonnMetriQuadri_To_KgCentimetriQuadri
                     nReturn = nVal * 0.1
                 ' This group holds every pair that steps down exactly one prefix (×1000) with
@@ -757,7 +759,7 @@ Public Class clsMetricConvert
                 Case sdConversionTypePressure.NewtCentimetriQuadri_To_LibbreIncQuadri
                     nReturn = nVal * 1.45
                 Case sdConversionTypePressure.NewtCentimetriQuadri_To_daN
-                    nReturn = nVal * 0.00001
+                    nReturn = nVal * 0.1
                 Case sdConversionTypePressure.NewtMetriQuadri_To_KgCentimetriQuadri
                     nReturn = nVal * 1.0197 * 0.00001
                 Case sdConversionTypePressure.NewtMetriQuadri_To_KgMetriQuadri,
@@ -795,7 +797,7 @@ Public Class clsMetricConvert
                 Case sdConversionTypePressure.KNewtCentimetriQuadri_To_LibbreIncQuadri
                     nReturn = nVal * 1450
                 Case sdConversionTypePressure.KNewtCentimetriQuadri_To_daN
-                    nReturn = nVal * 0.01
+                    nReturn = nVal * 100
                 Case sdConversionTypePressure.KNewtMetriQuadri_To_KgCentimetriQuadri
                     nReturn = nVal * 0.010197
                 Case sdConversionTypePressure.KNewtMetriQuadri_To_KgMetriQuadri,
@@ -843,7 +845,7 @@ Public Class clsMetricConvert
                 Case sdConversionTypePressure.MNewtCentimetriQuadri_To_LibbreIncQuadri
                     nReturn = nVal * 1450000
                 Case sdConversionTypePressure.MNewtCentimetriQuadri_To_daN
-                    nReturn = nVal * 100
+                    nReturn = nVal * 100000
                 Case sdConversionTypePressure.MNewtMetriQuadri_To_KgCentimetriQuadri
                     nReturn = nVal * 10.197
                 Case sdConversionTypePressure.MNewtMetriQuadri_To_KgMetriQuadri,

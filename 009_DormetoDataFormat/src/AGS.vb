@@ -110,7 +110,7 @@ Public Class AGS
         WriteLine(1, "HEADING", "TRAN_ISNO", "TRAN_DATE", "TRAN_PROD", "TRAN_STAT", "TRAN_DESC", "TRAN_AGS", "TRAN_RECV", "TRAN_DLIM", "TRAN_RCON", "TRAN_REM", "FILE_FSET")
         WriteLine(1, "UNIT", "", "", "", "", "", "", "", "", "", "", "")
         WriteLine(1, "TYPE", "X", "DT", "X", "X", "X", "X", "X", "X", "X", "X", "X")
-        Dim D = (Format(TRANS_Data_File_Tran.Date_Renamed, "yyyy-mm-dd"))
+        Dim D = If(IsDate(TRANS_Data_File_Tran.Date_Renamed), Format(CDate(TRANS_Data_File_Tran.Date_Renamed), "yyyy-MM-dd"), "")
         WriteLine(1, "DATA", "1", D, "1", Fm(TRANS_Data_File_Tran.STAT), Fm(TRANS_Data_File_Tran.DESC), Fm(TRANS_Data_File_Tran.Ags), TRANS_Data_File_Tran.RECV, "|", "+", "", "")
         WriteLine(1, "")
         WriteLine(1, "GROUP", "TYPE")
@@ -323,7 +323,7 @@ Public Class AGS
         Dim I As Integer
         For I = 1 To UBound(Probing)
             Dim LOCA_ID = Probing(I).LOCA.Id.Trim
-            Dim STAR As String = Format(Probing(I).LOCA.STAR, "yyyy-mm-dd")
+            Dim STAR As String = If(IsDate(Probing(I).LOCA.STAR), Format(CDate(Probing(I).LOCA.STAR), "yyyy-MM-dd"), "")
             ' One DCPG test per location, numbered by its array index, with fixed depth, zero
             ' reading, method and status.
             Dim DCPG_TESN As String = CStr(I)
@@ -475,8 +475,8 @@ Public Class AGS
                                 .LOCX = Arr(15)
                                 .LOCY = Arr(16)
                                 .LOCZ = Arr(17)
-                                .LON = Arr(26)
-                                .lat = Arr(27)
+                                .lat = Arr(26)
+                                .LON = Arr(27)
                             End If
                         End With
                     End If

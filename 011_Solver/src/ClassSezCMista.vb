@@ -196,9 +196,9 @@ fine:
     Private Function CalcoloMCsCarp(ByRef pex() As Coord, ByRef pinn() As Coord) As Double
         Dim af As Double
         If UBound(pinn) = 0 Then
-            af = CalcoloMomenoStatico("xg", pex)
+            af = CalcoloMomenoStatico("yg", pex)
         Else
-            af = CalcoloMomenoStatico("xg", pex) - CalcoloMomenoStatico("xg", pinn)
+            af = CalcoloMomenoStatico("yg", pex) - CalcoloMomenoStatico("yg", pinn)
         End If
 
         CalcoloMCsCarp = af * fydCarp - af * fcd
@@ -220,9 +220,9 @@ fine:
     Private Function CalcoloMTsCarp(ByRef pex() As Coord, ByRef pinn() As Coord) As Double
         Dim af As Double
         If UBound(pinn) = 0 Then
-            af = CalcoloMomenoStatico("yt", pex)
+            af = CalcoloMomenoStatico("yg", pex)
         Else
-            af = CalcoloMomenoStatico("yt", pex) - CalcoloMomenoStatico("yt", pinn)
+            af = CalcoloMomenoStatico("yg", pex) - CalcoloMomenoStatico("yg", pinn)
         End If
 
         CalcoloMTsCarp = af * fydCarp
@@ -419,10 +419,10 @@ fine:
         Ms = CalcoloMCs(xc)
         Mt = CalcoloMTs(xc)
         Ms_Carp = CalcoloMCsCarp(pe_In, pi_in_sup)
-        Mt_Carp = CalcoloMTsCarp(pe_In, pi_in_sup)
+        Mt_Carp = CalcoloMTsCarp(pe_in_inf, pi_in_inf)
 
 
-        CalcoloM = Mcls + Ms + Ms_Carp + Mt + Mt_Carp
+        CalcoloM = Mcls + Ms + Ms_Carp - Mt - Mt_Carp
     End Function
 
     ''' <summary>

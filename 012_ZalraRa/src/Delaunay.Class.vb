@@ -420,6 +420,7 @@ rt:         EliminaRR = mi
         Dim yy As Spiline
 
         yy = New Spiline
+        Me.Tr = Tr      ' the triangles Sezioni cuts
         ReDim Rr(1)
         If Npunti <= 0 Then Npunti = 1
         ' StepC must be positive. With zero the loop never ends when Qmin <= Qmax. Rr(0) is
@@ -1018,6 +1019,7 @@ ND:
 
         ReDim p(5)
 
+        nCoord = UBound(mcoord)
         nn = nCoord
         ' Four extra slots: Triangulate writes the super-triangle at nn+1 to nn+3.
         ReDim p(nn + 4)
