@@ -1055,7 +1055,7 @@ Public Class Canvas
                     End If
                     SelectedObject = ActiveDocument.GetEntityFromPoint(p.X, p.Y, ClassEnum.EnumObjectType.EArc)
                     If SelectedObject IsNot Nothing Then
-                        SelectedObject.Selected = True
+                        SelectedObject.ShowGrips = True
                     End If
                 End If
                 ActiveDocument.DrawAll()
@@ -1104,12 +1104,12 @@ Public Class Canvas
                         ActiveDocument.DrawAll()
                     End If
                 End If
-            Case DirectCAD.EnumTool.ESmartWall
+            Case DirectCAD.EnumTool.EDelete
                 ' A click deletes the entity under the pointer at once, without a separate
                 ' selection step.
                 SelectedObject = ActiveDocument.GetEntityFromPoint(p.X, p.Y, ClassEnum.EnumObjectType.EArc)
                 If SelectedObject IsNot Nothing Then
-                    SelectedObject.Selected = True
+                    SelectedObject.ShowGrips = True
                     ActiveDocument.RemoveSelectedObjects()
                     ActiveDocument.DrawAll()
                 End If
@@ -1797,7 +1797,7 @@ Public Class Canvas
         MyBase.OnMouseUp(e)
     End Sub
 
-    Private Sub B_Credits_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub B_Credits_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles B_Credits.Click
         Using FC As New Form_Credits
             FC.ShowDialog()
         End Using

@@ -52,7 +52,7 @@ Public Class DXFManager
                     doc.Entities.Add(WriteGCPrintToText(obiettino))
                 Case ClassEnum.EnumObjectType.EArc
                     Dim dxfArc As Arc = WriteArc(obiettino)
-                    ' WriteArc returns Nothing for arc types other than Arco and for a radius
+                    ' WriteArc returns Nothing for arc types other than EMeasure and for a radius
                     ' of zero or less; those arcs are skipped rather than added.
                     If dxfArc IsNot Nothing Then doc.Entities.Add(dxfArc)
                 ' Pool and region objects are not exported.
@@ -208,7 +208,7 @@ Public Class DXFManager
 
     Private Function WriteArc(obj As GCadObjBase) As Arc
         Dim arco As GCadArc = CType(obj, GCadArc)
-        If arco.ArcType <> GCadArc.EnumArcType.Arco Then Return Nothing
+        If arco.ArcType <> GCadArc.EnumArcType.EMeasure Then Return Nothing
         If arco.Radius <= 0 Then Return Nothing
         Dim cx As Double = arco.Center.X
         Dim cy As Double = arco.Center.Y

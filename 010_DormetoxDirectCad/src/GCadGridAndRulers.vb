@@ -1,6 +1,5 @@
 Imports Dormeto.xDirectCad.DormeToCad
 
-<System.Runtime.Versioning.SupportedOSPlatform("Windows")>
 Public Class GCadGridAndRulers
 
     Private CAD As DirectCAD

@@ -626,7 +626,7 @@ Partial Class GCadPrint
         Me.PPCanvas.Cursor = System.Windows.Forms.Cursors.Cross
         Me.PPCanvas.DrawColor = System.Drawing.Color.Black
         Me.PPCanvas.DrawSmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
-        Me.PPCanvas.DrawStyle = Dormeto.xDirectCad.ProSmart.Cad.LinePatterns.CONTINUOUS
+        Me.PPCanvas.DrawStyle = Dormeto.xDirectCad.DormeToCad.Objects.ClassEnum.EnumLineStyle.LineStyleSolid
         Me.PPCanvas.ForeColor = System.Drawing.Color.Black
         Me.PPCanvas.GuideLines = False
         Me.PPCanvas.License = ""

@@ -953,10 +953,10 @@ Public Class GCadPrint
         ' The queue is cleared first. A failure part-way returns False and leaves only the entries
         ' added so far.
         queueMulti.Clear()
-        Dim splinted As String() = t.Split(",", StringSplitOptions.None)
+        Dim splinted As String() = t.Split({","}, StringSplitOptions.None)
         For Each part As String In splinted
             If part.Contains("-") Then
-                If Not addRangeToQueue(Regex.Replace(part, "[-]", "")) Then
+                If Not addRangeToQueue(Regex.Replace(part, "[-]", ".")) Then
                     Return False
                 End If
             Else
@@ -969,7 +969,7 @@ Public Class GCadPrint
     End Function
 
     Private Function addRangeToQueue(s As String) As Boolean
-        Dim r As String() = s.Split(".", StringSplitOptions.None)
+        Dim r As String() = s.Split({"."}, StringSplitOptions.None)
 
         If r.Length <> 2 Then
             Return False

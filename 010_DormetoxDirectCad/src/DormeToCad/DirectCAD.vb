@@ -92,6 +92,8 @@ Public Class DirectCAD
         EDim
         EDimAlign
         EResizeCircle
+        ETraslate
+        EQuadrilatero
     End Enum
 #End Region
 
@@ -1452,7 +1454,7 @@ Public Class DirectCAD
         Select Case PrinterDrawPositioning
             Case PrintValues.DrawingPosition.STANDARD
                 Select Case PrinterOrientation
-                    Case PrintValues.PageOrientation.VERTICAL
+                    Case PrintValues.PageOrientation.PORTRAIT
                         ' Without inversion, the page's top edge is aligned with the top of the
                         ' extents.
                         If Not InvertOrigin Then
@@ -1479,7 +1481,7 @@ Public Class DirectCAD
                 End Select
             Case Else
                 Select Case PrinterOrientation
-                    Case PrintValues.PageOrientation.VERTICAL
+                    Case PrintValues.PageOrientation.PORTRAIT
                         RectWorldSpace = New RectangleF(CSng(RectMax.X + RectMax.Width * 0.5# - PrintPreviewPage.Width / PrinterScaleUser * 0.5#), _
                                                         CSng(RectMax.Y + RectMax.Height * 0.5# - PrintPreviewPage.Height / PrinterScaleUser * 0.5#), _
                                                         PrintPreviewPage.Width / PrinterScaleUser, _
@@ -1634,7 +1636,7 @@ Public Class DirectCAD
     End Function
 #End Region
 #Region "Object Conversions"
-    Public Function GCadPointToCoord(ByVal p As GCadPoint) As Coord
+    Public Shared Function GCadPointToCoord(ByVal p As GCadPoint) As Coord
         Dim c As New Coord 'generico
 
         ' A null point gives the default Coord.
@@ -3712,10 +3714,10 @@ Public Class DirectCAD
 #End Region
 #Region "Gestione eventi SIMPLEENGINE"
     ''' <summary>
-    ''' Late-bound. obj must expose Init and LayerName and must be a GCadObjBase.
+    ''' Late-bound. obj must expose CAD and LayerName and must be a GCadObjBase.
     ''' </summary>
     Public Sub AddObject(ByVal obj As Object)
-        obj.Init = Me
+        obj.CAD = Me
         obj.LayerName = _activeLayer.LayerName
         _ListaOggetti.Add(CType(obj, GCadObjBase))
     End Sub

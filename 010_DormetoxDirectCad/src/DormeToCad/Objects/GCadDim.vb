@@ -356,7 +356,7 @@ Public Class GCadDim
 
                     Dim myGrF As Graphics = CAD.getGraphics()
                     If myGrF Is Nothing Then
-                        myGrF = Graphics.FromImage(CAD.BMP)
+                        myGrF = Graphics.FromImage(CAD.DrawBuffer)
                     End If
 
                     myGrF.DrawLine(myPen, x1, y1, x2, y2)
@@ -1198,7 +1198,7 @@ Public Class GCadDim
                 Dim myGr As Graphics = CAD.getGraphics()
 
                 If myGr Is Nothing Then
-                    myGr = Graphics.FromImage(CAD.BMP)
+                    myGr = Graphics.FromImage(CAD.DrawBuffer)
                 End If
 
                 Dim size As SizeF = If(isDXF = False, (myGr.MeasureString(Testo, fnt)), New SizeF(0.0F, 0.0F))
