@@ -17,7 +17,6 @@ Module Module_Main
             Return
         End If
 
-        Application.SetHighDpiMode(HighDpiMode.SystemAware)
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
         Application.Run(New FRM_MAIN)

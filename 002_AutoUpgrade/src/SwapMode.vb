@@ -18,7 +18,7 @@ Friend Module SwapMode
         Require(parsed, "install")
         Require(parsed, "staging")
 
-        Dim currentExe = Process.GetCurrentProcess().MainModule.FileName
+        Dim currentExe = Application.ExecutablePath
         Dim tempRoot = Path.Combine(Path.GetTempPath(), TempSubdir)
 
         ' The copy runs from the temp folder, so the updater's own executable and DLLs in its
@@ -178,10 +178,10 @@ Friend Module SwapMode
 
         For Each sourceFile In Directory.EnumerateFiles(currentDir)
             Dim name = Path.GetFileName(sourceFile)
-            ' Only updater files are copied: names starting with "upd." and the updater's own
-            ' DLLs.
+            ' Only updater files are copied: names starting with "upd.", this exe with its
+            ' .config, and the updater's own DLLs.
             If name.StartsWith("upd.", StringComparison.OrdinalIgnoreCase) OrElse
-               name.Equals("upd.exe", StringComparison.OrdinalIgnoreCase) OrElse
+               name.StartsWith(Path.GetFileName(currentExe), StringComparison.OrdinalIgnoreCase) OrElse
                (name.StartsWith("Dormeto.Updater.", StringComparison.OrdinalIgnoreCase) AndAlso
                 name.EndsWith(".dll", StringComparison.OrdinalIgnoreCase)) Then
                 File.Copy(sourceFile, Path.Combine(tempSession, name), True)
@@ -196,9 +196,8 @@ Friend Module SwapMode
         }
 
         ' The relaunched copy needs --swap-only again, because Main strips it and the exe path
-        ' before calling Run. ArgumentList quotes each item, so paths with spaces survive.
-        psi.ArgumentList.Add("--swap-only")
-        For Each a In originalArgs : psi.ArgumentList.Add(a) : Next
+        ' before calling Run. Each item is quoted, so paths with spaces survive.
+        psi.Arguments = String.Join(" ", {"--swap-only"}.Concat(originalArgs).Select(Function(a) """" & a & """"))
 
         Process.Start(psi)
     End Sub
@@ -209,7 +208,8 @@ Friend Module SwapMode
             ' treated as already exited.
             Dim proc = Process.GetProcessById(pid)
             If Not proc.HasExited Then
-                proc.WaitForExit(timeoutMs)
+                ' Polled: Mono's WaitForExit does not wait for a process it did not start.
+                Threading.SpinWait.SpinUntil(Function() proc.HasExited, timeoutMs)
             End If
         Catch ex As ArgumentException
             'process gia' uscito.
@@ -218,10 +218,10 @@ Friend Module SwapMode
 
     Private Sub PruneStaleSessions(tempRoot As String)
         'Best-effort: rimuove sessioni swap-* di run orfani (parent killato, mai pulito).
-        Dim currentExe = Process.GetCurrentProcess().MainModule.FileName
+        Dim currentExe = Application.ExecutablePath
         Dim currentSession = Path.GetDirectoryName(currentExe)
         Try
-            For Each dir In Directory.EnumerateDirectories(tempRoot, "swap-*")
+            For Each dir As String In Directory.EnumerateDirectories(tempRoot, "swap-*")
                 ' The pid in a session name belongs to the instance that created it, and that
                 ' instance exits right after relaunching. So the current session is skipped by
                 ' path, not by pid.

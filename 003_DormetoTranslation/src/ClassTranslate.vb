@@ -100,7 +100,7 @@ Partial Public Class ClassTranslate
                         ' Keeps the part after the first underscore, e.g. "Lang_en-US.lng"
                         ' gives "en-US.lng" and then "en-US". For "a_b_c.lng" only "b" is
                         ' kept.
-                        sLang = sLang.Split("_", StringSplitOptions.None)(1)
+                        sLang = sLang.Split(New String() {"_"}, StringSplitOptions.None)(1)
                     End If
                 Catch ex As Exception
                 End Try
@@ -174,7 +174,7 @@ Partial Public Class ClassTranslate
         Do Until reader.EndOfStream
             c = reader.ReadLine()
             Try
-                rowF = c.Split(CStr(fSep), StringSplitOptions.None)
+                rowF = c.Split(New String() {fSep}, StringSplitOptions.None)
 
                 ' Lines with an empty key are ignored. A single field becomes its own text.
                 If rowF(0).Length > 0 Then

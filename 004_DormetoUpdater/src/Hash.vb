@@ -11,14 +11,14 @@ Public Module Hash
     Public Function FileSha256(path As String) As String
         Using fs = IO.File.OpenRead(path)
             Using sha = SHA256.Create()
-                Return Convert.ToHexString(sha.ComputeHash(fs)).ToLowerInvariant()
+                Return BitConverter.ToString(sha.ComputeHash(fs)).Replace("-", "").ToLowerInvariant()
             End Using
         End Using
     End Function
 
     Public Function BytesSha256(bytes As Byte()) As String
         Using sha = SHA256.Create()
-            Return Convert.ToHexString(sha.ComputeHash(bytes)).ToLowerInvariant()
+            Return BitConverter.ToString(sha.ComputeHash(bytes)).Replace("-", "").ToLowerInvariant()
         End Using
     End Function
 

@@ -235,7 +235,7 @@ Public Module Swapper
         ' with exactly what moved.
         For Each fileSrc In Directory.GetFiles(src)
             Dim fileDst = Path.Combine(dst, Path.GetFileName(fileSrc))
-            File.Move(fileSrc, fileDst, overwrite:=True)
+            MoveFileOverwrite(fileSrc, fileDst)
             moved.Add(New String() {fileSrc, fileDst})
         Next
 
@@ -271,7 +271,7 @@ Public Module Swapper
                 ' Whatever exists at the tracked location decides file or folder; missing
                 ' entries are skipped.
                 If File.Exists(dstTracked) Then
-                    File.Move(dstTracked, srcOriginal, overwrite:=True)
+                    MoveFileOverwrite(dstTracked, srcOriginal)
                 ElseIf Directory.Exists(dstTracked) Then
                     Directory.Move(dstTracked, srcOriginal)
                 End If
@@ -304,16 +304,22 @@ Public Module Swapper
         Directory.CreateDirectory(dst)
         ' Folders are created first so empty folders are copied too.
         For Each d In Directory.EnumerateDirectories(src, "*", SearchOption.AllDirectories)
-            Dim d2 = Path.Combine(dst, Path.GetRelativePath(src, d))
+            Dim d2 = Path.Combine(dst, d.Substring(src.Length + 1))
             Directory.CreateDirectory(d2)
         Next
         For Each f In Directory.EnumerateFiles(src, "*", SearchOption.AllDirectories)
-            Dim f2 = Path.Combine(dst, Path.GetRelativePath(src, f))
+            Dim f2 = Path.Combine(dst, f.Substring(src.Length + 1))
             Directory.CreateDirectory(Path.GetDirectoryName(f2))
             ' Existing files are replaced; files in the destination that are absent from the
             ' source are kept.
             File.Copy(f, f2, overwrite:=True)
         Next
+    End Sub
+
+    ''' <summary>File.Move with overwrite (net48 lacks the overload).</summary>
+    Private Sub MoveFileOverwrite(src As String, dst As String)
+        If File.Exists(dst) Then File.Delete(dst)
+        File.Move(src, dst)
     End Sub
 
     Private Function Normalize(dir As String) As String

@@ -23,6 +23,8 @@ Public Class UpdaterClient
     ''' <param name="product">"Upd8", "Slope", etc.</param>
     Public Sub New(http As HttpClient, baseUrl As String, product As String)
         If http Is Nothing Then Throw New ArgumentNullException(NameOf(http))
+        ' A blank base URL (the caller's hidden default) is read from the DORMETO_UPDATE_URL setting.
+        If String.IsNullOrWhiteSpace(baseUrl) Then baseUrl = Environment.GetEnvironmentVariable("DORMETO_UPDATE_URL")
         If String.IsNullOrWhiteSpace(baseUrl) Then _
             Throw New ArgumentException("baseUrl required", NameOf(baseUrl))
         If String.IsNullOrWhiteSpace(product) Then _
@@ -121,8 +123,9 @@ Public Class UpdaterClient
 
         ' Lo zip viene scaricato nella cartella temporanea di sistema.
         Dim zipDownloadUrl = ZipUrl(manifest.Version)
+        ' The product may hold a folder part ("a/b_"), which is kept out of the file name.
         Dim zipLocalPath As String = Path.Combine(Path.GetTempPath(),
-            $"{_product}_update_{manifest.Version}.zip")
+            $"{_product.Replace("/"c, "_"c)}_update_{manifest.Version}.zip")
 
         Try
             ' Download a blocchi con progress; il totale e' il Content-Length
@@ -134,7 +137,7 @@ Public Class UpdaterClient
 
                 Using fs As New System.IO.FileStream(zipLocalPath, FileMode.Create,
                                                     FileAccess.Write, FileShare.None)
-                    Using s = Await resp.Content.ReadAsStreamAsync(ct).ConfigureAwait(False)
+                    Using s = Await resp.Content.ReadAsStreamAsync().ConfigureAwait(False)
                         Dim buffer(81919) As Byte
                         Dim totalRead As Long = 0
                         Dim actualRead As Integer
@@ -190,7 +193,8 @@ Public Class UpdaterClient
     Public Async Function FetchManifestAsync(version As String,
                                              ct As Threading.CancellationToken) _
             As Task(Of UpdateManifest)
-        Dim json = Await _http.GetStringAsync(ManifestUrl(version), ct).ConfigureAwait(False)
+        Dim resp = Await _http.GetAsync(ManifestUrl(version), ct).ConfigureAwait(False)
+        Dim json = Await resp.EnsureSuccessStatusCode().Content.ReadAsStringAsync().ConfigureAwait(False)
         Return System.Text.Json.JsonSerializer.Deserialize(Of UpdateManifest)(json)
     End Function
 End Class
