@@ -622,6 +622,8 @@ Public Class Class_WPActivation
 
         m_productID = CInt(productID)
 
+        ' The base URL is a hidden string; when empty, the DORMETO_LICENCE_URL setting gives it.
+        If Len(Trim(url)) = 0 Then url = Environment.GetEnvironmentVariable("DORMETO_LICENCE_URL") & ""
         mURL = url
         If Right(url, 1) = "/" Then
             mURL = Mid(url, 1, Len(url) - 1)
@@ -1246,6 +1248,17 @@ errHandler:
 
         CheckUpdates = 0
 
+    End Function
+
+    ' Download link of the last update check: 001's UpdaterFlow takes the updater's base URL from its folder.
+    Public Function Get_Return_GetBaseUpdater() As String
+        Return m_updateLinkExe
+    End Function
+
+    ' The setup of a major update is accepted only for an activated licence whose plan covers it.
+    Public Function AcceptedSetup() As Boolean
+        Check()
+        Return m_Activated AndAlso m_canUpdate
     End Function
 
     Private Sub CheckUpdateCore(ByRef result As String, ByRef lastest_version As String, ByRef lastest_activable_version As String, ByRef download_url As String)

@@ -357,6 +357,51 @@ errHandler:
     End Sub
 
 
+    ' Mono's Windows Forms lacks Control.LogicalToDeviceUnits: the same scaling by the screen DPI.
+    Private Shadows Function LogicalToDeviceUnits(ByVal value As Integer) As Integer
+        Using g = CreateGraphics()
+            Return CInt(value * g.DpiY / 96)
+        End Using
+    End Function
+
+    ' Wired by AddHandler in New. Sends the form's data to the licence server, then shows the state.
+    Private Sub BtnActive_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        reg.NameUser = TBNameUser.Text
+        reg.Email = Trim(TbEmail.Text)
+        reg.ActivationCode = Trim(TbLicense.Text)
+        Call reg.ProxySet(CShort(ChkProxy.CheckState), TBProxyAdress.Text, TBProxyPort.Text, TBProxyUser.Text, TBProxyPassword.Text)
+        Me.Cursor = Cursors.WaitCursor
+        Call reg.ActivationAlwaysCheck(reg)
+        Me.Cursor = Cursors.Default
+        Dim SuccessUpdate As Short
+        Dim FileExists As Boolean
+        Dim CanUpdate As Boolean
+        Call reg.CheckUpdateUserCor("", SuccessUpdate, FileExists, CanUpdate)
+        Call SoftwareAttivato(IIf(SuccessUpdate = 1, True, False))
+    End Sub
+
+    ' Wired by AddHandler in New.
+    Private Sub BtnDeActive_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Me.Cursor = Cursors.WaitCursor
+        Call reg.DeActivate()
+        Me.Cursor = Cursors.Default
+        Dim SuccessUpdate As Short
+        Dim FileExists As Boolean
+        Dim CanUpdate As Boolean
+        Call reg.CheckUpdateUserCor("", SuccessUpdate, FileExists, CanUpdate)
+        Call SoftwareAttivato(IIf(SuccessUpdate = 1, True, False))
+    End Sub
+
+    ' Wired by AddHandler in New. A checked box keeps the proxy fields in view; the state and the
+    ' fields are stored for the licence requests.
+    Private Sub ChkProxy_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If ChkProxy.CheckState = CheckState.Checked Then
+            Me.Height = Me.LogicalToDeviceUnits(620)
+            WindowM = True
+        End If
+        Call reg.ProxySet(CShort(ChkProxy.CheckState), TBProxyAdress.Text, TBProxyPort.Text, TBProxyUser.Text, TBProxyPassword.Text)
+    End Sub
+
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CB_Licenza.CheckedChanged
         ' Activation stays possible only while the terms box is checked.
         BtnActive.Enabled = CB_Licenza.Checked
