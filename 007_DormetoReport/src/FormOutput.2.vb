@@ -22,6 +22,7 @@ Partial Friend Class FormOutput
         InitializeComponent()
 
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
+        AddHandler SplitContainer1.Panel1.Paint, AddressOf Panel1_Paint
 
     End Sub
 

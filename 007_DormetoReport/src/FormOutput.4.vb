@@ -296,7 +296,7 @@ Partial Class FormOutput
                 Case GetType(Ribbon.RibbonButton)
                     AddHandler CType(item, Ribbon.RibbonButton).Click, AddressOf Me.ExecuteRibbon
                 Case GetType(Ribbon.RibbonCheckBox)
-                    AddHandler CType(item, Ribbon.RibbonButton).Click, AddressOf Me.ExecuteRibbon
+                    AddHandler CType(item, Ribbon.RibbonCheckBox).Click, AddressOf Me.ExecuteRibbon
                 Case GetType(Ribbon.RibbonNumericBox)
                     ' Numeric boxes report through TextChanged, so ExecuteRibbon runs for each
                     ' change of their text.

@@ -296,7 +296,7 @@ Partial Friend Class FormOutput
         RibbonLabelPage.Text = TextControl1.InputPosition.Page
         UpdateCarattereParagrafo()
     End Sub
-    Private Sub ButtonTable_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonTable_Click(sender As System.Object, e As System.EventArgs) Handles RibbonSplitButtonTabella.Click
         Dim DialogVariabili As New frmInsertTable With {
             .Tx = TextControl1
         }
@@ -497,10 +497,6 @@ Partial Friend Class FormOutput
     End Sub
 
     Private Sub RibbonMarginSin_ValueChanged(sender As System.Object, e As System.EventArgs) Handles RibbonMarginSin.ValueChanged
-    End Sub
-
-    Private Sub ExecuteRibbon(sender As System.Object, e As C1.Win.Command.ClickEventArgs) Handles C1CommandControl1.Click, C1CommandControl2.Click, C1CommandBold.Click, C1CommandItalic.Click, C1CommandLeft.Click, C1CommandCenter.Click, C1CommandRight.Click, C1Command8.Click
-
     End Sub
 
     Private Sub C1ContextMenu2_Popup(sender As System.Object, e As System.EventArgs) Handles C1ContextMenu2.Popup
