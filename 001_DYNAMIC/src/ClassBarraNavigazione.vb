@@ -79,6 +79,7 @@ Public Class ClassBarraNavigazione
         For i As Integer = 0 To 29
 
 
+            If KEY_REG(i) = "" Then Continue For ' a blank (hidden) key names no registry section
             ValueKeyComboBox = GetSetting(KEY_REG(i), SezioneComboBox, KeyComboBox, "")
 
             If IO.File.Exists(ValueKeyComboBox) Then

@@ -54,7 +54,7 @@ Public Class ClassCheckVersion
     ''' <summary>
     ''' Eseguo la verifica in modalità asincrona
     ''' </summary>
-    Public Sub CheckAsyncUpdates()
+    Public Sub CheckAsyncUpdates() Implements ICheckVersion.CheckAsyncUpdates
         ' This switch is never reset, so every later CheckUpdates call also runs on a
         ' BackgroundWorker.
         _isAsync = True
@@ -156,7 +156,7 @@ Public Class ClassCheckVersion
     ''' <summary>
     ''' Restituisce vero se l'oggetto è inizializzato
     ''' </summary>
-    Public ReadOnly Property IsInizialized() As Boolean
+    Public ReadOnly Property IsInizialized() As Boolean Implements ICheckVersion.IsInizialized
         Get
             IsInizialized = _isInizialized
         End Get

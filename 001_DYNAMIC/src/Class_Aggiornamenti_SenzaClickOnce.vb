@@ -30,10 +30,10 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
     End Property
 
     Public Sub New(ByVal KeyReg As String, ByVal KeySectionSettings As String, ByVal ProductID As Integer)
-        If String.IsNullOrEmpty(KeyReg) Then
+        If KeyReg Is Nothing Then
             Throw New ArgumentException(String.Format("{0} not specified!", NameOf(KeyReg)), NameOf(KeyReg))
         End If
-        If String.IsNullOrEmpty(KeySectionSettings) Then
+        If KeySectionSettings Is Nothing Then
             Throw New ArgumentException(String.Format("{0} not specified!", NameOf(KeySectionSettings)), NameOf(KeySectionSettings))
         End If
 
@@ -158,7 +158,7 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
             StartAutoAggiornamento()
         End If
 
-        CallByName(paneInfoVersione, "right.text", vbLet, (Application.ProductName & " | " & Application.ProductVersion.Split("+"c)(0) & " | " & ClassRegistrazione.LicenzaGPA_WP.Email).ToUpper())
+        CallByName(paneInfoVersione, "text", vbLet, (Application.ProductName & " | " & Application.ProductVersion.Split("+"c)(0) & " | " & ClassRegistrazione.LicenzaGPA_WP.Email).ToUpper())
 
     End Sub
 
@@ -181,9 +181,9 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
     Private Sub NotificaUpdate(Optional ByVal onlyClickOnce As Boolean = False)
         Try
             If onlyClickOnce Then
-                CallByName(paneInfoWarning, "right.text", vbLet, testi(16).ToUpper())
+                CallByName(paneInfoWarning, "text", vbLet, testi(16).ToUpper())
             Else
-                CallByName(paneInfoWarning, "right.text", vbLet, (testi(12) & ClassRegistrazione.LicenzaGPA_WP.UpdateVersion).ToUpper())
+                CallByName(paneInfoWarning, "text", vbLet, (testi(12) & ClassRegistrazione.LicenzaGPA_WP.UpdateVersion).ToUpper())
             End If
             CallByName(paneInfoWarning, "visible", vbLet, True)
 
@@ -206,7 +206,7 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
             End Try
 
             CallByName(updateButton, "visible", vbLet, True)
-            CallByName(updateButton, "right.text", vbLet, bodyInfo1.ToUpper())
+            CallByName(updateButton, "text", vbLet, bodyInfo1.ToUpper())
             Dim bodyInfo As String
 
             DormetoNotification.Notifica(testi(1))
@@ -309,7 +309,7 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
         Try
             Using client As New System.Net.Http.HttpClient()
                 client.Timeout = TimeSpan.FromSeconds(8)
-                Using response = client.Send(New Net.Http.HttpRequestMessage(Net.Http.HttpMethod.Get, URL), Net.Http.HttpCompletionOption.ResponseHeadersRead)
+                Using response = client.SendAsync(New Net.Http.HttpRequestMessage(Net.Http.HttpMethod.Get, URL), Net.Http.HttpCompletionOption.ResponseHeadersRead).GetAwaiter().GetResult()
                     Return response.IsSuccessStatusCode
                 End Using
             End Using

@@ -124,7 +124,7 @@ Public Class Class_VD
                 ' Each line is drawn on its own and y moves by that line's height, downward unless
                 ' the origin is inverted. For example, lines of height 3 starting at y = 10 land
                 ' at 10 and 7, or at 10 and 13 when inverted.
-                Dim vt = Text.Split(Environment.NewLine, StringSplitOptions.None)
+                Dim vt = Text.Split({Environment.NewLine}, StringSplitOptions.None)
                 For Each txt As String In vt
                     Dim r As GCadText = cad.dwPrint(txt, x1, y, f.Size, 0, ColorTranslator.FromOle(Col))
                     With r
@@ -227,7 +227,7 @@ Public Class Class_VD
         ' The texture replaces the plain fill only when the path names an existing file.
         If Not String.IsNullOrWhiteSpace(filetexture) AndAlso IO.File.Exists(filetexture) Then
             a.FillTexture = filetexture
-            a.FillMode = ClassEnum.EnumFill.Texture
+            a.FillMode = ClassEnum.EnumFill.Bitmap
         End If
 
         If Angle Then

@@ -7,7 +7,6 @@ Imports System.Windows.Forms
 ''' Each page hosts one form, keyed by the form's Tag. The first Fixed tabs get no close box and
 ''' cannot be closed by a click.
 ''' </summary>
-<System.Runtime.Versioning.SupportedOSPlatform("Windows")>
 Public Class ClosableTabControl
     Inherits TabControl
 
@@ -27,7 +26,7 @@ Public Class ClosableTabControl
         ' px.
         Me.DrawMode = TabDrawMode.OwnerDrawFixed
         Me.SizeMode = TabSizeMode.Fixed
-        Me.ItemSize = New Size(150, Me.ItemSize.Height)
+        Me.ItemSize = New Size(150, If(Me.ItemSize.Height > 0, Me.ItemSize.Height, Me.Font.Height + 6)) ' Mono reports 0 (Windows then fits the row to the font)
     End Sub
 
     Public Sub Initialize()
@@ -41,6 +40,8 @@ Public Class ClosableTabControl
     Public Sub BindForm(f As Form)
         AddHandler f.TextChanged, New EventHandler(AddressOf Me.FormVisibilityChanged)
         AddHandler f.VisibleChanged, New EventHandler(AddressOf Me.FormVisibilityChanged)
+        ' Mono raises Shown but no VisibleChanged when a form without parent or handle is shown.
+        AddHandler f.Shown, New EventHandler(AddressOf Me.FormVisibilityChanged)
         AddHandler f.FormClosed, New FormClosedEventHandler(AddressOf Me.FormVisibilityChanged)
         ' TopLevel must be False before the form can be added to a TabPage.
         f.TopLevel = False

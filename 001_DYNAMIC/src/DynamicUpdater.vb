@@ -78,13 +78,13 @@ Public Class DynamicUpdater
             .Verb = "runas",
             .WorkingDirectory = InstallDir
         }
-        psi.ArgumentList.Add("finalize")
+        psi.Arguments = "finalize"
         ' The helper is given this process id along with the install, staging and host paths.
-        psi.ArgumentList.Add("--pid=" & Process.GetCurrentProcess().Id.ToString())
-        psi.ArgumentList.Add("--install-dir=" & InstallDir)
-        psi.ArgumentList.Add("--staging=" & stagingDir)
-        psi.ArgumentList.Add("--target-version=" & targetVersionThreeSeg)
-        psi.ArgumentList.Add("--host-exe=" & hostExePath)
+        psi.Arguments &= " ""--pid=" & Process.GetCurrentProcess().Id.ToString() & """"
+        psi.Arguments &= " ""--install-dir=" & InstallDir & """"
+        psi.Arguments &= " ""--staging=" & stagingDir & """"
+        psi.Arguments &= " ""--target-version=" & targetVersionThreeSeg & """"
+        psi.Arguments &= " ""--host-exe=" & hostExePath & """"
         Process.Start(psi)
     End Sub
     Public Function StagingPathFor(targetVersionThreeSeg As String) As String

@@ -6,7 +6,6 @@ Imports DYNAMIC.Module_Incoerenti
 Imports DYNAMIC.Module_Report
 Imports DYNAMIC.Module_ReportPub
 Imports Dormeto
-Imports ax = Translation.Translations
 
 Partial Friend Class FRM_Correlazioni
     Inherits Form

@@ -10,12 +10,6 @@ Imports TXTextControl
 Partial Friend Class FRM_Correlazioni
     Inherits System.Windows.Forms.Form
 
-    Dim Jprova As Short
-    Dim strati() As Strato
-    Public WithEvents Textmetodo As TextBox
-    Public WithEvents Txtparent As TextBox
-    Friend WithEvents FG2 As C1.Win.FlexGrid.C1FlexGrid
-    Friend WithEvents TXTR As TXTextControl.TextControl
 
     Sub Mnupersonalizza_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Mnupersonalizza.Click
         FRM_OPZS.ShowDialog(Me)

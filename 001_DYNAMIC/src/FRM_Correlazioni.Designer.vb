@@ -286,8 +286,6 @@ Partial Class FRM_Correlazioni
         ImageList1.ColorDepth = ColorDepth.Depth8Bit
         ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), ImageListStreamer)
         ImageList1.TransparentColor = Color.Transparent
-        ImageList1.Images.SetKeyName(0, resources.GetString("ImageList1.Images"))
-        ImageList1.Images.SetKeyName(1, resources.GetString("ImageList1.Images1"))
         ' 
         ' ProgressBar1
         ' 

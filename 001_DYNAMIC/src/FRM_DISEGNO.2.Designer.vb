@@ -546,7 +546,7 @@ Partial Class FRM_DISEGNO
         Me.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.WindowsDefaultBounds
-        Me.Tag = ""
+        Me.Tag = "3120"
         Me.MainMenu1.ResumeLayout(False)
         Me.MainMenu1.PerformLayout()
         CType(Me._Cursori_0, System.ComponentModel.ISupportInitialize).EndInit()

@@ -121,22 +121,22 @@ Partial Friend Class FRM_DISEGNO
                     ' layer's record is shorter.
                     Select Case .strati(IdxSca).TipoTerr
                         Case 2
-                            Call WriteLine(FileData, ax.ir(56458), Conversion.SdMetricConvert_Weigth(.strati(IdxSca).P_Coesivi.PUV))
-                            Call WriteLine(FileData, ax.ir(56452), Conversion.SdMetricConvert_Weigth(.strati(IdxSca).P_Coesivi.PUV_Saturo))
+                            Call WriteLine(FileData, ax.ir(56458), Conversion.SdMetricConvert_Weigth(.strati(IdxSca).P_Coesivi.PUV, Dormeto.Converter.ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
+                            Call WriteLine(FileData, ax.ir(56452), Conversion.SdMetricConvert_Weigth(.strati(IdxSca).P_Coesivi.PUV_Saturo, Dormeto.Converter.ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
                             Call WriteLine(FileData, ax.ir(56471), ax.ir(56485))
                             Call WriteLine(FileData, ax.ir(56513), ax.ir(56485))
-                            Call WriteLine(FileData, ax.ir(56686), Conversion.SdMetricConvert_Pressure(ValR(.strati(IdxSca).P_Coesivi.Cu)))
-                            Call WriteLine(FileData, ax.ir(56691), Conversion.SdMetricConvert_Pressure(.strati(IdxSca).P_Coesivi.Ey))
-                            Call WriteLine(FileData, ax.ir(56735), Conversion.SdMetricConvert_Pressure(.strati(IdxSca).P_Coesivi.Mo))
+                            Call WriteLine(FileData, ax.ir(56686), Conversion.SdMetricConvert_Pressure(ValR(.strati(IdxSca).P_Coesivi.Cu), Dormeto.Converter.ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                            Call WriteLine(FileData, ax.ir(56691), Conversion.SdMetricConvert_Pressure(.strati(IdxSca).P_Coesivi.Ey, Dormeto.Converter.ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                            Call WriteLine(FileData, ax.ir(56735), Conversion.SdMetricConvert_Pressure(.strati(IdxSca).P_Coesivi.Mo, Dormeto.Converter.ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
                             Call WriteLine(FileData, ax.ir(56782), ax.ir(56485))
                         Case 1
-                            Call WriteLine(FileData, ax.ir(56458), Conversion.SdMetricConvert_Weigth(.strati(IdxSca).P_Incoerenti.Peso_unita_di_volume))
-                            Call WriteLine(FileData, ax.ir(56452), Conversion.SdMetricConvert_Weigth(.strati(IdxSca).P_Incoerenti.Peso_unita_di_volume_Saturo))
+                            Call WriteLine(FileData, ax.ir(56458), Conversion.SdMetricConvert_Weigth(.strati(IdxSca).P_Incoerenti.Peso_unita_di_volume, Dormeto.Converter.ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
+                            Call WriteLine(FileData, ax.ir(56452), Conversion.SdMetricConvert_Weigth(.strati(IdxSca).P_Incoerenti.Peso_unita_di_volume_Saturo, Dormeto.Converter.ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
                             Call WriteLine(FileData, ax.ir(56471), CstrR(.strati(IdxSca).P_Incoerenti.Angolo_Attrito))
                             Call WriteLine(FileData, ax.ir(56686), ax.ir(56485))
                             Call WriteLine(FileData, ax.ir(56513), ax.ir(56485))
-                            Call WriteLine(FileData, ax.ir(56691), Conversion.SdMetricConvert_Pressure(.strati(IdxSca).P_Incoerenti.Modulo_Young))
-                            Call WriteLine(FileData, ax.ir(56735), Conversion.SdMetricConvert_Pressure(.strati(IdxSca).P_Incoerenti.Modulo_Edometrico))
+                            Call WriteLine(FileData, ax.ir(56691), Conversion.SdMetricConvert_Pressure(.strati(IdxSca).P_Incoerenti.Modulo_Young, Dormeto.Converter.ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                            Call WriteLine(FileData, ax.ir(56735), Conversion.SdMetricConvert_Pressure(.strati(IdxSca).P_Incoerenti.Modulo_Edometrico, Dormeto.Converter.ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
                             Call WriteLine(FileData, ax.ir(56782), CstrR(.strati(IdxSca).P_Incoerenti.Modulo_Poisson))
                     End Select
 

@@ -114,40 +114,40 @@ Partial Friend Class FRM_DISEGNO
             ' the ax.ir(33595) value. Any other TipoTerr writes no parameter lines for that layer.
             Select Case sTeschi(j).TipoTerr
                 Case 1
-                    WriteLine(Fh, ax.ir(33522), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.sdKg_M3)) 'peso volume
-                    WriteLine(Fh, ax.ir(33548), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.sdKg_M3)) 'peso volume saturo
+                    WriteLine(Fh, ax.ir(33522), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)) 'peso volume
+                    WriteLine(Fh, ax.ir(33548), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)) 'peso volume saturo
                     WriteLine(Fh, ax.ir(33562), CstrR(sTeschi(j).P_Incoerenti.Angolo_Attrito)) 'angolo d'attrito
                     WriteLine(Fh, ax.ir(33600), ax.ir(33595)) 'cu kPa
                     WriteLine(Fh, ax.ir(33587), ax.ir(33595)) 'pw kPa
-                    WriteLine(Fh, ax.ir(33618), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.sdKg_Cmq)) 'modulo di young
-                    WriteLine(Fh, ax.ir(33647), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.sdKg_Cmq)) 'modulo edometrico
+                    WriteLine(Fh, ax.ir(33618), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'modulo di young
+                    WriteLine(Fh, ax.ir(33647), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'modulo edometrico
                     WriteLine(Fh, ax.ir(33644), CstrR(sTeschi(j).P_Incoerenti.Modulo_Poisson)) 'modulo di poisson
                     WriteLine(Fh, ax.ir(33636), CstrR(sTeschi(j).P_Incoerenti.Velocita_Onde)) 'velocita onde
 
                 Case 2 'coesivo
 
-                    WriteLine(Fh, ax.ir(33522), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Coesivi.PUV, ClsMetricConvert.sdConversionTypeWeigth.sdKg_M3)) 'peso volume
-                    WriteLine(Fh, ax.ir(33548), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Coesivi.PUV_Saturo, ClsMetricConvert.sdConversionTypeWeigth.sdKg_M3)) 'peso volume saturo
+                    WriteLine(Fh, ax.ir(33522), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Coesivi.PUV, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)) 'peso volume
+                    WriteLine(Fh, ax.ir(33548), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Coesivi.PUV_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)) 'peso volume saturo
 
                     WriteLine(Fh, ax.ir(33562), ax.ir(33595)) 'angolo d'attrito
                     WriteLine(Fh, ax.ir(33587), ax.ir(33595)) 'pw kPa
-                    WriteLine(Fh, ax.ir(33600), Conversion.SdMetricConvert_Pressure(ValR(sTeschi(j).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.sdKg_Cmq)) 'cu kPa
+                    WriteLine(Fh, ax.ir(33600), Conversion.SdMetricConvert_Pressure(ValR(sTeschi(j).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'cu kPa
 
-                    WriteLine(Fh, ax.ir(33618), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Coesivi.Ey, ClsMetricConvert.sdConversionTypePressure.sdKg_Cmq)) 'modulo di young
-                    WriteLine(Fh, ax.ir(33647), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Coesivi.Mo, ClsMetricConvert.sdConversionTypePressure.sdKg_Cmq)) 'modulo edometrico
+                    WriteLine(Fh, ax.ir(33618), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Coesivi.Ey, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'modulo di young
+                    WriteLine(Fh, ax.ir(33647), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Coesivi.Mo, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'modulo edometrico
                     WriteLine(Fh, ax.ir(33644), ax.ir(33595)) 'modulo di poisson
 
                     WriteLine(Fh, ax.ir(33636), CStr(sTeschi(j).P_Coesivi.Velocita_Onde)) 'velocita onde
 
                 Case 3 'roccia
 
-                    WriteLine(Fh, ax.ir(33522), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.sdKg_M3)) 'peso volume
-                    WriteLine(Fh, ax.ir(33548), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.sdKg_M3)) 'peso volume saturo
+                    WriteLine(Fh, ax.ir(33522), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)) 'peso volume
+                    WriteLine(Fh, ax.ir(33548), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)) 'peso volume saturo
                     WriteLine(Fh, ax.ir(33562), CstrR(sTeschi(j).P_Incoerenti.Angolo_Attrito)) 'angolo d'attrito
                     WriteLine(Fh, ax.ir(33600), ax.ir(33595))
-                    WriteLine(Fh, ax.ir(33587), Conversion.SdMetricConvert_Pressure(ValR(sTeschi(j).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.sdKg_Cmq))
-                    WriteLine(Fh, ax.ir(33618), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.sdKg_Cmq)) 'modulo di young
-                    WriteLine(Fh, ax.ir(33647), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.sdKg_Cmq)) 'modulo edometrico
+                    WriteLine(Fh, ax.ir(33587), Conversion.SdMetricConvert_Pressure(ValR(sTeschi(j).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                    WriteLine(Fh, ax.ir(33618), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'modulo di young
+                    WriteLine(Fh, ax.ir(33647), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'modulo edometrico
                     WriteLine(Fh, ax.ir(33644), CstrR(sTeschi(j).P_Incoerenti.Modulo_Poisson)) 'modulo di poisson
                     WriteLine(Fh, ax.ir(33636), CstrR(sTeschi(j).P_Incoerenti.Velocita_Onde)) 'velocita onde
             End Select

@@ -247,39 +247,39 @@ Partial Friend Class FRM_DISEGNO
             Select Case stratiProva(i).TipoTerr
 
                 Case 2 'coesione
-                    valori(lpSTR, 1) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Coesivi.PUV)
-                    valori(lpSTR, 2) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Coesivi.PUV_Saturo)
+                    valori(lpSTR, 1) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Coesivi.PUV, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)
+                    valori(lpSTR, 2) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Coesivi.PUV_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)
                     valori(lpSTR, 3) = 0
                     valori(lpSTR, 5) = 0
-                    valori(lpSTR, 4) = Main_Mod.Conversion.SdMetricConvert_Pressure(ValR(stratiProva(i).P_Coesivi.Cu))
-                    valori(lpSTR, 6) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Coesivi.Ey)
-                    valori(lpSTR, 7) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Coesivi.Mo)
+                    valori(lpSTR, 4) = Main_Mod.Conversion.SdMetricConvert_Pressure(ValR(stratiProva(i).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)
+                    valori(lpSTR, 6) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Coesivi.Ey, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)
+                    valori(lpSTR, 7) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Coesivi.Mo, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)
                     valori(lpSTR, 8) = 0
                     valori(lpSTR, 9) = stratiProva(i).NsptMedio
                     valori(lpSTR, 10) = 0
 
                 Case 1 'incoerente
-                    valori(lpSTR, 1) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Incoerenti.Peso_unita_di_volume)
-                    valori(lpSTR, 2) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Incoerenti.Peso_unita_di_volume_Saturo)
+                    valori(lpSTR, 1) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)
+                    valori(lpSTR, 2) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)
                     valori(lpSTR, 3) = ValR(stratiProva(i).P_Incoerenti.Angolo_Attrito)
                     valori(lpSTR, 4) = 0
                     valori(lpSTR, 5) = 0
-                    valori(lpSTR, 6) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Incoerenti.Modulo_Young)
-                    valori(lpSTR, 7) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Incoerenti.Modulo_Edometrico)
+                    valori(lpSTR, 6) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)
+                    valori(lpSTR, 7) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)
                     valori(lpSTR, 8) = stratiProva(i).P_Incoerenti.Modulo_Poisson
                     valori(lpSTR, 9) = stratiProva(i).NsptMedio
                     valori(lpSTR, 10) = stratiProva(i).P_Incoerenti.Densita
 
                 Case 3 'litoide - roccia
-                    valori(lpSTR, 1) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Incoerenti.Peso_unita_di_volume)
-                    valori(lpSTR, 2) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Incoerenti.Peso_unita_di_volume_Saturo)
+                    valori(lpSTR, 1) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)
+                    valori(lpSTR, 2) = Main_Mod.Conversion.SdMetricConvert_Weigth(stratiProva(i).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)
                     valori(lpSTR, 3) = ValR(stratiProva(i).P_Incoerenti.Angolo_Attrito)
                     ' Rock stores Cu in column 5, while cohesive soil uses column 4. Each kind
                     ' therefore gets its own output section.
-                    valori(lpSTR, 5) = Main_Mod.Conversion.SdMetricConvert_Pressure(ValR(stratiProva(i).P_Coesivi.Cu))
+                    valori(lpSTR, 5) = Main_Mod.Conversion.SdMetricConvert_Pressure(ValR(stratiProva(i).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)
                     valori(lpSTR, 4) = 0
-                    valori(lpSTR, 6) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Incoerenti.Modulo_Young)
-                    valori(lpSTR, 7) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Incoerenti.Modulo_Edometrico)
+                    valori(lpSTR, 6) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)
+                    valori(lpSTR, 7) = Main_Mod.Conversion.SdMetricConvert_Pressure(stratiProva(i).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)
                     valori(lpSTR, 8) = stratiProva(i).P_Incoerenti.Modulo_Poisson
                     valori(lpSTR, 9) = stratiProva(i).NsptMedio
                     valori(lpSTR, 10) = stratiProva(i).P_Incoerenti.Densita

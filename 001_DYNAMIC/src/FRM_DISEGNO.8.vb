@@ -54,7 +54,7 @@ Partial Class FRM_DISEGNO
         Dim c As Short
         ' The trial check blocks adding once UBound(ProvaX) > 3. For example, with 4 tests UBound
         ' is 4, so no fifth test can be added.
-        If UBound(ProvaX) > 3 AndAlso ClassRegistrazione.VersioneDiprovaGPA_WP() Then Exit Sub
+        If UBound(ProvaX) > 3 AndAlso ClassRegistrazione.VersioneDiprovaGPA_WP("") Then Exit Sub
         Call Put_FileTemp(MDIFORM1.File1)
         c = UBound(ProvaX) + 1
         ' Provacorrente must point at the new slot before the dialog opens. On cancel,
@@ -157,7 +157,7 @@ Partial Class FRM_DISEGNO
 
     Public Sub mnunuova_Click(eventSender As Object, eventArgs As EventArgs) Handles mnunuova.Click
         Dim c As Short
-        If UBound(ProvaX) > 3 AndAlso ClassRegistrazione.VersioneDiprovaGPA_WP() Then Exit Sub
+        If UBound(ProvaX) > 3 AndAlso ClassRegistrazione.VersioneDiprovaGPA_WP("") Then Exit Sub
         Call Put_FileTemp(MDIFORM1.File1)
         c = UBound(ProvaX) + 1
         Provacorrente = c
@@ -213,7 +213,7 @@ Partial Class FRM_DISEGNO
 
 
     Public Sub mnuportanza_Click(eventSender As Object, eventArgs As EventArgs) Handles mnuportanza.Click
-        If ClassRegistrazione.VersioneDiprovaGPA_WP() Then Exit Sub
+        If ClassRegistrazione.VersioneDiprovaGPA_WP("") Then Exit Sub
 
         FRM_PortanzaFondazSup.ShowDialog(Me)
         ' Disposing the default instance makes the next use build a fresh form.

@@ -173,7 +173,7 @@ Partial Friend Class FRM_DISEGNO
                 Dim quota As GCadDim
                 If OnDraw = True Then
                     quota = canvasVD.GetCad().dwDim(Sx, Sy, X, Y,
-                                                    EnumQuoteType.Aligned,
+                                                    EnumQuoteType.EAligned,
                                                     canvasVD.FontSize, canvasVD.FontSize,
                                                     Color.Black)
                     ' The preview label is the aligned distance rounded to 4 decimals.
@@ -209,7 +209,7 @@ Partial Friend Class FRM_DISEGNO
                 ' The preview shows only while exactly one point is picked.
                 If TMPPoints.Count = 1 Then
                     tmpobj3 = VD.ActiveDocument.dwDim(TMPPoints(0).X, TMPPoints(0).Y, X, Y,
-                                                      EnumQuoteType.Aligned,
+                                                      EnumQuoteType.EAligned,
                                                       10, 10,
                                                       Color.Black)
 

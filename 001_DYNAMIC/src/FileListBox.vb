@@ -16,7 +16,7 @@ Public Class FileListBox : Inherits ListBox
 
     'procédure privée de mise à jour de la liste
     Private Sub UpdateList()
-        If Directory.Exists(m_path) Then
+        If Directory.Exists(m_path) AndAlso m_filter <> "" Then ' an empty pattern matches no file (Mono would throw)
             Me.BeginUpdate()
             Me.Items.Clear()
             For Each File As String In Directory.GetFiles(m_path, m_filter)
@@ -64,7 +64,7 @@ Public Class FileListBox : Inherits ListBox
         Me.BeginUpdate()
         'efface les entrées existantes
         Me.Items.Clear()
-        If Directory.Exists(m_path) Then
+        If Directory.Exists(m_path) AndAlso m_filter <> "" Then ' an empty pattern matches no file (Mono would throw)
             For Each File As String In Directory.GetFiles(m_path, m_filter)
                 Me.Items.Add(IO.Path.GetFileName(File))
             Next

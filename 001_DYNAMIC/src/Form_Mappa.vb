@@ -11,6 +11,7 @@ Public Class Form_Mappa
         Module_Wrapper.Translate_TranslateForm(Me)
         Me.Zona = zona
         TextZona.Text = zona
+        latlong = If(latlong, "").Replace(";", "|").Replace(", ", "|") ' stored "lat;long" and Form_ProvaContinuo's "lat, long"
         If String.IsNullOrWhiteSpace(latlong) OrElse
                 latlong.Contains("|") = False Then
             ' Input without a "|" falls back to this default, so the split below always has two

@@ -111,37 +111,37 @@ Partial Friend Class FRM_DISEGNO
 
                         Case 1
                             ' Unit weights are written in kN/m³ and moduli and strengths in kN/m².
-                            WriteLine(KFile, "P_UV", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Incoerenti.Peso_unita_di_volume, , ClsMetricConvert.sdConversionTypeWeigth.kN_mc))
-                            WriteLine(KFile, "P_US", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Incoerenti.Peso_unita_di_volume_Saturo, , ClsMetricConvert.sdConversionTypeWeigth.kN_mc))
+                            WriteLine(KFile, "P_UV", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
+                            WriteLine(KFile, "P_US", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
                             WriteLine(KFile, "Fi", CStr(TotSt(j).P_Incoerenti.Angolo_Attrito))
                             WriteLine(KFile, "Coesione", "")
                             WriteLine(KFile, "cU", "")
-                            WriteLine(KFile, "CrE", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Incoerenti.Modulo_Young, , ClsMetricConvert.sdConversionTypePressure.kNmq))
-                            WriteLine(KFile, "Coe", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Incoerenti.Modulo_Edometrico, , ClsMetricConvert.sdConversionTypePressure.kNmq))
+                            WriteLine(KFile, "CrE", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                            WriteLine(KFile, "Coe", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
                             WriteLine(KFile, "Poi", CStr(TotSt(j).P_Incoerenti.Modulo_Poisson))
                             WriteLine(KFile, "Vs", CStr(TotSt(j).P_Incoerenti.Velocita_Onde))
 
                         Case 2
-                            WriteLine(KFile, "P_UV", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Coesivi.PUV, , ClsMetricConvert.sdConversionTypeWeigth.kN_mc))
-                            WriteLine(KFile, "P_US", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Coesivi.PUV_Saturo, , ClsMetricConvert.sdConversionTypeWeigth.kN_mc))
+                            WriteLine(KFile, "P_UV", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Coesivi.PUV, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
+                            WriteLine(KFile, "P_US", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Coesivi.PUV_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
                             WriteLine(KFile, "Fi", "")
                             WriteLine(KFile, "Coesione", "")
-                            WriteLine(KFile, "cU", Conversion.SdMetricConvert_Pressure(ValR(TotSt(j).P_Coesivi.Cu), , ClsMetricConvert.sdConversionTypePressure.kNmq))
-                            WriteLine(KFile, "CrE", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Coesivi.Ey, , ClsMetricConvert.sdConversionTypePressure.kNmq))
-                            WriteLine(KFile, "Coe", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Coesivi.Mo, , ClsMetricConvert.sdConversionTypePressure.kNmq))
+                            WriteLine(KFile, "cU", Conversion.SdMetricConvert_Pressure(ValR(TotSt(j).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                            WriteLine(KFile, "CrE", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Coesivi.Ey, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                            WriteLine(KFile, "Coe", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Coesivi.Mo, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
                             WriteLine(KFile, "Poi", "")
                             WriteLine(KFile, "Vs", CStr(TotSt(j).P_Coesivi.Velocita_Onde))
 
                         Case 3
-                            WriteLine(KFile, "P_UV", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Incoerenti.Peso_unita_di_volume, , ClsMetricConvert.sdConversionTypeWeigth.kN_mc))
-                            WriteLine(KFile, "P_US", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Incoerenti.Peso_unita_di_volume_Saturo, , ClsMetricConvert.sdConversionTypeWeigth.kN_mc))
+                            WriteLine(KFile, "P_UV", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
+                            WriteLine(KFile, "P_US", Conversion.SdMetricConvert_Weigth(TotSt(j).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo))
                             WriteLine(KFile, "Fi", CStr(TotSt(j).P_Incoerenti.Angolo_Attrito))
                             WriteLine(KFile, "Coesione", "")
                             ' Type 3 mixes the cohesive undrained strength with the granular
                             ' parameters.
-                            WriteLine(KFile, "cU", Conversion.SdMetricConvert_Pressure(ValR(TotSt(j).P_Coesivi.Cu), , ClsMetricConvert.sdConversionTypePressure.kNmq))
-                            WriteLine(KFile, "CrE", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Incoerenti.Modulo_Young, , ClsMetricConvert.sdConversionTypePressure.kNmq))
-                            WriteLine(KFile, "Coe", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Incoerenti.Modulo_Edometrico, , ClsMetricConvert.sdConversionTypePressure.kNmq))
+                            WriteLine(KFile, "cU", Conversion.SdMetricConvert_Pressure(ValR(TotSt(j).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                            WriteLine(KFile, "CrE", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                            WriteLine(KFile, "Coe", Conversion.SdMetricConvert_Pressure(TotSt(j).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
                             WriteLine(KFile, "Poi", CStr(TotSt(j).P_Incoerenti.Modulo_Poisson))
                             WriteLine(KFile, "Vs", CStr(TotSt(j).P_Incoerenti.Velocita_Onde))
 

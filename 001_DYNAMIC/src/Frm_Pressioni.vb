@@ -401,7 +401,7 @@ Friend Class FRM_PRESSIONI
             Dim serieX_XValue = res.Series.Points(dataPointIndex).XValue
             Dim serieX_YValue = res.Series.Points(dataPointIndex).YValues(0)
 
-            Dim tooltip As String = serieX_Name & Environment.NewLine & "[X]  " & Math.Round(serieX_XValue, 4).ToString & ExtendedFunctions.POLYGONCHAR & Environment.NewLine & "[Y]  " & Math.Round(serieX_YValue, 4).ToString 'rounding the y value to 4 last decimals
+            Dim tooltip As String = serieX_Name & Environment.NewLine & "[X]  " & Math.Round(serieX_XValue, 4).ToString & Environment.NewLine & "[Y]  " & Math.Round(serieX_YValue, 4).ToString 'rounding the y value to 4 last decimals
 
             ToolTip1.SetToolTip(sender, tooltip)
         Else

@@ -192,7 +192,7 @@ Partial Class FRM_RASTER
         Me.VD.BackColor = System.Drawing.Color.White
         Me.VD.DrawColor = System.Drawing.Color.Black
         Me.VD.DrawSmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
-        Me.VD.DrawStyle = Dormeto.xDirectCad.DrawStyleType.Compost
+        Me.VD.DrawStyle = Dormeto.xDirectCad.DormeToCad.Objects.ClassEnum.EnumLineStyle.LineStyleSolid
         Me.VD.ForeColor = System.Drawing.Color.Black
         Me.VD.GuideLines = False
         Me.VD.License = DYNAMIC.ax.ir(15929)

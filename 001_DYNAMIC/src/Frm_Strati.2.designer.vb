@@ -814,7 +814,7 @@ Partial Class Frm_Strati
         Me.VD.BackColor = System.Drawing.Color.White
         Me.VD.DrawColor = System.Drawing.Color.Black
         Me.VD.DrawSmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
-        Me.VD.DrawStyle = Dormeto.xDirectCad.HandCAD.Type.Plot.Style.Standard
+        Me.VD.DrawStyle = Dormeto.xDirectCad.DormeToCad.Objects.ClassEnum.EnumLineStyle.LineStyleSolid
         Me.VD.ForeColor = System.Drawing.Color.Black
         Me.VD.GuideLines = False
         Me.VD.License = "LICENSE_KEY_PLACEHOLDER"
@@ -835,7 +835,7 @@ Partial Class Frm_Strati
         Me.VectorDrawBaseControl1.BackColor = System.Drawing.Color.White
         Me.VectorDrawBaseControl1.DrawColor = System.Drawing.Color.Black
         Me.VectorDrawBaseControl1.DrawSmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
-        Me.VectorDrawBaseControl1.DrawStyle = Dormeto.xDirectCad.HandCAD.Type.Plot.Style.Standard
+        Me.VectorDrawBaseControl1.DrawStyle = Dormeto.xDirectCad.DormeToCad.Objects.ClassEnum.EnumLineStyle.LineStyleSolid
         Me.VectorDrawBaseControl1.ForeColor = System.Drawing.Color.Black
         Me.VectorDrawBaseControl1.GuideLines = False
         Me.VectorDrawBaseControl1.License = "LICENSE_KEY_PLACEHOLDER"

@@ -14,37 +14,6 @@ Imports Dormeto.Services
 Partial Friend Class Frm_Strati
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents SSFg2 As System.Windows.Forms.TabControl
-    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
-    Friend WithEvents Fg2 As C1.Win.FlexGrid.C1FlexGrid
-    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
-    Friend WithEvents Fg2R As C1.Win.FlexGrid.C1FlexGrid
-    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents TBS As System.Windows.Forms.TabControl
-    Friend WithEvents Incoerenti As System.Windows.Forms.TabPage
-    Friend WithEvents Coesivi As System.Windows.Forms.TabPage
-    Friend WithEvents Rocce As System.Windows.Forms.TabPage
-    Friend WithEvents Altri As System.Windows.Forms.TabPage
-    Friend WithEvents TabControlFG As System.Windows.Forms.TabControl
-    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
-    Friend WithEvents FG3 As C1.Win.FlexGrid.C1FlexGrid
-    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
-    Friend WithEvents FGPasso As C1.Win.FlexGrid.C1FlexGrid
-    Friend WithEvents VD As Dormeto.xDirectCad.Canvas
-    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents VectorDrawBaseControl1 As Dormeto.xDirectCad.Canvas
-    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
-    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
-    Friend WithEvents TabPage5 As TabPage
-    Public WithEvents PictureBox1 As PictureBox
-    Friend WithEvents C1ThemeController1 As C1.Win.Themes.C1ThemeController
-    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
-    Friend WithEvents ZoomTuttoToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents ZoomLarghezzaToolStripMenuItem As ToolStripMenuItem
-
-    Dim IndiceStrumento As Short
-    Dim Coefcorrelaznspt() As Single
-
     Private Sub Canvas_MouseDown(ByVal eventSender As Object, ByVal eventArgs As MouseEventArgs)
 
     End Sub

@@ -154,7 +154,7 @@ Partial Class Frm_Strati
             ' below cover the same rows.
             For I = 1 To UBound(ProvaX(JAnalysis).NColpi)
                 IProf = I * passoxr
-                Call ResDinamic_Pamm(IndiceStrumento, DatiG_Coeff_Sicurezza, IProf, NumeroLetture, ProvaX(JAnalysis).NColpi(I), NA, cp, ResDin)
+                Call ResDinamic_Pamm(IndiceStrumento, DatiG_Coeff_Sicurezza, IProf, NumeroLetture, ProvaX(JAnalysis).NColpi(I), NA, cp, ResDin, 0, 0)
                 Fg2(I, 1) = ProvaX(JAnalysis).NColpi(I)
                 Fg2(I, 2) = Format(NA, "#0.0")   'FSpt
                 Fg2(I, 3) = Format(cp * UnitUser.Fat_M, "#0.000")  'Rp
@@ -391,11 +391,11 @@ Partial Class Frm_Strati
             ' Any earlier tray icon is unhooked and disposed before a new one is made. Repeated
             ' loads then leave no stray icon and no duplicate click handler.
             If _nIconRetini IsNot Nothing Then
-                RemoveHandler _nIconRetini.BalloonTipClicked, AddressOf Me.nIconRetini_NotifyFail_DoubleClick
+                RemoveHandler _nIconRetini.BalloonTipClicked, AddressOf Me.SelezionaTabPreferenze
                 _nIconRetini.Dispose()
             End If
             _nIconRetini = NotifyTryArea(wrText, 2000)
-            AddHandler _nIconRetini.BalloonTipClicked, AddressOf Me.nIconRetini_NotifyFail_DoubleClick
+            AddHandler _nIconRetini.BalloonTipClicked, AddressOf Me.SelezionaTabPreferenze
         End If
 
         ' Resizing and editing are turned on only after the grids are filled.

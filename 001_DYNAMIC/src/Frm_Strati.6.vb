@@ -162,7 +162,7 @@ Partial Friend Class Frm_Strati
             If FileExists(file) Then
                 Flex_AssegnaRetino(FG3, I, 10, LoadImageNoLock(file))
             Else
-                MDIFORM1.TXTINFO.Text = LoadResString(5038) + file
+                MDIFORM1.TXTINFO.Text = Lr(5038) + file
             End If
         Next I
 
@@ -331,7 +331,7 @@ Partial Friend Class Frm_Strati
     End Sub
 
     Public Sub mnucopiabmb_Click(sender As Object, e As EventArgs) Handles mnucopiabmb.Click
-        If VersioneDiprovaGPA_WP("") Then Exit Sub
+        If ClassRegistrazione.VersioneDiprovaGPA_WP("") Then Exit Sub
         canvasVD.Copy()
     End Sub
 
@@ -455,7 +455,7 @@ Partial Friend Class Frm_Strati
     End Sub
 
     Public Sub mnusolograficidxf_Click(sender As Object, e As EventArgs) Handles mnusolograficidxf.Click
-        If VersioneDiprovaGPA_WP("") Then Exit Sub
+        If ClassRegistrazione.VersioneDiprovaGPA_WP("") Then Exit Sub
         canvasVD.ExportGraphic(ActiveFile)
     End Sub
 

@@ -21,6 +21,7 @@ Partial Public Class MDIFORM1
     Private _creaReportBusy As Boolean = False
     Public TrayIcon1 As System.Windows.Forms.NotifyIcon = New System.Windows.Forms.NotifyIcon()
     Private TimerDemo As New System.Windows.Forms.Timer
+    Private gm As Integer ' ms counted by TimerDemo_Tick
     Private ToolTipStatus As New System.Windows.Forms.ToolTip
 
 #End Region

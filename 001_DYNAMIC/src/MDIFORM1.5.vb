@@ -407,7 +407,7 @@ Partial Public Class MDIFORM1
         Call RecentDocument.WriteRecentFile()
         TrayIcon1.Dispose()
         File1.Dispose()
-        FRM_DATIGENERALI.Close()
+        Form_DatiGenerali.Close()
         FRM_Coordinate.Close()
 
         ' Closing goes ahead only when CheckChanges returns False.

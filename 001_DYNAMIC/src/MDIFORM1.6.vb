@@ -131,9 +131,9 @@ ExitSub:
 
 	Private Sub StatusBar_PaneClick(sender As Object, e As EventArgs)
 		On Error Resume Next
-		' The panel Name is converted to Integer. A non-numeric name raises an error that Resume
-		' Next skips, leaving NoPane at 0, which matches no case.
-		Dim NoPane As Integer = sender.Panels.Item(sender.GetPanelIndex()).Name
+		' The clicked pane is the sender; its Tag is converted to Integer. A non-numeric Tag raises
+		' an error that Resume Next skips, leaving NoPane at 0, which matches no case.
+		Dim NoPane As Integer = sender.Tag
 		Select Case NoPane
 			Case 4
 				ClassRegistrazione.MostraAbout()
@@ -343,8 +343,8 @@ ExitSub:
 			End If
 		Next
 		If UBound(ProvaX) > 0 And nC > 0 Then
-			FRM_Diagrammi1.ShowDialog(Me)
-			FRM_Diagrammi1.Dispose()
+			Form_Diagrammi.ShowDialog(Me)
+			Form_Diagrammi.Dispose()
 		Else
 			GMsgBox(Lr(756, ""), MsgBoxStyle.Information, Nothing)
 		End If

@@ -135,7 +135,7 @@ Module Main_Mod
             Using client As New HttpClient()
                 client.Timeout = TimeSpan.FromSeconds(3)
                 Using request As New HttpRequestMessage(HttpMethod.Head, url)
-                    Using response As HttpResponseMessage = client.Send(request)
+                    Using response As HttpResponseMessage = client.SendAsync(request).GetAwaiter().GetResult()
                         Return response.StatusCode = HttpStatusCode.OK
                     End Using
                 End Using
@@ -2686,10 +2686,10 @@ Fine:
                     .Lm = "mm"
                     .LP = "kN"
                     .LK = "kN"
-                    .Fat_C = Conversion.SdMetricConvert_Pressure(1, ClsMetricConvert.sdConversionTypePressure.sdConversion_kPa_kg_cmq)
-                    .Fat_K = Conversion.SdMetricConvert_Weigth(1, ClsMetricConvert.sdConversionTypeWeigth.sdConversion_kN_t)
-                    .Fat_M = Conversion.SdMetricConvert_Pressure(1, ClsMetricConvert.sdConversionTypePressure.sdConversion_MPa_kg_cmq)
-                    .Fat_P = Conversion.SdMetricConvert_Weigth(1, ClsMetricConvert.sdConversionTypeWeigth.sdConversion_kN_t)
+                    .Fat_C = Conversion.SdMetricConvert_Pressure(1, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KPascal)
+                    .Fat_K = Conversion.SdMetricConvert_Weigth(1, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)
+                    .Fat_M = Conversion.SdMetricConvert_Pressure(1, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_MPascal)
+                    .Fat_P = Conversion.SdMetricConvert_Weigth(1, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)
                 Case SistemiConvervsioneUnita.Unit_Sistema_Anglosassone
                     .Lc = "Ft"
                     .Lm = "Ft"
@@ -2910,7 +2910,7 @@ error_:
         Dim StringaConnessione As String
         Public Function GetLatitude() As Double
             If String.IsNullOrWhiteSpace(LatLong) Then Return 0
-            Return ValR(LatLong.Split(",")(0))
+            Return ValR(LatLong.Split(";")(0))
         End Function
 
         Public Function GetLongitude() As Double

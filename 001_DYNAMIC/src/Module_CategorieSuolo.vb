@@ -304,6 +304,7 @@ Module Module_CategorieSuolo
     ''' </summary>
     Public Sub LoadTerrenoCategoriaNTC2018(ByRef Tc() As TipoTerreno)
         ReDim Tc(5)
+        On Error Resume Next ' the limits are hidden strings (blank here): a failing CDbl leaves 0
 
         Tc(1).Categoria = ax.ir(38720)
         Tc(1).Descrizione = ax.ir(38755)
@@ -367,6 +368,7 @@ Module Module_CategorieSuolo
     ''' </summary>
     Public Sub LoadTerrenoCategoria(ByRef Tc() As TipoTerreno)
         ReDim Tc(7)
+        On Error Resume Next ' the limits are hidden strings (blank here): a failing CDbl leaves 0
 
         Tc(1).Categoria = ax.ir(36655)
         Tc(1).Descrizione = Lr(976, ax.ir(36747))

@@ -55,6 +55,16 @@ Module Module_Draw
         T_LINEA
         T_CERCHIO
         T_DISTANZA
+        T_OUTOBJ
+        T_OUTPROVA
+        T_CURVA
+        T_PINNER
+        T_OUTSEZIONE
+        T_SPOSTAMENTO
+        T_MIRROR
+        T_MOVE
+        T_GRID
+        T_OUTGRID
     End Enum
 
     Public VistaGrid As Boolean

@@ -73,7 +73,7 @@ Partial Module Module_Report
         End With
     End Sub
 
-    Function Formatta(ByRef v1 As Object, ByRef s As String) As String
+    Function Formatta(ByRef v1 As Object, Optional ByRef s As String = "##0.00") As String
         ' A zero value skips Format(v1, s) and yields a fixed result, so a z of 0 never prints as
         ' a formatted number.
         If ValR(v1) = 0 Then Formatta = ax.ir(51601) Else Formatta = Format(v1, s)

@@ -101,10 +101,6 @@ Module Module_Texture
             data = ir(49516) & Path & ir(49525)
         End If
 
-        ' On .NET 8, legacy code pages are available to GetEncoding only after this provider is
-        ' registered.
-        System.Text.Encoding.RegisterProvider(System.Text.CodePagesEncodingProvider.Instance)
-
         If System.IO.File.Exists(filetoload) Then
             Using oReader As New StreamReader(filetoload, System.Text.Encoding.GetEncoding(ir(49552)))
                 While oReader.EndOfStream() = False

@@ -168,3 +168,22 @@ Public Class RecentDocument
 
     Public Delegate Sub LoadDocumentDelegate(ByVal filename As String, ByVal mainfolder As Boolean)
 End Class
+
+''' <summary>
+''' A recent file in the application menu: shows the file name (full path as tooltip) and opens
+''' the file through the load delegate when clicked. A pinned entry keeps its place in the list.
+''' </summary>
+Public Class RecentDocumentItem
+    Inherits C1.Win.Ribbon.RibbonListItem
+
+    Public ReadOnly Property FullFileName As String
+    Public Property Pinned As Boolean
+
+    Public Sub New(fileName As String, pinned As Boolean, loadDocument As RecentDocument.LoadDocumentDelegate)
+        MyBase.New(New C1.Win.Ribbon.RibbonLabel(Path.GetFileName(fileName)))
+        Me.FullFileName = fileName
+        Me.Pinned = pinned
+        ToolTip = fileName
+        AddHandler Click, Sub(s, e) loadDocument(FullFileName, False)
+    End Sub
+End Class

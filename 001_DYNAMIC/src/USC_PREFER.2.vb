@@ -6,14 +6,6 @@ Imports System.Threading.Thread
 Partial Public Class USC_PREFER
     Inherits System.Windows.Forms.UserControl
 
-    Public Enum LanguageEnum
-        IT
-        EN
-        ES
-        RO
-        FR
-    End Enum
-
 #Region "### Report - Generali"
 
 

@@ -77,3 +77,15 @@ Namespace My
         End Property
     End Class
 End Namespace
+
+Namespace My
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+    Friend Module MySettingsProperty
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
+        Friend ReadOnly Property Settings() As Global.DYNAMIC.My.MySettings
+            Get
+                Return Global.DYNAMIC.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
