@@ -376,7 +376,8 @@ Exception:
       End If
     End If
     ' Saved whenever the window was shown, even when the user stays on demo.
-    SaveSetting(ClassPub.Aggiornamenti.KeyReg, ClassPub.Aggiornamenti.KeySectionSettings, ax.ir(95013), LicenzaGPA_WP.Email)
+    ' The section and name are hidden strings: a blank one is not stored (as with My.Settings).
+    If ClassPub.Aggiornamenti.KeySectionSettings <> "" And ax.ir(95013) <> "" Then SaveSetting(ClassPub.Aggiornamenti.KeyReg, ClassPub.Aggiornamenti.KeySectionSettings, ax.ir(95013), LicenzaGPA_WP.Email)
   End Sub
 
 

@@ -37,7 +37,8 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
             Throw New ArgumentException(String.Format("{0} not specified!", NameOf(KeySectionSettings)), NameOf(KeySectionSettings))
         End If
 
-        Me.KeyReg = KeyReg
+        ' The registry key is a hidden string: where it is blank, the program's own name keys its settings.
+        Me.KeyReg = If(KeyReg = "", Application.ProductName, KeyReg)
         Me.KeySectionSettings = KeySectionSettings
         Me.ProductID = ProductID
     End Sub
@@ -325,7 +326,7 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
         Else
             Lanuage_ = 2
         End If
-        Dim UpdatePath As String = (System.Windows.Forms.Application.StartupPath & "\Update.exe")
+        Dim UpdatePath As String = (System.Windows.Forms.Application.StartupPath & "\DYNAMIC.Updater.exe")
         If (File.Exists(UpdatePath)) Then
             Dim args As String = System.Windows.Forms.Application.ExecutablePath & ":" & UrlDownload & ":" & Lanuage_.ToString
             Dim ProcessStartInfo As New ProcessStartInfo(UpdatePath, args)

@@ -348,8 +348,22 @@ Public Class Class_VD
         cadCanvas.Pan(True)
     End Sub
 
-    Friend Shared Sub Pdf()
-        Stop
+    ''' <summary>Writes the current view as one A4 page of a PDF (PDFsharp); without a name a dialog asks for it.</summary>
+    Friend Sub Pdf(Optional file_name As String = "")
+        If file_name = "" Then
+            Using d As New SaveFileDialog With {.DefaultExt = "pdf", .Filter = "PDF|*.pdf"}
+                If d.ShowDialog() <> DialogResult.OK Then Return
+                file_name = d.FileName
+            End Using
+        End If
+        Using ms As New IO.MemoryStream(), doc As New PdfSharp.Pdf.PdfDocument()
+            cadCanvas.GetBitmapCurrentView(1358, 1920).Save(ms, Imaging.ImageFormat.Png)
+            Dim pg = doc.AddPage()
+            Using g = PdfSharp.Drawing.XGraphics.FromPdfPage(pg), img = PdfSharp.Drawing.XImage.FromStream(ms)
+                g.DrawImage(img, 0, 0, pg.Width.Point, pg.Height.Point)
+            End Using
+            doc.Save(file_name)
+        End Using
     End Sub
 
     Friend Shared Sub SetLayout(v As String)

@@ -78,13 +78,13 @@ Public Class DynamicUpdater
             .Verb = "runas",
             .WorkingDirectory = InstallDir
         }
-        psi.Arguments = "finalize"
+        psi.Arguments = "--swap-only"
         ' The helper is given this process id along with the install, staging and host paths.
         psi.Arguments &= " ""--pid=" & Process.GetCurrentProcess().Id.ToString() & """"
-        psi.Arguments &= " ""--install-dir=" & InstallDir & """"
+        psi.Arguments &= " ""--install=" & InstallDir & """"
         psi.Arguments &= " ""--staging=" & stagingDir & """"
-        psi.Arguments &= " ""--target-version=" & targetVersionThreeSeg & """"
-        psi.Arguments &= " ""--host-exe=" & hostExePath & """"
+        psi.Arguments &= " ""--previous-version=" & CurrentVersion & """"
+        psi.Arguments &= " ""--restart=" & hostExePath & """"
         Process.Start(psi)
     End Sub
     Public Function StagingPathFor(targetVersionThreeSeg As String) As String

@@ -19,7 +19,7 @@ Friend Class FRM_CLASSIFICAZIONE
     Private listMateriali As New ListDictionary
     Private listAutori As New ListDictionary
 
-    Private Sub CheckS2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub CheckS2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CheckS2.CheckStateChanged
         If CheckS2.CheckState = CheckState.Checked Then
             LBLSuolo.Text = L("11691") 'LS2
         Else

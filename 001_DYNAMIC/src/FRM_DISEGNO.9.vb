@@ -50,7 +50,27 @@ Partial Friend Class FRM_DISEGNO
 
         FRM_SINTESIPARAMETRI.Show()
     End Sub
+    ''' <summary>
+    ''' Saves the plan as it is on screen into the temp folder, for the report commands that call
+    ''' this just before building the report.
+    ''' </summary>
     Public Sub CreaImmaginiTemporaneRelazione()
+        canvasVD.ExportImage(TempDir & Name & ".jpg")
+    End Sub
+
+    ''' <summary>
+    ''' KeyPreview brings the keys here: Delete removes the selected drawing objects, Escape
+    ''' leaves the current tool for the select tool and clears the selection.
+    ''' </summary>
+    Private Sub FRM_DISEGNO_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        Select Case e.KeyCode
+            Case Keys.Delete
+                Del_i(canvasVD)
+            Case Keys.Escape
+                Xtool = tTools.T_SELECT
+                Desel()
+                Redraw(canvasVD)
+        End Select
     End Sub
     Private Sub VD_DoubleClick(sender As Object, e As EventArgs) Handles VD.DoubleClick
 

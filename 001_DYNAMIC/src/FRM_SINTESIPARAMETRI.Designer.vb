@@ -73,7 +73,7 @@ Partial Class FRM_SINTESIPARAMETRI
         '
         Me.FG2.BackColor = System.Drawing.Color.White
         Me.FG2.BorderStyle = C1.Win.FlexGrid.Util.BaseControls.BorderStyleEnum.Light3D
-        Me.FG2.ColumnInfo = "10,1,0,0,0,100,Columns:"
+        Me.FG2.ColumnInfo = "14,1,0,0,0,100,Columns:"
         Me.FG2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FG2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(68, Byte), Integer), CType(CType(68, Byte), Integer), CType(CType(68, Byte), Integer))
         Me.FG2.Location = New System.Drawing.Point(0, 24)

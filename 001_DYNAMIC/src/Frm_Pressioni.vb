@@ -329,11 +329,18 @@ Friend Class FRM_PRESSIONI
     End Function
 
     Public Sub AntePrima()
-
+        Using doc As New Drawing.Printing.PrintDocument, dlg As New PrintPreviewDialog With {.Document = doc}
+            AddHandler doc.PrintPage, Sub(s, e)
+                                          Dim bmp As New Bitmap(ChartControl.Width, ChartControl.Height)
+                                          ChartControl.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+                                          e.Graphics.DrawImage(bmp, e.MarginBounds.Location)
+                                      End Sub
+            dlg.ShowDialog(Me)
+        End Using
     End Sub
 
     Public Sub CopiaGrafico()
-
+        ChartCopy(ChartControl)
     End Sub
 
     Private Sub Text1_TextChanged_1(sender As Object, e As EventArgs) Handles Text1.TextChanged

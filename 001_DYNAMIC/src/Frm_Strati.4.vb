@@ -120,7 +120,7 @@ Partial Friend Class Frm_Strati
 
 
 
-    Private Sub FG2_DblClick(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub FG2_DblClick(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Fg2.DoubleClick
         Dim Riga As Short, j As Short, k As Short, i As Short
         With Fg2
             Riga = .Row
@@ -157,7 +157,7 @@ Partial Friend Class Frm_Strati
         ValoriMedi(Coefcorrelaznspt)
     End Sub
 
-    Private Sub FG3_ClickEvent(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub FG3_ClickEvent(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles FG3.Click
         If mnu_calcologamma.Checked AndAlso (FG3.Col = 3 Or FG3.Col = 4) Then
             Call Stima_Gamma(FG3.Row)
         End If

@@ -33,7 +33,7 @@ Partial Class Frm_Strati
         If Len(saveFileDialog1.FileName) = 0 Then
         ElseIf Err.Number Then
         Else
-            canvasVD.ExportGraphic(ActiveFile)
+            canvasVD.GetCad.DXFExportGUI(saveFileDialog1.FileName)
         End If
         saveFileDialog1 = Nothing
     End Sub

@@ -326,9 +326,9 @@ ExitSub:
 		On Error Resume Next
 
 		If GetActiveMDIChild().Name.ToUpper() = ir(106314) Then
-			Class_VD.Pdf()
+			CObj(GetActiveMDIChild()).canvasVD.Pdf()
 		ElseIf GetActiveMDIChild().Name.ToUpper() = ir(106334) Then
-			Class_VD.Pdf()
+			CObj(GetActiveMDIChild()).canvasVD.Pdf()
 		End If
 
 	End Sub

@@ -19,8 +19,8 @@ Module Module_Pub
         ' Blank names return 0, the default value of the function.
         If Len(Trim(Filename)) = 0 Then Exit Function
 
-        ' A name without ":" (no drive or scheme) always counts as missing.
-        If InStr(Filename, ":") = 0 Then
+        ' On Windows a name without ":" (no drive or scheme) always counts as missing.
+        If InStr(Filename, ":") = 0 And Path.VolumeSeparatorChar = ":"c Then
             Exit Function
         End If
 

@@ -25,14 +25,14 @@ Friend Class FRM_PortanzaFondazSup
             Exit Sub
         End If
         With Fondaz(JFond)
-            .Larghezza = Val(Replace(_Text1_1.Text, ".", ","))
-            .Immorsamento = Val(Replace(_Text1_2.Text, ".", ","))
-            .PesoMedio = Val(Replace(_Text1_3.Text, ".", ","))
-            .ProfFalda = Val(Replace(_Text1_4.Text, ".", ","))
-            .NsptMedio = Val(Replace(_Text1_5.Text, ".", ","))
-            .PressAmmisSub = Val(Replace(_Text1_6.Text, ".", ","))
-            .QuotaRifNspt = Val(Replace(_Text1_7.Text, ".", ","))
-            .SpessoreStratoCompr = Val(Replace(_Text1_8.Text, ".", ","))
+            .Larghezza = ValR(Replace(_Text1_1.Text, ".", ","))
+            .Immorsamento = ValR(Replace(_Text1_2.Text, ".", ","))
+            .PesoMedio = ValR(Replace(_Text1_3.Text, ".", ","))
+            .ProfFalda = ValR(Replace(_Text1_4.Text, ".", ","))
+            .NsptMedio = ValR(Replace(_Text1_5.Text, ".", ","))
+            .PressAmmisSub = ValR(Replace(_Text1_6.Text, ".", ","))
+            .QuotaRifNspt = ValR(Replace(_Text1_7.Text, ".", ","))
+            .SpessoreStratoCompr = ValR(Replace(_Text1_8.Text, ".", ","))
             ' NodoSelezionato is set only by Load, when a stored method is found, or by a
             ' double-click.
             .OutNomecorrelazione = NodoSelezionato.Text

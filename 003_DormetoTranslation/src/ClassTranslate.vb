@@ -251,7 +251,7 @@ Partial Public Class ClassTranslate
         translateControls(frm.Controls)
 
         ' translate title
-        frm.Text = Me.GetText(CInt(frm.Tag), "")
+        frm.Text = Me.GetText(CInt(Val(frm.Tag)), "")
     End Sub
 
     Public Shared Sub ColoraIconeBarraAccessoRapido(rib As C1Ribbon)

@@ -466,6 +466,13 @@ Namespace DormetoMaintenance
             Controls.Add(tbl)
         End Sub
 
+        ' Control.LogicalToDeviceUnits is missing on Mono: the same scaling from the screen DPI.
+        Private Shadows Function LogicalToDeviceUnits(ByVal v As Integer) As Integer
+            Using g As Graphics = CreateGraphics()
+                Return CInt(v * g.DpiX / 96)
+            End Using
+        End Function
+
         Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
             MyBase.OnHandleCreated(e)
             Try

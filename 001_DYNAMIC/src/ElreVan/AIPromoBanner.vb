@@ -267,6 +267,13 @@ Public Class AIPromoInfoBar
         Controls.Add(layout)
     End Sub
 
+    ' Control.LogicalToDeviceUnits is missing on Mono: the same scaling from the screen DPI.
+    Private Shadows Function LogicalToDeviceUnits(v As Integer) As Integer
+        Using g As Graphics = CreateGraphics()
+            Return CInt(v * g.DpiX / 96)
+        End Using
+    End Function
+
     Protected Overrides Sub OnHandleCreated(e As EventArgs)
         MyBase.OnHandleCreated(e)
         Try

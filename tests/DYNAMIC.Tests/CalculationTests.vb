@@ -1,0 +1,264 @@
+Imports Xunit
+Imports DYNAMIC
+
+' Calculation screens of 001 and the rules they rest on (issue 11).
+Public Class CalculationTests
+
+    ' One test with one 20 cm-step instrument (Id 7) and five readings of 10 blows down to 1 m.
+    Private Shared Sub OneTest()
+        ' As Sub Main does; with no licence the screens open in trial, under DemoOverlay.
+        ClassPub.Aggiornamenti = New Class_Aggiornamenti_SenzaClickOnce("", "", 19)
+        ClassRegistrazione.LicenzaGPA_WP = New RenbeRel.Class_WPActivation()
+        ClassRegistrazione.LicenzaGPA_WP.Init(ClassPub.Aggiornamenti.ProductID, "", "", "")
+        With ClassRegistrazione.LicenzaGPA_WP : .version = "1.0" : .KeyRegSoft_DTR = 180 : .keysoft = ClassPub.Aggiornamenti.KeyReg : End With
+        Main_Mod.RefresH_Unita(1)
+        Main_Mod.Strumenti = {New Main_Mod.StrumentiStruct, New Main_Mod.StrumentiStruct With {.Id = 7, .Passo = 20, .PesoMaglio = 30, .Volata = 20, .Areap = 10, .Pesoaste = 2.4F, .LunghezzaAste = 1, .ProfGiunzPrimaAsta = 0.8F}}
+        Dim p As New Main_Mod.ProvaSCPT With {.Tipo = 100, .SiglaProva = "P1", .Prof = 1, .StrumentoID = 7, .NColpi = {0, 10, 10, 10, 10, 10}}
+        p.Initialize()
+        Main_Mod.ProvaX = {New Main_Mod.ProvaSCPT, p}
+        Main_Mod.Provacorrente = 1
+    End Sub
+
+    ' Runs act while a timer closes each modal dialog it raises (message boxes over hidden-key settings).
+    Private Shared Sub Quiet(act As Action)
+        Using t As New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each d In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(x) x.Modal).ToArray()
+                                       d.Close()
+                                   Next
+                               End Sub
+            t.Start() : act() : t.Stop()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CohesiveUndrainedStrengthFollowsGroupAndBlowBranches()
+        Assert.Equal(0.438F, Module_Coesivi.Cu_TerZaghiPecK(7, 1), 3)   ' N < 8: 1.25 N / 20
+        Assert.Equal(0.54F, Module_Coesivi.Cu_TerZaghiPecK(8, 1), 4)    ' N >= 8: 1.35 N / 20
+        Assert.Equal(0F, Module_Coesivi.Cu_TerZaghiPecK(8, 9))          ' unlisted group
+        Assert.Equal(0.975F, Module_Coesivi.Cu_Sanglerat(10, 1), 3)
+        Assert.Equal(0F, Module_Coesivi.Cu_Begemann(2, 2, 5))           ' negative clamped
+        Assert.Equal(0.4445F, Module_Coesivi.Cu_Houston(0), 3)          ' constant term at N = 0
+        ' Per layer, the screen's Terzaghi-Peck choice writes each layer from its own NsptMedio.
+        Dim s(2) As Main_Mod.Strato
+        s(1).NsptMedio = 7 : s(2).NsptMedio = 20
+        Module_Coesivi.Coesivi_Calcolo_Cu(s, Module_Coesivi.Method_Cu.TERZAGHIPECK)
+        Assert.Equal({Nothing, "0.438", "1.35"}, s.Select(Function(x) x.P_Coesivi.Cu).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub GranularDensityAndFrictionFromN160()
+        Assert.Equal(45.88F, Module_Incoerenti_N160.Densita_Skempton_N160(20, 1), 2)
+        Assert.Equal(0F, Module_Incoerenti_N160.Densita_Skempton_N160(20, 3))
+        Assert.Equal(26.4F, Module_Incoerenti_N160.FiN160_Kulhawy_Mayne(0), 2)
+        Assert.Equal(40F, Module_Incoerenti_N160.FiN160_Hutanaka_Uchida(20), 2)
+        Dim s(1) As Main_Mod.Strato
+        s(1).NsptMedioC = 20 : s(1).Sigmap = 1
+        Module_Incoerenti.Incoerenti_Calcolo_Dr(s, Module_Incoerenti.MethodI_Densita.Tutti)
+        Assert.Equal(CStr(Module_Incoerenti.Densita_Gibbs(20, 1)), Module_Incoerenti.TIDE(1, 1, 1))
+        Assert.Null(Module_Incoerenti.TIDE(5, 1, 1))
+    End Sub
+
+    <Fact>
+    Public Sub BiedermannModulusRangesAndBlowConversion()
+        Assert.Equal(20.0, CDbl(Module_EDOM_BIEDERMANN.NsptToN10(20, 0, 0)))   ' 19 > 15 falls back to Nspt
+        Assert.Equal(17.5, CDbl(Module_EDOM_BIEDERMANN.NsptToN10(25, 1, 0)), 3)
+        Dim w1 = "", w2 = "", e As Single
+        Assert.True(Module_EDOM_BIEDERMANN.Edom_Biedermann(0, 0, 10, 30, 10, 0, 20, 100, w1, w2, e))
+        Assert.InRange(e, 23840.0F, 23850.0F)                            ' 285 * 100 * 0.7^0.5
+        Module_EDOM_BIEDERMANN.Edom_Biedermann(1, 0, 20, 30, 10, 0, 20, 100, w1, w2, e)
+        Assert.Equal(0F, e)                                              ' Ip > 10: no exponent
+        Module_EDOM_BIEDERMANN.Edom_Biedermann(0, 0, 10, 30, 60, 0, 20, 100, w1, w2, e)
+        Assert.Equal(0F, e)                                              ' N10L outside 4..50
+    End Sub
+
+    <Fact>
+    Public Sub ShallowFoundationMethodsClampDepthFactorAndWater()
+        Dim cd, cw, ced, q As Single, c As String = "", a As String = ""
+        Module_PortanzaMod.TERZAGHI_PECK(2, 4, 2, 1, 20, 3, cd, cw, ced, q, a)
+        Assert.Equal({0.75F, 2.0F}, {cd, cw})                            ' deep: Cd clamp; water above base
+        Module_PortanzaMod.MEYERHOF(2, 1, 2, 5, 20, 3, cd, cw, c, q, a)
+        Assert.Equal(0.875F, cd)
+        Assert.Equal(3.6332, q, 3)
+        Assert.Equal(1.9267, CDbl(c), 3)
+        Module_PortanzaMod.PECK_BAZARAA(2, 1, 2, 5, 0.2, 20, 3, cd, cw, c, q, a)
+        Assert.Equal(1.0F, cw)                                           ' Peso*Quota < 0.732 branch
+        Assert.Equal(1 / (2.6 / (80 + 4.097 * 0.4) * 3.02457 * (1 - 0.4 * Math.Sqrt(2 / 3)) * 0.8), q, 2)
+        Module_PortanzaMod.BURLAND(1.5, 1, 2, 5, 20, 3, cd, cw, c, q, a)
+        Assert.Equal("00", c)                                            ' only exact table widths
+        Module_PortanzaMod.MEIGH_HOBBS(9, 2, 1, 2, 5, 20, 3, cd, cw, c, q, a)
+        Assert.Equal("00", c)                                            ' type outside 1..8
+    End Sub
+
+    <Fact>
+    Public Sub PileCapacityAndZeroSafetyFactor()
+        Dim ql, qp, qa As Single
+        Module_PortanzaMod.QProfonde(0.6, 10, 20, 15, 3, 2, ql, qp, qa)
+        Assert.Equal({56.5, 226.2, 96.6}, {Math.Round(ql, 1), Math.Round(qp, 1), Math.Round(qa, 1)})
+        ql = -1
+        Module_PortanzaMod.QProfonde(0.6, 10, 20, 15, 0, 2, ql, qp, qa)
+        Assert.Equal(-1.0F, ql)
+    End Sub
+
+    <Fact>
+    Public Sub SoilCategoryFromShearWaveVelocity()
+        Dim t(5) As Module_CategorieSuolo.TipoTerreno
+        Dim lim = {0, 800, 360, 180, 100}
+        For i = 1 To 5
+            t(i).Categoria = "ABCDE".Substring(i - 1, 1)
+            If i <= 4 Then t(i).Vs30.Min = lim(i)
+            If i >= 2 AndAlso i <= 4 Then t(i).Vs30.max = lim(i - 1)
+        Next
+        Assert.Equal("B", Module_CategorieSuolo.CategoriaNTC2018(500, t, False))
+        Assert.Equal("E", Module_CategorieSuolo.CategoriaNTC2018(250, t, True))   ' C on substrate
+        Assert.Equal("", Module_CategorieSuolo.CategoriaNTC2018(90, t, False))
+        Assert.Equal("", Module_CategorieSuolo.CategoriaNTC2018(0, t, False))                ' message id (hidden)
+    End Sub
+
+    <Fact>
+    Public Sub DynamicResistanceAndVerticalStress()
+        OneTest()
+        Dim chi, rdcr, rd, pamm, pr As Single
+        Main_Mod.ResDinamic_Pamm(1, 2, 0.5, 10, 10, chi, rdcr, rd, pamm, pr)
+        Assert.Equal(18000 / 648.0, rd, 3)                              ' Q²h / (Ap Ck/N (Q + Ma t1))
+        Assert.Equal({rd / 2, rd * chi / 2}, {pamm, pr})
+        Assert.Equal(0.80859, Main_Mod.ChiF(13, 0), 4)
+        Main_Mod.ResDinamic_Pamm(1, 2, 0.5, 10, 0, chi, rdcr, rd, pamm, pr)
+        Assert.Equal(0F, rd)
+        ' Two layers (200 and 300 cm), water at 100 cm, point at 400 cm; weights in kg/cm³.
+        Dim sg, sp, u As Single
+        Main_Mod.CalcPress({0F, 200F, 300F}, {0, 0.0018F, 0.0019F}, {0, 0.002F, 0.0021F}, 2, 400, 0, 100, sg, sp, u)
+        Assert.Equal({0.8, 0.5}, {Math.Round(sg, 4), Math.Round(sp, 4)})
+        Main_Mod.CalcPress({0F, 200F, 300F}, {0, 0.0018F, 0.0019F}, {0, 0.002F, 0.0021F}, 2, 600, 0, 100, sg, sp, u)
+        Assert.Equal(0F, sg)                                             ' below the last layer
+    End Sub
+
+    <Fact>
+    Public Sub PressureScreenFillsGridFromTheReadings()
+        OneTest()
+        Main_Mod.DatiG_Coeff_Sicurezza = 2
+        Using f As New FRM_PRESSIONI
+            f.Show()
+            Dim chi, rdcr, rd, pamm, pr As Single
+            Main_Mod.ResDinamic_Pamm(1, 2, 0.4, 5, 10, chi, rdcr, rd, pamm, pr)
+            Assert.Equal(Format(pr, "##0.00"), CStr(f.Fg2(2, 2)))          ' reduced allowable pressure
+            Assert.Equal(2, f.ChartControl.Series.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShallowFoundationScreenComputesAndStoresInFondaz()
+        OneTest()
+        Module_PortanzaMod.Fondaz = {New Module_PortanzaMod.Fondazione, New Module_PortanzaMod.Fondazione With {
+            .CorrelazioneUsare = 1, .Larghezza = 2, .Immorsamento = 1, .PesoMedio = 2, .ProfFalda = 5, .NsptMedio = 20, .PressAmmisSub = 3}}
+        Using f As New FRM_PortanzaFondazSup
+            f.Show()
+            f.Trv.SelectedNode = f.Trv.Nodes.Find("Meyerhof", True)(0)
+            f._Command1_1.PerformClick()
+        End Using
+        With Module_PortanzaMod.Fondaz(1)
+            Assert.Equal("Meyerhof", .OutNomecorrelazione)
+            Assert.Equal({0.875, 3.6332}, {Math.Round(.OutCdImmorsamento, 4), Math.Round(.OutTensioneAmm, 4)})
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub PileScreenStoresCapacityInFondazP()
+        Module_PortanzaMod.FondazP = {New Module_PortanzaMod.FondazProfonde, New Module_PortanzaMod.FondazProfonde With {
+            .Lunghezza = 10, .Diametro = 1, .NsptMedioP = 20, .NsptMedioL = 15, .CoefP = 3, .CoefL = 2}}
+        OneTest()
+        Using f As New FRM_PortFondaProF
+            f.Show()
+            f.cmdok.PerformClick()
+        End Using
+        Dim ql, qp, qa As Single
+        Module_PortanzaMod.QProfonde(1, 10, 20, 15, 3, 2, ql, qp, qa)
+        Assert.Equal({CSng(Math.Round(ql, 2)), CSng(Math.Round(qa, 2))}, {Module_PortanzaMod.FondazP(1).PortanzaL, Module_PortanzaMod.FondazP(1).Qamm})
+    End Sub
+
+    <Fact>
+    Public Sub CorrelationScreenComputesLayersWithDefaultsAndCopiesThemBack()
+        OneTest()
+        Module_Setup.SetCorrelaz.Correlaz_Coesivi_Cu = Module_Coesivi.Method_Cu.Begemann    ' Setup_Dinamic's default
+        Dim s(1) As Main_Mod.Strato
+        s(1).TipoTerr = Main_Mod.COESIVO : s(1).NsptMedio = 20 : s(1).z = 2 : s(1).GammaAssegnato = 1
+        Main_Mod.ProvaX(1).strati = s
+        Dim f As New FRM_Correlazioni
+        f.Show()
+        f.Close()
+        ' No licence: the screen scales NsptMedio by Rnd() before computing, and Cu follows that count.
+        With Main_Mod.ProvaX(1).strati(1)
+            Assert.True(.NsptMedio < 20)
+            Assert.Equal(CStr(Module_Coesivi.Cu_Begemann(.NsptMedio, 1, 2)), .P_Coesivi.Cu)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub ClassificationScreenNtc2018SavesVseqIntoProvaXCat()
+        OneTest()
+        Module_CategorieSuolo.LoadTerrenoCategoria(Module_CategorieSuolo.TerrenoCategoria)
+        Module_CategorieSuolo.LoadTerrenoCategoriaNTC2018(Module_CategorieSuolo.TerrenoCategoriaNTC2018)
+        Module_CategorieSuolo.CategoriaSuoloNormativa = 1
+        Dim n = New Single(2) {}
+        Module_CategorieSuolo.ProvaXCat = {New Module_CategorieSuolo.ProvaCategoriaSuolo, New Module_CategorieSuolo.ProvaCategoriaSuolo With {
+            .Id = 1, .ParamGeotecAssegnati = 1, .z = {0, 8, 12}, .VS = {0, 250, 900}, .NColpi = n, .Nspt = n.Clone(), .Cu = n.Clone(), .Tipo = n.Clone(),
+            .CoefCorrelazione = n.Clone(), .IndiceOthaGoto = n.Clone(), .IndiceEtaDeposito = n.Clone(), .IndiceAutoreCu = n.Clone(), .Descrizione = New String(2) {}, .TipoDescrizione = New String(2) {}}}
+        Quiet(Sub()
+                  Dim f As New FRM_CLASSIFICAZIONE
+                  f.Show()
+                  f.PushButton1.PerformClick()
+              End Sub)
+        ' 0-8 m at 250 m/s over 900 m/s bedrock at 12 m: Vs,eq = 250 over Heq = 8.
+        Assert.Equal(250.0F, Module_CategorieSuolo.ProvaXCat(1).Vs30)
+        Assert.Equal(Module_CategorieSuolo.ProvaXCat(1).CategoriaSuolo, Main_Mod.ProvaX(1).Note2)
+    End Sub
+
+    <Fact>
+    Public Sub BiedermannScreenStartsFromTheFirstLayerAndComputes()
+        OneTest()
+        Dim s(1) As Main_Mod.Strato
+        s(1).TipoTerr = 1 : s(1).NsptMedio = 10
+        Main_Mod.ProvaX(1).strati = s
+        Module_EDOM_BIEDERMANN.EdomBiedermannDati = New Module_EDOM_BIEDERMANN.Edom_Biedermann_STR
+        Using f As New FRM_EDOM_BIEDERMANN
+            f.Show()
+            f.Command2.PerformClick()
+            f.cmd.PerformClick()
+        End Using
+        Dim w1 = "", w2 = "", e As Single
+        Module_EDOM_BIEDERMANN.Edom_Biedermann(0, 0, 10, 30, 9.5F, 10, 20, 100, w1, w2, e)
+        Assert.Equal(e, Module_EDOM_BIEDERMANN.EdomBiedermannDati.Edom)   ' N10L = 0.95 Nspt
+    End Sub
+
+    <Fact>
+    Public Sub SummaryScreenShowsLayerParameters()
+        OneTest()
+        Dim s(1) As Main_Mod.Strato
+        s(1).TipoTerr = Main_Mod.COESIVO : s(1).z = 2 : s(1).P_Coesivi.Cu = "1.5" : s(1).P_Coesivi.Mo = 40
+        Main_Mod.ProvaX(1).strati = s
+        Using f As New FRM_SINTESIPARAMETRI
+            f.Show()
+            Assert.Equal({"2.00", "1.50", "40.00"}, {f.FG2(1, 1), f.FG2(1, 7), f.FG2(1, 8)})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DiagramAndComparisonScreensDrawTheSelectedTest()
+        OneTest()
+        Main_Mod.ProvaX(1).Selected = True
+        Dim n1, n2 As Integer
+        Quiet(Sub()
+                  Using f As New Form_Diagrammi
+                      f.Show()
+                      n1 = f.Canvas1.ActiveDocument.ObjectsCount()
+                  End Using
+                  Using c As New FRM_COMPARE
+                      c.Show()
+                      n2 = c.VD.ActiveDocument.ObjectsCount()
+                  End Using
+              End Sub)
+        Assert.NotEqual(0, n1)
+        Assert.NotEqual(0, n2)
+    End Sub
+
+End Class
