@@ -1,9 +1,16 @@
 #!/usr/bin/env bash
-# Builds every part and test project of the solution, then runs all tests/*.Tests under Mono.
-set -euo pipefail
+# Builds every part and test project of the solution, then runs each tests/*.Tests assembly under Mono
+# in a process of its own (the parts keep shared state, which must not leak from one assembly to the next).
+set -uo pipefail
 cd "$(dirname "$0")/.."
-dotnet build DYNAMIC.sln -nologo -v q
+dotnet build DYNAMIC.sln -nologo -v q || exit 1
 runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-mapfile -t dlls < <(ls tests/*/bin/Debug/*.Tests.dll)
 export MONO_IOMAP=all
-timeout 1800 xvfb-run -a mono "$runner" "${dlls[@]}" -noappdomain -parallel none
+failed=0 log=$(mktemp)
+for dll in tests/*/bin/Debug/*.Tests.dll; do
+  timeout 900 xvfb-run -a mono "$runner" "$dll" -noappdomain -parallel none | tee -a "$log" || failed=1
+done
+sed -n 's/.*Total: *\([0-9]*\), Errors: *\([0-9]*\), Failed: *\([0-9]*\).*/\1 \2 \3/p' "$log" |
+  awk '{t+=$1; f+=$2+$3} END {print t-f " passed, " f " failed"}'
+rm -f "$log"
+exit $failed

@@ -94,9 +94,10 @@ Public Class AgsTests
     Public Sub Import_ShortLocaRow_ShowsMessageAndKeepsWhatWasRead()
         IO.File.WriteAllLines(file, {"""GROUP"",""PROJ""", """DATA"",""P1"",""Name""", """GROUP"",""LOCA""", """DATA"",""A"",""DP"",""1"",""2"",""3"",""4"",""5"""})
         Dim shown As String = Nothing
+        Dim before = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
         Dim tm As New Windows.Forms.Timer With {.Interval = 300}
         AddHandler tm.Tick, Sub()
-                                For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms
+                                For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).Except(before).ToList()
                                     tm.Stop() : shown = f.Text : f.Close() : Exit For
                                 Next
                             End Sub

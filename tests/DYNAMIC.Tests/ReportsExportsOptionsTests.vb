@@ -1,0 +1,171 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports DYNAMIC
+
+' Reports, exports and options of 001 (issue 12), each from just behind its licence gate.
+Public Class ReportsExportsOptionsTests
+
+    ''' <summary>A project of two tests (DPSH with readings and two layers), as a loaded file leaves it.</summary>
+    Private Shared Sub Progetto()
+        Main_Mod.obj = {New Main_Mod.Rk} : Main_Mod.CollSezione = {0S} : Module_Draw.RastObj = {New Module_Draw.Raster}
+        Main_Mod.Strumenti = {New Main_Mod.StrumentiStruct, New Main_Mod.StrumentiStruct With {.Id = 1, .Tipo = "DPSH", .Passo = 20, .PesoMaglio = 63.5F, .Coefcorrelaznspt = 1.5F}}
+        Dim p(2) As Main_Mod.ProvaSCPT
+        For j As Integer = 1 To 2
+            p(j).Initialize()
+            p(j).Tipo = 100 : p(j).DimensioneForo = 0.5F : p(j).Selected = True : p(j).SiglaProva = "P" & j : p(j).StrumentoID = 1 : p(j).Prof = 4 : p(j).Qfalda = {New Main_Mod.QuoteFd} : p(j).ProvaForo = {New Main_Mod.ProvaInforo}
+            p(j).rd = New Single(20) {} : p(j).NColpiRivestimento = New Single(20) {}
+            p(j).Vert(0).Y = 45.46 + j / 100 : p(j).Vert(0).x = 9.19 : p(j).Vert(1).x = 10 * j
+            p(j).NColpi = {0, 3, 5, 8, 12, 15, 9, 7, 11, 14, 20, 22, 18, 16, 13, 21, 25, 24, 19, 17, 23}
+            p(j).strati = {New Main_Mod.Strato, New Main_Mod.Strato With {.z = 1.6, .Descrizione = "Argilla", .NsptMedio = 8, .TipoTerr = 1},
+                New Main_Mod.Strato With {.z = 4, .Descrizione = "Sabbia", .NsptMedio = 20, .TipoTerr = 2}}
+        Next
+        Main_Mod.ProvaX = p : Main_Mod.ProvaXPasso = CType(p.Clone(), Main_Mod.ProvaSCPT())
+        Module_PortanzaMod.Fondaz = New Module_PortanzaMod.Fondazione(2) {}
+        OpzChart.DimensioneFont1 = 1 : OpzChart.DimensioneFont2 = 1
+    End Sub
+
+    ''' <summary>The settings file as setup leaves it. Its keys are hidden strings, read as one blank key
+    ''' (" = value"): every setting then reads v.</summary>
+    Private Shared Function Impostazioni(v As String) As String
+        Dim ini As String = AppPaths.GetDinamicIniWritePath()
+        IO.File.WriteAllText(ini, " = " & v & vbCrLf)
+        Return ini
+    End Function
+
+    <Fact>
+    Public Sub ReportOfAllAuthorsHoldsTablesAndBookmarksAndSavesAsRtfAndPdf()
+        Progetto()
+        Dim ini As String = Impostazioni("0")
+        Main_Mod.ReportTuttiAutori = True : Main_Mod.ReportSoloLetture = False
+        Module_Report.SetTextControl()
+        Using m As New MDIFORM1()
+            m.CreaReport(947)
+        End Using
+        Dim tx = Module_ReportPub.cStampa.getTxTextControl()
+        Dim tv = CType(tx.FindForm().Controls.Find("TreeView1", True).Single(), TreeView)
+        Assert.Equal({"P1", "P2"}, tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Contains(vbFormFeed, tx.Text)
+        Dim f As String = IO.Path.GetTempFileName()
+        tx.Save(f & ".rtf", TXTextControl.StreamType.RichTextFormat)
+        tx.Save(f & ".pdf", TXTextControl.StreamType.AdobePDF)
+        Dim back As New TXTextControl.TextControl()
+        back.Load(f & ".rtf", TXTextControl.StreamType.RichTextFormat)
+        Assert.True(back.Tables.Count >= 4, "tables: " & back.Tables.Count)
+        Assert.Equal(tx.Tables.Count, back.Tables.Count)
+        Assert.StartsWith("%PDF", IO.File.ReadAllText(f & ".pdf"))
+        tx.FindForm().Dispose()
+        IO.File.Delete(ini)
+    End Sub
+
+    ''' <summary>The plan window, shown as the started program shows it (its Load sets up the canvas).</summary>
+    Private Shared Function Pianta() As FRM_DISEGNO
+        DYNAMIC.My.MyProject.Forms.FRM_DISEGNO.Show()
+        Return DYNAMIC.My.MyProject.Forms.FRM_DISEGNO
+    End Function
+
+    ''' <summary>Runs a step whose file dialog a timer answers with file (Mono's dialog form holds its dialog in "owner": the name goes in its box, then its button) and whose other dialogs it closes.</summary>
+    Private Shared Sub ConFile(file As String, passo As Action)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                    Dim ty As Type = f.GetType(), o As Reflection.FieldInfo = Nothing
+                    While ty IsNot Nothing AndAlso o Is Nothing
+                        o = ty.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) : ty = ty.BaseType
+                    End While
+                    Dim d = TryCast(o?.GetValue(f), FileDialog)
+                    If d IsNot Nothing Then
+                        Dim c = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
+                        CType(c("fileNameComboBox"), Control).Text = file : CType(c("openSaveButton"), Button).PerformClick()
+                    ElseIf f.Modal Then
+                        f.Close() ' DirectCAD's licence prompt and its refusal
+                    End If
+                Next
+            End Sub
+        t.Start()
+        Try
+            passo()
+        Finally
+            t.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ags4ExportedProjectImportsBackItsTestsAndLayers()
+        Progetto()
+        Dim f As String = IO.Path.GetTempFileName() & ".ags4", m As New MDIFORM1()
+        ConFile(f, Sub() m.mnu_ags4_export())
+        Assert.Contains("""LOCA""", IO.File.ReadAllText(f))
+        Main_Mod.ProvaX = Nothing
+        Pianta()
+        ' The import ends by drawing the plan, where DirectCAD's licence refuses.
+        Assert.Contains("DirectCAD", Record.Exception(Sub() ConFile(f, Sub() m.MNU_AGS4_IMPORT())).Message)
+        Assert.Equal(2, UBound(Main_Mod.ProvaX))
+        Assert.Equal({"P1", "P2"}, {Main_Mod.ProvaX(1).SiglaProva, Main_Mod.ProvaX(2).SiglaProva})
+        With Main_Mod.ProvaX(2)
+            Assert.Equal({45.48, 9.19, 20}, {.Vert(0).Y, .Vert(0).x, .Vert(1).x})
+            Assert.Equal({"Argilla", "Sabbia"}, {.strati(1).Descrizione, .strati(2).Descrizione})
+            Assert.Equal(4.0F, .strati(2).z)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub PlanExportsToDxfPdfImageAndClipboard()
+        Progetto()
+        Dim p As New FRM_DISEGNO(), f As String = IO.Path.GetTempFileName()
+        p.Show()
+        ' DXF: texts stop at the hidden character table of 010's DXFManager.CorreggiCaratteri, so a line and a circle.
+        p.canvasVD.dwCLS()
+        p.canvasVD.dwLine(0, 0, 10, 10, 0) : p.canvasVD.dwCircle(5, 5, 2, 0, 0)
+        ConFile(f & ".dxf", Sub() p.canvasVD.ExportGraphic(""))
+        Dim dxf As String = IO.File.ReadAllText(f & ".dxf")
+        Assert.Contains("CIRCLE", dxf)
+        Assert.Contains("LINE", dxf)
+        p.canvasVD.dwCLS()
+        p.canvasVD.Pdf(f & ".pdf")
+        Assert.StartsWith("%PDF", IO.File.ReadAllText(f & ".pdf"))
+        p.canvasVD.ExportImage(f & ".jpg")
+        Using b As New Drawing.Bitmap(f & ".jpg")
+            Assert.Equal(1358, b.Width)
+        End Using
+        p.canvasVD.Copy()
+        Assert.True(Clipboard.ContainsImage())
+        ' Drawing a plan that has objects asks for DirectCAD's licence, which refuses.
+        Dim ex = Record.Exception(Sub() ConFile("", Sub() Module_Draw.Redraw(p.canvasVD, 1, 0, False)))
+        Assert.Contains("DirectCAD", ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub TestFilesAreWrittenAsEdpXmlAndAllTestsDat()
+        Progetto()
+        Main_Mod.Provacorrente = 2
+        Dim p As New FRM_DISEGNO(), f As String = IO.Path.GetTempFileName()
+        p.CreafileEdp(f & ".edp")
+        Dim edp() As String = IO.File.ReadAllLines(f & ".edp")
+        ' Its keys and the coordinate separator are hidden strings (blank here).
+        Assert.Equal({""""",""P2""", """"",""4""", """"",""0.2""", """"",""20"""}, edp.Take(5).Where(Function(l, i) i <> 1))
+        Assert.Contains(""""",""25""", edp)
+        p.CreaFileXML(f & ".xml")
+        Assert.Contains("P2", IO.File.ReadAllText(f & ".xml"))
+        ConFile(f & ".dat", Sub() p.CreafileEdAll())
+        Dim dat As String = IO.File.ReadAllText(f & ".dat")
+        Assert.Contains("""Prova"",""P1""", dat)
+        Assert.Contains("""Prova"",""P2""", dat)
+        Assert.Contains("""N"",""25""", dat)
+    End Sub
+
+    <Fact>
+    Public Sub GraphicOptionsCloseButtonOnlyCloses()
+        Dim ini As String = Impostazioni("0")
+        OpzChart.NomeFileLogo = "prima.png"
+        Dim f As New FRM_OPZIONIGRAFICO()
+        f.Show()
+        f.Text_Logo.Text = "logo.png"
+        f.CmdApplica.PerformClick()
+        Assert.Equal("prima.png", OpzChart.NomeFileLogo)
+        Assert.True(f.IsDisposed)
+        ' Apply (PushApplica) saves through SalvaDati, whose Replace of two hidden strings ("" by "") stops it here.
+        IO.File.Delete(ini)
+    End Sub
+
+End Class
