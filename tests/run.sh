@@ -8,7 +8,13 @@ runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 export MONO_IOMAP=all
 failed=0 log=$(mktemp)
 for dll in tests/*/bin/Debug/*.Tests.dll; do
-  timeout 900 xvfb-run -a mono "$runner" "$dll" -noappdomain -parallel none | tee -a "$log" || failed=1
+  # each test class in a process of its own, with a fresh home and temp folder: the program's screens keep
+  # static state, and Mono's file dialog keeps its last folder in ~/.mono and hangs on folders full of images
+  for cls in $(grep -l "<Fact" "${dll%%/bin/*}"/*.vb | xargs sed -n 's/^Public Class \([A-Za-z0-9_]*\).*/\1/p'); do
+    home=$(mktemp -d); mkdir "$home/tmp"
+    HOME="$home" TMPDIR="$home/tmp" timeout 600 xvfb-run -a mono "$runner" "$dll" -noappdomain -parallel none -method "*.$cls.*" | tee -a "$log" || failed=1
+    rm -rf "$home"
+  done
 done
 sed -n 's/.*Total: *\([0-9]*\), Errors: *\([0-9]*\), Failed: *\([0-9]*\).*/\1 \2 \3/p' "$log" |
   awk '{t+=$1; f+=$2+$3} END {print t-f " passed, " f " failed"}'

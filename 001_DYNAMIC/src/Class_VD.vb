@@ -289,6 +289,7 @@ Public Class Class_VD
         Dim settings As New GCadPrint.GCadPrintSettings(Dormeto.Translation.ClassTranslate.Translate().CurrentLanguage,
                                                         PrintValues.DrawMeasureUnits.Meters, 1, 100,
                                                         PrintValues.DrawingPosition.Center, 1, 1)
+        settings.PrintDoc.PrinterSettings = MDIFORM1.Stampante
         Dim f As New GCadPrint(cad, settings)
         ' The dialog is disposed in Finally, so it is released even when ShowDialog throws.
         Try

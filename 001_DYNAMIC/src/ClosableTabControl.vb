@@ -77,7 +77,7 @@ Public Class ClosableTabControl
             p.Tag = f.Tag
             p.Controls.Clear()
             p.Controls.Add(f)
-            p.Text = Lr(CInt(f.Tag), "")
+            p.Text = Lr(CInt(Val(f.Tag)), "")
             f.WindowState = Windows.Forms.FormWindowState.Maximized
         End If
     End Sub

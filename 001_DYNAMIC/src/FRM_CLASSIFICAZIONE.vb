@@ -187,9 +187,8 @@ Friend Class FRM_CLASSIFICAZIONE
 		Dim ResD As Single
 		Dim Spess As Single
 		For i = 1 To UBound(ProvaXCat(JAnalysis).NColpi)
-			' Spess is half the layer thickness, and it is passed as the second argument of
-			' IVelocitaondeTaglio.
-			Spess = (ProvaXCat(JAnalysis).z(i) - ProvaXCat(JAnalysis).z(i - 1)) * 1 / 2
+			' Spess is the depth of the layer's centre, the depth IVelocitaondeTaglio takes.
+			Spess = (ProvaXCat(JAnalysis).z(i) + ProvaXCat(JAnalysis).z(i - 1)) * 1 / 2
 
 			Dim velsD, velsM As Object
 			velsD = IVelocitaondeTaglio(ProvaXCat(JAnalysis).Nspt(i), Spess, ProvaXCat(JAnalysis).IndiceOthaGoto(i)).x

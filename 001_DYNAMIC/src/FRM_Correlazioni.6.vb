@@ -23,6 +23,9 @@ Partial Friend Class FRM_Correlazioni
     Public Sub mnutaglia_Click(eventSender As Object, eventArgs As EventArgs) Handles mnutaglia.Click
         Me.TXTR.Cut()
     End Sub
+    Public Sub mnucalcellatabella_Click(eventSender As Object, eventArgs As EventArgs) Handles mnucalcellatabella.Click
+        Me.TXTR.Tables.Remove()
+    End Sub
     Public Sub mnuzoommmeno_Click(eventSender As Object, eventArgs As EventArgs) Handles mnuzoommmeno.Click
         ' Zoom out only while the result stays above 20, so 35 goes to 25 and then stops there.
         ' Zoom in has no upper check.

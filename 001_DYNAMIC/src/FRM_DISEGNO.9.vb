@@ -404,9 +404,9 @@ Partial Friend Class FRM_DISEGNO
 
                         End If
 
-                        ' A dimension is complete after its second point, and only then is the
-                        ' temp file written.
-                        If ptCount = 2 Then
+                        ' A free dimension is complete after its second point, an orthogonal one
+                        ' after its third (where its line goes), and only then is the temp file written.
+                        If ptCount = If(Xtool = tTools.T_DIM_ORTO, 3, 2) Then
                             ptCount = 0
                             OnDraw = False
 

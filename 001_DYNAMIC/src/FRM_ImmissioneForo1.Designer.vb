@@ -81,7 +81,7 @@ Partial Class FRM_ImmissioneForo1
         '
         Me.FGStrati.BackColor = System.Drawing.Color.White
         Me.FGStrati.BorderStyle = C1.Win.FlexGrid.Util.BaseControls.BorderStyleEnum.Light3D
-        Me.FGStrati.ColumnInfo = "10,1,0,0,0,105,Columns:"
+        Me.FGStrati.ColumnInfo = "13,1,0,0,0,105,Columns:"
         Me.FGStrati.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FGStrati.ForeColor = System.Drawing.Color.FromArgb(CType(CType(68, Byte), Integer), CType(CType(68, Byte), Integer), CType(CType(68, Byte), Integer))
         Me.FGStrati.Location = New System.Drawing.Point(203, 3)

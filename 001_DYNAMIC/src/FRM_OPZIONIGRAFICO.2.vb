@@ -301,7 +301,7 @@ Partial Class FRM_OPZIONIGRAFICO
 
     End Sub
 
-    Private Sub PushApplica_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles PushApplica.Click
+    Private Sub PushApplica_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles CmdApplica.Click, PushApplica.Click
         Dim FOpen As Form
         ' Options are saved before any open chart form is redrawn.
         SalvaDati()

@@ -12,7 +12,7 @@ Partial Class FRM_OPZIONIGRAFICO
         SaveSetting_D(ir(82047), TBLogoW.Text)
         If ValR(TBLogoW.Text) > 0 Then OpzChart_Logo_W = ValR(TBLogoW.Text)
         SaveSetting_D(ir(85112), Join({Text_Autorizzazione1.Text, Text_Autorizzazione2.Text, Text_Autorizzazione3.Text,
-                                       Text_Autorizzazione4.Text.Replace(ir(95024), ir(95008))}, ir(85495)))
+                                       Replace(Text_Autorizzazione4.Text, ir(95024), ir(95008))}, ir(85495)))
         SaveSetting_D(ir(90132), Text_LogoA.Text)
         SaveSetting_D(ir(90502), Text_Firma1.Text)
         SaveSetting_D(ir(90519), Text_Firma2.Text)

@@ -18,9 +18,9 @@ Friend Class FRM_PortFondaProF
 			.Diametro = ValR(_Text1_3.Text)
 			.CoefL = ValR(_Text1_6.Text)
 			.CoefP = ValR(_Text1_7.Text)
-			.PortanzaL = ValR(_Text1_4.Text)
-			.PortanzaP = ValR(_Text1_5.Text)
-			.Qamm = ValR(_Text1_8.Text)
+			.PortanzaL = CSng(_Text1_4.Text)
+			.PortanzaP = CSng(_Text1_5.Text)
+			.Qamm = CSng(_Text1_8.Text)
 			
 		End With
 		Call Me.Close()

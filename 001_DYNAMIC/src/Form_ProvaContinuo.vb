@@ -86,7 +86,7 @@ Friend Partial Class Form_ProvaContinuo
 
         ' The test being edited is skipped, so saving it again with an unchanged code does not
         ' count as a duplicate.
-        For J = 1 To UBound(ProvaX) - 1
+        For J = 1 To UBound(ProvaX)
             If JAnalysis <> J Then
                 If ProvaX(J).SiglaProva = Stri2 Then
                     GMsgBox(Lr(856), MsgBoxStyle.Information)

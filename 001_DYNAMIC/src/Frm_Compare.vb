@@ -19,8 +19,8 @@ Friend Class FRM_COMPARE
         CanvasVD.Init(VD, True, True)
         Me.TableLayoutPanel1.Dock = DockStyle.Fill
         Me.VD.Dock = DockStyle.Fill
-        Me.mnu_histogram.Text = Lr(13097)
-        Me.mnuthicklines.Text = Lr(13098)
+        Me.mnu_histogram.Text = Lr(13097, Me.mnu_histogram.Text)
+        Me.mnuthicklines.Text = Lr(13098, Me.mnuthicklines.Text)
         I_Utente()
         Dim m As Short
         ' JAnalysis stays 0 when no selected test has Tipo 100, and that 0 is passed on to the

@@ -402,8 +402,6 @@ Partial Public Class MDIFORM1
         Dim UnloadMode As Short = CShort(eventArgs.CloseReason)
         'Add your own code here, you can set the value of Cancel to True to prevent the MDI parent form from unloading
         On Error Resume Next
-        'End the application
-        Call Application.[Exit]()
         Call RecentDocument.WriteRecentFile()
         TrayIcon1.Dispose()
         File1.Dispose()
@@ -441,7 +439,11 @@ Partial Public Class MDIFORM1
     End Sub
 
 
+    ''' <summary>Printer setup (216): the printer chosen is shown in the printer pane and offered by the drawing's print window.</summary>
+    Friend Shared Stampante As New Drawing.Printing.PrinterSettings()
     Private Sub mnuimpostaprinter_click()
-
+        Using d As New PrintDialog With {.PrinterSettings = Stampante, .UseEXDialog = True}
+            If d.ShowDialog(Me) = DialogResult.OK Then PaneInfoPrinter.Text = Stampante.PrinterName
+        End Using
     End Sub
 End Class

@@ -519,7 +519,7 @@ ExitSub:
 
 
 		RibbonSplitButton3.Tag = Me.RibbonColorPicker2.Color
-		ObjChangeProperty(0, Me.RibbonColorPicker2.Color.ToArgb)
+		ObjChangeProperty(0, ColorTranslator.ToOle(Me.RibbonColorPicker2.Color))
 		FRM_DISEGNO.Ridisegna()
 	End Sub
 

@@ -2657,6 +2657,7 @@ Fine:
             CorreggiCaratteriStrumenti()
         Else
             GMsgBox(Lr(840, ""), MsgBoxStyle.Information, Nothing)
+            ReDim Strumenti(0) ' an empty list (index 0 unused), as every reader of Strumenti expects
         End If
     End Function
 
@@ -2741,7 +2742,7 @@ Fine:
 
             If Zw < Zd Then
                 For I = 1 To Numstrati
-                    If Zw > So(I) And Zw < Zt(I) Then
+                    If Zw > So(I) And Zw <= Zt(I) Then
                         Zpf = I : Exit For
                     End If
                 Next

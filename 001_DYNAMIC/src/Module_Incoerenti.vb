@@ -284,7 +284,6 @@ Module Module_Incoerenti
             w = 25 - 5 * Log10(SigmaVo) + 3.73 * Log10(Nsptc)
         End If
 
-        w = 25 - 5 * Log10(SigmaVo) + 3.73 * Log10(Nsptc)
         ' Negative angles are clamped to 0. Example: σ' = 1 and N = 20 give 25 + 3.73·1.301 =
         ' 29.85.
         If w < 0 Then w = 0

@@ -267,7 +267,7 @@ Module Module_Setup
         ' When there is no file for the current language, the shared correlation file is read
         ' instead. Writes still go to the per-language path.
         If Not FileExists(NomeFileSetup) Then NomeFileSetup = AppPaths.GetSetCorrelazPath(ir(51825))
-        If Not FileExists(NomeFileSetup) Then Exit Sub ' no setup file to read: the defaults set before stay
+        If Not FileExists(NomeFileSetup) Then ColorLitosTable = SetupGenerale.ColorLitosTable : OpzTabellaSintetica = SetupGenerale.OpzTabellaSintetica : Setup_Dinamic() : Exit Sub ' no setup file to read: the program's defaults
 
         FileOpen(mFn, NomeFileSetup, OpenMode.Binary, OpenAccess.Read)
 

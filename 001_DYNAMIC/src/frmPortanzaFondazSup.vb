@@ -215,7 +215,7 @@ errore:
             Select Case .SelectedNode.Name
                 ' Each case enables only the inputs that its method reads, the reference depth and
                 ' the compressible thickness, and disables the others.
-                Case "Terzaghi-Peck"
+                Case "Terzaghi-Peck", "terz.Meigh&Hobbs"
                     Label11.Enabled = False
                     Label12.Enabled = False
                     _Text1_7.Enabled = False
@@ -261,7 +261,7 @@ errore:
                     Label12.Enabled = True
                     Call Module_PortanzaMod.DEBEER_MARTENS(SpCompr, L, W, Nsptmedio, D, QRifNspt, PressAmmisSub, PesoMedio, OutQamm, OutCedimento, Output, Res, rq)
 
-                Case "vesic_euc"
+                Case "vesic_euc", "BurlandBerry"
                     Label11.Enabled = True
                     Label12.Enabled = False
                     _Text1_7.Enabled = True
@@ -392,7 +392,7 @@ errore:
             e.Node.ImageIndex = 1
 
             NodoSelezionato = e.Node
-            Trv.SelectedNode = Trv.Nodes.Find("500", True)(0)
+            Trv.SelectedNode = Trv.Nodes.Find("500", True).FirstOrDefault()
 
         End With
     End Sub

@@ -19,12 +19,13 @@ Public Class CalculationTests
         Main_Mod.Provacorrente = 1
     End Sub
 
-    ' Runs act while a timer closes each modal dialog it raises (message boxes over hidden-key settings).
-    Private Shared Sub Quiet(act As Action)
+    ' Runs act while a timer closes each modal dialog it raises (message boxes over hidden-key settings)
+    ' unless answer, given, deals with it.
+    Private Shared Sub Quiet(act As Action, Optional answer As Func(Of Windows.Forms.Form, Boolean) = Nothing)
         Using t As New Windows.Forms.Timer With {.Interval = 200}
             AddHandler t.Tick, Sub()
                                    For Each d In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(x) x.Modal).ToArray()
-                                       d.Close()
+                                       If answer Is Nothing OrElse Not answer(d) Then d.Close()
                                    Next
                                End Sub
             t.Start() : act() : t.Stop()
@@ -113,6 +114,51 @@ Public Class CalculationTests
         Assert.Equal("E", Module_CategorieSuolo.CategoriaNTC2018(250, t, True))   ' C on substrate
         Assert.Equal("", Module_CategorieSuolo.CategoriaNTC2018(90, t, False))
         Assert.Equal("", Module_CategorieSuolo.CategoriaNTC2018(0, t, False))                ' message id (hidden)
+        ' NTC2008/EC8 table: Vs30 rows override in turn, Nspt stops at the first match, Cu lets row 6 win.
+        Dim c(7) As Module_CategorieSuolo.TipoTerreno
+        For i = 1 To 7 : c(i).Categoria = {"", "A", "B", "C", "D", "E", "S1", "?"}(i) : Next
+        c(1).Vs30.Min = 800 : c(2).Vs30.Min = 360 : c(2).Vs30.max = 800 : c(4).Vs30.max = 180 : c(6).Vs30.max = 100
+        c(2).Nstp.Min = 50 : c(3).Nstp.Min = 15 : c(3).Nstp.max = 50 : c(4).Nstp.max = 15
+        c(4).Cu.max = 70 : c(6).Cu.Min = 10 : c(6).Cu.max = 20
+        Module_CategorieSuolo.TerrenoCategoria = c
+        Dim g = Function(v As Double, b As Module_CategorieSuolo.BaseCalcolo) CStr(Module_CategorieSuolo.GetCategoria(v, b))
+        Assert.Equal({"B", "S1", "?", "B", "C", "D", "S1"}, {g(500, 1), g(90, 1), g(250, 1), g(60, 2), g(20, 2), g(30, 3), g(15, 3)})
+    End Sub
+
+    <Fact>
+    Public Sub SeismicBetaFollowsTheKindOfWork()
+        Dim betas = Function(kind As Short) As Double()
+                        Module_ParametriSismici.ParametriSismici.TipoOperaOSP = kind
+                        Module_ParametriSismici.CalcoloParametri(0)
+                        Return Module_ParametriSismici.ParametriSismici.SL.Skip(1).Take(4).Select(Function(x) Math.Round(x.beta, 3)).ToArray()
+                    End Function
+        Module_ParametriSismici.ParametriSismici = New Module_ParametriSismici.ParametriSismiciStruct With {.SL = Enumerable.Repeat(New Module_ParametriSismici.StatoLimite With {.ag = 2.943}, 11).ToArray(), .Us = 0.03, .AltezzaParatia = 100}
+        Assert.Equal({1, 0.47, 0.38, 1}, betas(4))                         ' front of excavation
+        Assert.Equal({0.55, 0.55, 0.55, 0.55}, betas(3))                   ' sheet pile, NTC2008 table
+        Assert.Equal({0.68, 0.68, 0.68, 0.68}, betas(6))                   ' sheet pile, NTC2018 log fit
+        Assert.Equal({0.31, 0.31, 0.31, 0.31}, betas(1))                   ' wall, ag/g 0.3
+        Module_ParametriSismici.ParametriSismici.MuriNoSpostamento = 1
+        Assert.Equal({1, 1, 1, 1}, betas(1))                               ' wall that cannot move
+    End Sub
+
+    <Fact>
+    Public Sub LiquefactionCriticalBlowsComeFromTheSaturatedPartOfTheLayer()
+        OneTest()
+        With Main_Mod.ProvaX(1)
+            .PreseFalda = True : .Qfalda = {New Main_Mod.QuoteFd, New Main_Mod.QuoteFd With {.Qi = 2, .Qs = 10}}
+            .strati = {New Main_Mod.Strato, New Main_Mod.Strato With {.z = 1.6}, New Main_Mod.Strato With {.z = 4}, New Main_Mod.Strato With {.z = 6}}
+        End With
+        Dim n As Single = -1, a = ""
+        Dim crit = Function(layer As Short, kind As Short) As Single
+                       Module_PortanzaMod.LiqueFazione(1, layer, 1, 0, kind, n, a)
+                       Return n
+                   End Function
+        Assert.Equal(-1.0F, crit(1, 1))                                   ' water table below the layer
+        Assert.Equal(6.75F, crit(2, 1), 3)                                 ' water from 2 m to the base at 4 m
+        Assert.Equal(27.0F, crit(2, 4), 3)
+        Assert.Equal(12.75F, crit(3, 2), 3)                                ' layer wholly under water: 4 m below 2 m
+        Main_Mod.ProvaX(1).PreseFalda = False : n = -1
+        Assert.Equal(-1.0F, crit(3, 2))
     End Sub
 
     <Fact>
@@ -123,6 +169,8 @@ Public Class CalculationTests
         Assert.Equal(18000 / 648.0, rd, 3)                              ' Q²h / (Ap Ck/N (Q + Ma t1))
         Assert.Equal({rd / 2, rd * chi / 2}, {pamm, pr})
         Assert.Equal(0.80859, Main_Mod.ChiF(13, 0), 4)
+        Main_Mod.ResDinamic_Pamm(1, 2, 1.5, 10, 10, chi, rdcr, rd, pamm, pr)
+        Assert.Equal(18000 / 696.0, rd, 3)                              ' below the joint at 0.8 m: two rods
         Main_Mod.ResDinamic_Pamm(1, 2, 0.5, 10, 0, chi, rdcr, rd, pamm, pr)
         Assert.Equal(0F, rd)
         ' Two layers (200 and 300 cm), water at 100 cm, point at 400 cm; weights in kg/cm³.
@@ -150,10 +198,20 @@ Public Class CalculationTests
     Public Sub ShallowFoundationScreenComputesAndStoresInFondaz()
         OneTest()
         Module_PortanzaMod.Fondaz = {New Module_PortanzaMod.Fondazione, New Module_PortanzaMod.Fondazione With {
-            .CorrelazioneUsare = 1, .Larghezza = 2, .Immorsamento = 1, .PesoMedio = 2, .ProfFalda = 5, .NsptMedio = 20, .PressAmmisSub = 3}}
+            .Larghezza = 2, .Immorsamento = 1, .PesoMedio = 2, .ProfFalda = 5, .NsptMedio = 20, .PressAmmisSub = 3}}
+        Dim cd, cw, ced, q As Single, c As String = "", a As String = ""
         Using f As New FRM_PortanzaFondazSup
             f.Show()
-            f.Trv.SelectedNode = f.Trv.Nodes.Find("Meyerhof", True)(0)
+            Dim pick = Function(k As String) f.Trv.Nodes.Find(k, True)(0)
+            f.Trv.SelectedNode = pick("terz.Meigh&Hobbs")                  ' the Terzaghi-Peck node
+            Module_PortanzaMod.TERZAGHI_PECK(2, 1, 2, 5, 20, 3, cd, cw, ced, q, a)
+            Assert.Equal(Format(q, "0.0000"), f._Textr1_4.Text)
+            f.Trv.SelectedNode = pick("BurlandBerry")
+            Module_PortanzaMod.BURLAND(2, 1, 2, 5, 20, 3, cd, cw, c, q, a)
+            Assert.Equal(c, f._Textr1_3.Text)
+            ' The user chooses the method by double-clicking it.
+            GetType(Windows.Forms.TreeView).GetMethod("OnNodeMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.Trv, {New Windows.Forms.TreeNodeMouseClickEventArgs(pick("Meyerhof"), Windows.Forms.MouseButtons.Left, 2, 0, 0)})
+            f.Trv.SelectedNode = pick("Meyerhof")
             f._Command1_1.PerformClick()
         End Using
         With Module_PortanzaMod.Fondaz(1)
@@ -165,15 +223,17 @@ Public Class CalculationTests
     <Fact>
     Public Sub PileScreenStoresCapacityInFondazP()
         Module_PortanzaMod.FondazP = {New Module_PortanzaMod.FondazProfonde, New Module_PortanzaMod.FondazProfonde With {
-            .Lunghezza = 10, .Diametro = 1, .NsptMedioP = 20, .NsptMedioL = 15, .CoefP = 3, .CoefL = 2}}
+            .Lunghezza = 10, .Diametro = 1.2, .NsptMedioP = 40, .NsptMedioL = 15, .CoefP = 3, .CoefL = 2}}
         OneTest()
         Using f As New FRM_PortFondaProF
             f.Show()
             f.cmdok.PerformClick()
         End Using
         Dim ql, qp, qa As Single
-        Module_PortanzaMod.QProfonde(1, 10, 20, 15, 3, 2, ql, qp, qa)
-        Assert.Equal({CSng(Math.Round(ql, 2)), CSng(Math.Round(qa, 2))}, {Module_PortanzaMod.FondazP(1).PortanzaL, Module_PortanzaMod.FondazP(1).Qamm})
+        Module_PortanzaMod.QProfonde(1.2, 10, 40, 15, 3, 2, ql, qp, qa)   ' point 1809.56, shown as "1,809.56"
+        With Module_PortanzaMod.FondazP(1)
+            Assert.Equal({CSng(Math.Round(ql, 2)), CSng(Math.Round(qp, 2)), CSng(Math.Round(qa, 2))}, {.PortanzaL, .PortanzaP, .Qamm})
+        End With
     End Sub
 
     <Fact>
@@ -190,6 +250,35 @@ Public Class CalculationTests
         With Main_Mod.ProvaX(1).strati(1)
             Assert.True(.NsptMedio < 20)
             Assert.Equal(CStr(Module_Coesivi.Cu_Begemann(.NsptMedio, 1, 2)), .P_Coesivi.Cu)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub ClassificationPerLayerFromThePlanGivesVseqToProvaXCatAndReport()
+        OneTest()
+        Main_Mod.Strumenti(1).Coefcorrelaznspt = 1.5F
+        Main_Mod.ProvaX(1).strati = {New Main_Mod.Strato, New Main_Mod.Strato With {.z = 0.4, .TipoTerr = 2}, New Main_Mod.Strato With {.z = 1, .TipoTerr = 1}}
+        Module_CategorieSuolo.ProvaXCat = {New Module_CategorieSuolo.ProvaCategoriaSuolo With {.NColpi = {0}}}
+        Module_CategorieSuolo.CategoriaSuoloNormativa = 1
+        Dim report = ""
+        Using plan As New FRM_DISEGNO
+            Quiet(Sub() plan.mnucategoriasustratigrafia_Click(Nothing, EventArgs.Empty), Function(d)
+                    Dim f = TryCast(d, FRM_CLASSIFICAZIONE)
+                    If f Is Nothing Then Return False
+                    f.PushButtonPrint.PerformClick()
+                    report = Module_ReportPub.cStampa.getTxTextControl.Text
+                    Module_ReportPub.cStampa.getTxTextControl.FindForm().Dispose()
+                    f.PushButton1.PerformClick()
+                    Return True
+                End Function)
+        End Using
+        ' 10 blows x 1.5 in each layer; Vs at each layer's centre (0.2 and 0.7 m); no bedrock: the last Vs down to 30 m.
+        With Module_CategorieSuolo.ProvaXCat(1)
+            Assert.Equal({0F, 15, 15}, .Nspt)
+            Dim v = {0, 0.2F, 0.7F}.Select(Function(z) CSng(Math.Round(Module_Incoerenti.IVelocitaondeTaglio(15, z, 1).x, 2))).ToArray()
+            Assert.Equal(v, .VS)
+            Assert.Equal(30 / (0.4 / v(1) + 29.6 / v(2)), .Vs30, 2)
+            Assert.Contains(CStr(.Vs30), report)
         End With
     End Sub
 

@@ -45,7 +45,7 @@ Public Class ReportsExportsOptionsTests
         Dim tv = CType(tx.FindForm().Controls.Find("TreeView1", True).Single(), TreeView)
         Assert.Equal({"P1", "P2"}, tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         Assert.Contains(vbFormFeed, tx.Text)
-        Dim f As String = IO.Path.GetTempFileName()
+        Dim f As String = Nome()
         tx.Save(f & ".rtf", TXTextControl.StreamType.RichTextFormat)
         tx.Save(f & ".pdf", TXTextControl.StreamType.AdobePDF)
         Dim back As New TXTextControl.TextControl()
@@ -57,10 +57,40 @@ Public Class ReportsExportsOptionsTests
         IO.File.Delete(ini)
     End Sub
 
+    ''' <summary>Runs a ribbon command through the main window's own dispatch, as a click on its button does.</summary>
+    Private Shared Sub Comando(m As MDIFORM1, id As String)
+        GetType(MDIFORM1).GetMethod("CommandBars_Execute", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m, {New C1.Win.Ribbon.RibbonButton With {.Tag = id}, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub ReadingsOnlyReportLeavesOutTheCorrelationTablesThatPerAuthorPrints()
+        Progetto()
+        Dim ini As String = Impostazioni("0")
+        Module_Setup.SetParamPrint.Correlaz_Coesivi_Cu = 1 : Module_Setup.SetParamPrint.Correlaz_Incoerenti_Fi = 1
+        Dim tabelle = Function(id As String)
+                          Using m As New MDIFORM1()
+                              Comando(m, id)
+                          End Using
+                          Dim tx = Module_ReportPub.cStampa.getTxTextControl()
+                          tx.FindForm().Dispose()
+                          Return tx.Tables.Count
+                      End Function
+        Dim letture As Integer = tabelle("3067"), autori As Integer = tabelle("3062")
+        Assert.Equal(5, letture) ' title, and per test its readings and its layers
+        Assert.True(autori > letture, autori & " tables")
+        Module_Setup.SetParamPrint = Nothing
+        IO.File.Delete(ini)
+    End Sub
+
     ''' <summary>The plan window, shown as the started program shows it (its Load sets up the canvas).</summary>
     Private Shared Function Pianta() As FRM_DISEGNO
         DYNAMIC.My.MyProject.Forms.FRM_DISEGNO.Show()
         Return DYNAMIC.My.MyProject.Forms.FRM_DISEGNO
+    End Function
+
+    ''' <summary>A new file name in a folder of no images (Mono's file dialog, listing the folder last used, deadlocks when answered while it makes thumbnails).</summary>
+    Private Shared Function Nome() As String
+        Return IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.GetTempPath() & "dynamic_files").FullName, IO.Path.GetRandomFileName())
     End Function
 
     ''' <summary>Runs a step whose file dialog a timer answers with file (Mono's dialog form holds its dialog in "owner": the name goes in its box, then its button) and whose other dialogs it closes.</summary>
@@ -93,7 +123,7 @@ Public Class ReportsExportsOptionsTests
     <Fact>
     Public Sub Ags4ExportedProjectImportsBackItsTestsAndLayers()
         Progetto()
-        Dim f As String = IO.Path.GetTempFileName() & ".ags4", m As New MDIFORM1()
+        Dim f As String = Nome() & ".ags4", m As New MDIFORM1()
         ConFile(f, Sub() m.mnu_ags4_export())
         Assert.Contains("""LOCA""", IO.File.ReadAllText(f))
         Main_Mod.ProvaX = Nothing
@@ -112,7 +142,7 @@ Public Class ReportsExportsOptionsTests
     <Fact>
     Public Sub PlanExportsToDxfPdfImageAndClipboard()
         Progetto()
-        Dim p As New FRM_DISEGNO(), f As String = IO.Path.GetTempFileName()
+        Dim p As New FRM_DISEGNO(), f As String = Nome()
         p.Show()
         ' DXF: texts stop at the hidden character table of 010's DXFManager.CorreggiCaratteri, so a line and a circle.
         p.canvasVD.dwCLS()
@@ -124,8 +154,9 @@ Public Class ReportsExportsOptionsTests
         p.canvasVD.dwCLS()
         p.canvasVD.Pdf(f & ".pdf")
         Assert.StartsWith("%PDF", IO.File.ReadAllText(f & ".pdf"))
-        p.canvasVD.ExportImage(f & ".jpg")
-        Using b As New Drawing.Bitmap(f & ".jpg")
+        Dim jpg As String = IO.Path.GetTempFileName() & ".jpg"
+        p.canvasVD.ExportImage(jpg)
+        Using b As New Drawing.Bitmap(jpg)
             Assert.Equal(1358, b.Width)
         End Using
         p.canvasVD.Copy()
@@ -136,10 +167,52 @@ Public Class ReportsExportsOptionsTests
     End Sub
 
     <Fact>
+    Public Sub PrintPreviewOpensOnOnePageForThePrinterChosenInPrinterSetup()
+        Progetto()
+        Dim m As New MDIFORM1(), p = Pianta(), pagina As String = Nothing, stampante As Object = Nothing
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                   If TypeOf f Is Dormeto.xDirectCad.GCadPrint Then
+                                       pagina = f.Controls.Find("PageCounter", True).Single().Text
+                                       stampante = CType(GetType(Dormeto.xDirectCad.GCadPrint).GetField("settings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Dormeto.xDirectCad.GCadPrint.GCadPrintSettings).PrintDoc.PrinterSettings
+                                       f.Close()
+                                   ElseIf f.Modal Then ' the printer dialog: OK
+                                       If f.AcceptButton Is Nothing Then f.Close() Else f.AcceptButton.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        m.PaneInfoPrinter.Text = "?"
+        GetType(MDIFORM1).GetMethod("mnuimpostaprinter_click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m, Nothing)
+        p.canvasVD.dwCLS()
+        p.canvasVD.PrintPreview("")
+        t.Dispose()
+        Assert.Equal("1 of 1", pagina)
+        Assert.Same(MDIFORM1.Stampante, stampante)
+        Assert.Equal(MDIFORM1.Stampante.PrinterName, m.PaneInfoPrinter.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SectionFileListsTheChosenTestsWithLayerThicknessesAndBlows()
+        Progetto()
+        Main_Mod.CollSezione = {0S, 1S, 2S} : Module_Pub.ActiveFile = IO.Path.GetTempPath() & "progetto.dyn"
+        Dim p As New FRM_DISEGNO(), f As String = Nome() & ".sez"
+        ' After writing, it offers a viewer whose settings key is hidden (blank), which stops it.
+        Assert.NotNull(Record.Exception(Sub() ConFile(f, Sub() p.mnucreasezione_Click(Nothing, EventArgs.Empty))))
+        Dim l() As String = IO.File.ReadAllLines(f)
+        Assert.Equal({""""",2", """"",""P1""", """"",0"}, l.Skip(3).Take(3))
+        Assert.Equal({""""",""2""", """"",""1.6"""}, l.Skip(7).Take(2))
+        Assert.Equal(""""",""2.4""", l(l.ToList().IndexOf(""""",""Sabbia""") - 3))
+        Assert.Contains(""""",""P2""", l)
+        Assert.Contains(""""",""25""", l)
+    End Sub
+
+    <Fact>
     Public Sub TestFilesAreWrittenAsEdpXmlAndAllTestsDat()
         Progetto()
         Main_Mod.Provacorrente = 2
-        Dim p As New FRM_DISEGNO(), f As String = IO.Path.GetTempFileName()
+        Dim p As New FRM_DISEGNO(), f As String = Nome()
         p.CreafileEdp(f & ".edp")
         Dim edp() As String = IO.File.ReadAllLines(f & ".edp")
         ' Its keys and the coordinate separator are hidden strings (blank here).
@@ -152,20 +225,6 @@ Public Class ReportsExportsOptionsTests
         Assert.Contains("""Prova"",""P1""", dat)
         Assert.Contains("""Prova"",""P2""", dat)
         Assert.Contains("""N"",""25""", dat)
-    End Sub
-
-    <Fact>
-    Public Sub GraphicOptionsCloseButtonOnlyCloses()
-        Dim ini As String = Impostazioni("0")
-        OpzChart.NomeFileLogo = "prima.png"
-        Dim f As New FRM_OPZIONIGRAFICO()
-        f.Show()
-        f.Text_Logo.Text = "logo.png"
-        f.CmdApplica.PerformClick()
-        Assert.Equal("prima.png", OpzChart.NomeFileLogo)
-        Assert.True(f.IsDisposed)
-        ' Apply (PushApplica) saves through SalvaDati, whose Replace of two hidden strings ("" by "") stops it here.
-        IO.File.Delete(ini)
     End Sub
 
 End Class
