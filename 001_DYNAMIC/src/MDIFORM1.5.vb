@@ -60,8 +60,8 @@ Partial Public Class MDIFORM1
                 ProvaX(c).Prof = Stratigraphy(c).LOCA.FDEP
                 ProvaX(c).Vert(1).x = Stratigraphy(c).LOCA.LOCX
                 ProvaX(c).Vert(1).Y = Stratigraphy(c).LOCA.LOCY
-                ProvaX(c).Vert(0).Y = Stratigraphy(c).LOCA.lat
-                ProvaX(c).Vert(0).x = Stratigraphy(c).LOCA.LON
+                ProvaX(c).Vert(0).x = Stratigraphy(c).LOCA.lat
+                ProvaX(c).Vert(0).Y = Stratigraphy(c).LOCA.LON
                 ' QBColor accepts 0 to 15. Tests 1 to 13 get their own colour, and every later
                 ' test falls back to colour 4.
                 ProvaX(c).ColoreProva = QBColor(IIf(c < 14, c, 4))
@@ -125,8 +125,8 @@ Partial Public Class MDIFORM1
             Stratigraphy(i).LOCA.LOCX = Format(ProvaX(c).Vert(1).x, "0.00")
             Stratigraphy(i).LOCA.LOCY = Format(ProvaX(c).Vert(1).Y, "0.00")
             Stratigraphy(i).LOCA.LOCZ = Format(ProvaX(c).Vert(1).z, "0.00")
-            Stratigraphy(i).LOCA.lat = ProvaX(c).Vert(0).Y
-            Stratigraphy(i).LOCA.LON = ProvaX(c).Vert(0).x
+            Stratigraphy(i).LOCA.lat = ProvaX(c).Vert(0).x
+            Stratigraphy(i).LOCA.LON = ProvaX(c).Vert(0).Y
             Stratigraphy(i).LOCA.GL = Format(ProvaX(c).Vert(0).z, "0.00")
             Stratigraphy(i).LOCA.LLZ = "EPSG:4326"
             Stratigraphy(i).LOCA.STAR = CDate(ProvaX(c).Data).ToString("yyyy-MM-dd")

@@ -14,7 +14,7 @@ Public Class ReportsExportsOptionsTests
             p(j).Initialize()
             p(j).Tipo = 100 : p(j).DimensioneForo = 0.5F : p(j).Selected = True : p(j).SiglaProva = "P" & j : p(j).StrumentoID = 1 : p(j).Prof = 4 : p(j).Qfalda = {New Main_Mod.QuoteFd} : p(j).ProvaForo = {New Main_Mod.ProvaInforo}
             p(j).rd = New Single(20) {} : p(j).NColpiRivestimento = New Single(20) {}
-            p(j).Vert(0).Y = 45.46 + j / 100 : p(j).Vert(0).x = 9.19 : p(j).Vert(1).x = 10 * j
+            p(j).Vert(0).x = 45.46 + j / 100 : p(j).Vert(0).Y = 9.19 : p(j).Vert(1).x = 10 * j
             p(j).NColpi = {0, 3, 5, 8, 12, 15, 9, 7, 11, 14, 20, 22, 18, 16, 13, 21, 25, 24, 19, 17, 23}
             p(j).strati = {New Main_Mod.Strato, New Main_Mod.Strato With {.z = 1.6, .Descrizione = "Argilla", .NsptMedio = 8, .TipoTerr = 1},
                 New Main_Mod.Strato With {.z = 4, .Descrizione = "Sabbia", .NsptMedio = 20, .TipoTerr = 2}}
@@ -126,6 +126,7 @@ Public Class ReportsExportsOptionsTests
         Dim f As String = Nome() & ".ags4", m As New MDIFORM1()
         ConFile(f, Sub() m.mnu_ags4_export())
         Assert.Contains("""LOCA""", IO.File.ReadAllText(f))
+        Assert.Contains("""45.48"",""9.19""", IO.File.ReadAllText(f)) ' LOCA_LAT, LOCA_LON
         Main_Mod.ProvaX = Nothing
         Pianta()
         ' The import ends by drawing the plan, where DirectCAD's licence refuses.
@@ -133,7 +134,7 @@ Public Class ReportsExportsOptionsTests
         Assert.Equal(2, UBound(Main_Mod.ProvaX))
         Assert.Equal({"P1", "P2"}, {Main_Mod.ProvaX(1).SiglaProva, Main_Mod.ProvaX(2).SiglaProva})
         With Main_Mod.ProvaX(2)
-            Assert.Equal({45.48, 9.19, 20}, {.Vert(0).Y, .Vert(0).x, .Vert(1).x})
+            Assert.Equal({45.48, 9.19, 20}, {.Vert(0).x, .Vert(0).Y, .Vert(1).x})
             Assert.Equal({"Argilla", "Sabbia"}, {.strati(1).Descrizione, .strati(2).Descrizione})
             Assert.Equal(4.0F, .strati(2).z)
         End With
