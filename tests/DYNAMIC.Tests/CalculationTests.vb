@@ -21,7 +21,7 @@ Public Class CalculationTests
 
     ' Runs act while a timer closes each modal dialog it raises (message boxes over hidden-key settings)
     ' unless answer, given, deals with it.
-    Private Shared Sub Quiet(act As Action, Optional answer As Func(Of Windows.Forms.Form, Boolean) = Nothing)
+    Friend Shared Sub Quiet(act As Action, Optional answer As Func(Of Windows.Forms.Form, Boolean) = Nothing)
         Using t As New Windows.Forms.Timer With {.Interval = 200}
             AddHandler t.Tick, Sub()
                                    For Each d In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(x) x.Modal).ToArray()

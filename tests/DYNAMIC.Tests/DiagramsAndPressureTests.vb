@@ -20,17 +20,6 @@ Public Class DiagramsAndPressureTests
         Main_Mod.Provacorrente = 1
     End Sub
 
-    Private Shared Sub Quiet(act As Action)
-        Using t As New Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub()
-                                   For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToArray()
-                                       d.Close()
-                                   Next
-                               End Sub
-            t.Start() : act() : t.Stop()
-        End Using
-    End Sub
-
     <Fact>
     Public Sub PressureFactorIsClampedAtLoadRecomputedOnEditAndStoredByOk()
         Prova()
@@ -105,7 +94,7 @@ Public Class DiagramsAndPressureTests
         ReDim Preserve Main_Mod.ProvaX(3)
         Main_Mod.ProvaX(2) = Main_Mod.ProvaX(1) : Main_Mod.ProvaX(2).Tipo = 200
         Main_Mod.ProvaX(3) = Main_Mod.ProvaX(1) : Main_Mod.ProvaX(3).Selected = False
-        Quiet(Sub()
+        CalculationTests.Quiet(Sub()
                   Using f As New Form_Diagrammi
                       f.Show()
                       Assert.Equal(2, f.cbProve.Items.Count)                ' comparison + test 1 only
