@@ -5,12 +5,16 @@ Imports DYNAMIC
 Public Class CalculationTests
 
     ' One test with one 20 cm-step instrument (Id 7) and five readings of 10 blows down to 1 m.
-    Private Shared Sub OneTest()
-        ' As Sub Main does; with no licence the screens open in trial, under DemoOverlay.
+    ''' <summary>The licence objects as Sub Main makes them: no licence, so the screens open in trial, under DemoOverlay.</summary>
+    Friend Shared Sub LicenceAsSubMain()
         ClassPub.Aggiornamenti = New Class_Aggiornamenti_SenzaClickOnce("", "", 19)
         ClassRegistrazione.LicenzaGPA_WP = New RenbeRel.Class_WPActivation()
         ClassRegistrazione.LicenzaGPA_WP.Init(ClassPub.Aggiornamenti.ProductID, "", "", "")
         With ClassRegistrazione.LicenzaGPA_WP : .version = "1.0" : .KeyRegSoft_DTR = 180 : .keysoft = ClassPub.Aggiornamenti.KeyReg : End With
+    End Sub
+
+    Private Shared Sub OneTest()
+        LicenceAsSubMain()
         Main_Mod.RefresH_Unita(1)
         Main_Mod.Strumenti = {New Main_Mod.StrumentiStruct, New Main_Mod.StrumentiStruct With {.Id = 7, .Passo = 20, .PesoMaglio = 30, .Volata = 20, .Areap = 10, .Pesoaste = 2.4F, .LunghezzaAste = 1, .ProfGiunzPrimaAsta = 0.8F}}
         Dim p As New Main_Mod.ProvaSCPT With {.Tipo = 100, .SiglaProva = "P1", .Prof = 1, .StrumentoID = 7, .NColpi = {0, 10, 10, 10, 10, 10}}

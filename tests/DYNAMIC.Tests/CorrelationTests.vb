@@ -9,10 +9,7 @@ Public Class CorrelationTests
     ' One test (P1) with layers of the given kinds, Nspt 10, 14, 18... down to 1, 2, 3... m. The
     ' program's defaults come from Open_Setup, as at start (there is no setup file: its name is hidden).
     Private Shared Sub OneTest(ParamArray tipi As Short())
-        ClassPub.Aggiornamenti = New Class_Aggiornamenti_SenzaClickOnce("", "", 19)
-        ClassRegistrazione.LicenzaGPA_WP = New RenbeRel.Class_WPActivation()
-        ClassRegistrazione.LicenzaGPA_WP.Init(ClassPub.Aggiornamenti.ProductID, "", "", "")
-        With ClassRegistrazione.LicenzaGPA_WP : .version = "1.0" : .KeyRegSoft_DTR = 180 : .keysoft = ClassPub.Aggiornamenti.KeyReg : End With
+        CalculationTests.LicenceAsSubMain()
         Main_Mod.RefresH_Unita(1)
         Module_Setup.SetupGenerale.Initialize()
         Module_Setup.Open_Setup()

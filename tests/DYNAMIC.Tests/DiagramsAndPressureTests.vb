@@ -7,10 +7,7 @@ Public Class DiagramsAndPressureTests
 
     ' Test 1: 20 cm-step instrument (Id 7), readings to 1 m; layers given by the caller.
     Private Shared Sub Prova(ParamArray s() As Main_Mod.Strato)
-        ClassPub.Aggiornamenti = New Class_Aggiornamenti_SenzaClickOnce("", "", 19)
-        ClassRegistrazione.LicenzaGPA_WP = New RenbeRel.Class_WPActivation()
-        ClassRegistrazione.LicenzaGPA_WP.Init(ClassPub.Aggiornamenti.ProductID, "", "", "")
-        With ClassRegistrazione.LicenzaGPA_WP : .version = "1.0" : .KeyRegSoft_DTR = 180 : .keysoft = ClassPub.Aggiornamenti.KeyReg : End With
+        CalculationTests.LicenceAsSubMain()
         Main_Mod.RefresH_Unita(1)
         Main_Mod.Strumenti = {New Main_Mod.StrumentiStruct, New Main_Mod.StrumentiStruct With {.Id = 7, .Passo = 20, .PesoMaglio = 30, .Volata = 20, .Areap = 10, .Pesoaste = 2.4F, .LunghezzaAste = 1, .ProfGiunzPrimaAsta = 0.8F}}
         Dim p As New Main_Mod.ProvaSCPT With {.Tipo = 100, .Prof = 1, .StrumentoID = 7, .Selected = True, .NColpi = {0, 3, 5, 8, 12, 15}}

@@ -80,11 +80,7 @@ Public Class LayersEntryTests
 
     ''' <summary>Answers Mono's common dialog forms (they hold their dialog in "owner"): a file dialog with name, a colour dialog with orange. False for any other form.</summary>
     Private Shared Function Dialogo(f As Form, name As String) As Boolean
-        Dim ty As Type = f.GetType(), o As Reflection.FieldInfo = Nothing
-        While ty IsNot Nothing AndAlso o Is Nothing
-            o = ty.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) : ty = ty.BaseType
-        End While
-        Dim d = TryCast(o?.GetValue(f), CommonDialog), all As New List(Of Control) From {f}
+        Dim d = ReportsExportsOptionsTests.DialogoDi(f), all As New List(Of Control) From {f}
         If TypeOf d Is Windows.Forms.FileDialog Then
             Dim c = Function(n As String) GetType(Windows.Forms.FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
             CType(c("fileNameComboBox"), Control).Text = name : CType(c("openSaveButton"), Button).PerformClick()

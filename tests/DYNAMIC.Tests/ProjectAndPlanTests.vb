@@ -8,12 +8,7 @@ Public Class ProjectAndPlanTests
     ' Two tests of three layers each, general data and one shallow foundation.
     Private Shared Sub MakeProject()
         ' As Sub Main does: the licence object's fields are written into the project file.
-        ClassPub.Aggiornamenti = New Class_Aggiornamenti_SenzaClickOnce("", "", 19)
-        ClassRegistrazione.LicenzaGPA_WP = New RenbeRel.Class_WPActivation()
-        ClassRegistrazione.LicenzaGPA_WP.Init(ClassPub.Aggiornamenti.ProductID, "", "", "")
-        ClassRegistrazione.LicenzaGPA_WP.version = "1.0"
-        ClassRegistrazione.LicenzaGPA_WP.KeyRegSoft_DTR = 180
-        ClassRegistrazione.LicenzaGPA_WP.keysoft = ClassPub.Aggiornamenti.KeyReg
+        CalculationTests.LicenceAsSubMain()
         DatiG = New Main_Mod.DatiGenerali With {.Committente = "Rossi", .Localita = "Milano", .Data = "01/02/2026", .LatLong = ""}
         Module_Pub.ActiveFile = "" : Module_Pub.FileChanged = False
         ReDim Main_Mod.ProvaX(2) : Main_Mod.ProvaX(0).Initialize()
@@ -69,7 +64,7 @@ Public Class ProjectAndPlanTests
 
     ''' <summary>A step whose file dialog is answered with file (the helper of ReportsExportsOptionsTests; it closes the other dialogs).</summary>
     Private Shared Sub ConFile(file As String, passo As Action)
-        GetType(ReportsExportsOptionsTests).GetMethod("ConFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {file, passo})
+        ReportsExportsOptionsTests.ConFile(file, passo)
     End Sub
 
     ''' <summary>Runs passo while a timer answers each message box with the button risposta, hands the dialog of type

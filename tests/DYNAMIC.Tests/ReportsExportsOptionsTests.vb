@@ -94,16 +94,12 @@ Public Class ReportsExportsOptionsTests
     End Function
 
     ''' <summary>Runs a step whose file dialog a timer answers with file (Mono's dialog form holds its dialog in "owner": the name goes in its box, then its button) and whose other dialogs it closes.</summary>
-    Private Shared Sub ConFile(file As String, passo As Action)
+    Friend Shared Sub ConFile(file As String, passo As Action)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                    Dim ty As Type = f.GetType(), o As Reflection.FieldInfo = Nothing
-                    While ty IsNot Nothing AndAlso o Is Nothing
-                        o = ty.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) : ty = ty.BaseType
-                    End While
-                    Dim d = TryCast(o?.GetValue(f), FileDialog)
+                    Dim d = TryCast(DialogoDi(f), FileDialog)
                     If d IsNot Nothing Then
                         Dim c = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
                         CType(c("fileNameComboBox"), Control).Text = file : CType(c("openSaveButton"), Button).PerformClick()
@@ -119,6 +115,15 @@ Public Class ReportsExportsOptionsTests
             t.Dispose()
         End Try
     End Sub
+
+    ''' <summary>The common dialog a form of Mono's shows (it holds it in "owner"), or Nothing.</summary>
+    Friend Shared Function DialogoDi(f As Form) As CommonDialog
+        Dim ty As Type = f.GetType(), o As Reflection.FieldInfo = Nothing
+        While ty IsNot Nothing AndAlso o Is Nothing
+            o = ty.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) : ty = ty.BaseType
+        End While
+        Return TryCast(o?.GetValue(f), CommonDialog)
+    End Function
 
     <Fact>
     Public Sub Ags4ExportedProjectImportsBackItsTestsAndLayers()

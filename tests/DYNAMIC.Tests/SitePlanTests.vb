@@ -126,9 +126,7 @@ Public Class SitePlanTests
         Const nf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim attesa = 0
         Return Function(f)
-                   Dim t = f.GetType()
-                   While t IsNot Nothing AndAlso t.GetField("owner", nf) Is Nothing : t = t.BaseType : End While
-                   Dim d = TryCast(t?.GetField("owner", nf).GetValue(f), FileDialog)
+                   Dim d = TryCast(ReportsExportsOptionsTests.DialogoDi(f), FileDialog)
                    If d Is Nothing Then Return False
                    attesa += 1
                    If attesa Mod 8 <> 0 Then Return True
