@@ -386,12 +386,13 @@ Public Class AGS
         FileOpen(1, Filename, OpenMode.Input)
         Do While Not EOF(1)
             Dim currentLine = LineInput(1)
-            Arr = Split(currentLine, ",")
-            ' Blank lines and lines without a comma are skipped; a line needs at least two fields
+            Arr = Split(currentLine, """,""")
+            ' Fields are split on the "," between two quoted fields, so a comma inside a field stays
+            ' in it. Blank lines and one-field lines are skipped; a line needs at least two fields
             ' to be read.
             If Len(Trim(currentLine)) <> 0 AndAlso UBound(Arr) >= 1 Then
-                ' Quotes are removed only after splitting on commas, so the fields written by
-                ' WriteLine lose their enclosing quotes here.
+                ' This removes the outer quotes of the first and last fields and every quote inside
+                ' a field.
                 RemoveApex(Arr)
                 ' Bb is compared with group names on every line, not only GROUP lines. The current
                 ' group stays set until another name matches.
@@ -482,31 +483,17 @@ Public Class AGS
                     End If
                 ElseIf GRUPPO_ATTUALE = "GEOL" Then
                     If Aa = "DATA" Then
-                        ' GEOL rows are taken to follow LOCA order, with each location's rows kept
-                        ' together. A matching id appends a layer; any other id moves to the next
-                        ' stored location and overwrites its Id with this one.
-                        If Arr(1) = Probing(GEOL_NUM_PROFONDITA).LOCA.Id Then
-                            GEOL_Index += 1
+                        ' Each row is added after the layers already read for the location with its
+                        ' id; a row whose id no LOCA row had is skipped.
+                        For GEOL_NUM_PROFONDITA = 1 To Probing.GetUpperBound(0)
+                            If Arr(1) = Probing(GEOL_NUM_PROFONDITA).LOCA.Id Then Exit For
+                        Next
+                        If GEOL_NUM_PROFONDITA <= Probing.GetUpperBound(0) Then
+                            GEOL_Index = UBound(Probing(GEOL_NUM_PROFONDITA).GEOL) + 1
                             ReDim Preserve Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index)
-                            Probing(GEOL_NUM_PROFONDITA).LOCA.Id = Arr(1)
                             Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).Top = Arr(2)
                             Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).BASE = Arr(3)
                             Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).DESC = Arr(4)
-                        Else
-                            GEOL_NUM_PROFONDITA += 1
-                            ' A change of id beyond the last location read from LOCA reaches Stop
-                            ' instead of growing the array.
-                            If GEOL_NUM_PROFONDITA <= Probing.GetUpperBound(0) Then
-                                GEOL_Index = 0
-                                GEOL_Index += 1
-                                ReDim Preserve Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index)
-                                Probing(GEOL_NUM_PROFONDITA).LOCA.Id = Arr(1)
-                                Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).Top = Arr(2)
-                                Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).BASE = Arr(3)
-                                Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).DESC = Arr(4)
-                            Else
-                                Stop
-                            End If
                         End If
                     End If
                 End If

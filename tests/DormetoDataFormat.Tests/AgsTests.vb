@@ -60,6 +60,22 @@ Public Class AgsTests
         Assert.Equal({"0.00", "4.00", "Clay"}, {s(2).GEOL(1).Top, s(2).GEOL(1).BASE, s(2).GEOL(1).DESC})
     End Sub
 
+    ' Three tests, the middle one with no layers and a description with a comma, come back each
+    ' with its own layers.
+    <Fact>
+    Public Sub ExportThenImport_TestWithoutLayersAndDescriptionWithComma()
+        Dim proj As PROJ_ST, tran As TRAN_ST, p = Sample(proj, tran)
+        ReDim Preserve p(3) : p(3) = p(2) : p(3).LOCA.Id = "T3" : ReDim p(2).GEOL(0)
+        p(1).GEOL(1).DESC = "Clay, slightly sandy"
+        Call New AGS().AGS4_CREATE(file, proj, tran, p)
+        Dim p2 As PROJ_ST, t2 As TRAN_ST, s() As Stratigraphy_ST = Nothing
+        Call New AGS().AGS4_IMPORTING(file, p2, t2, s)
+        Assert.Equal({"T1", "T2", "T3"}, {s(1).LOCA.Id, s(2).LOCA.Id, s(3).LOCA.Id})
+        Assert.Equal({2, 0, 1}, {UBound(s(1).GEOL), UBound(s(2).GEOL), UBound(s(3).GEOL)})
+        Assert.Equal({"0.00", "1.20", "Clay, slightly sandy"}, {s(1).GEOL(1).Top, s(1).GEOL(1).BASE, s(1).GEOL(1).DESC})
+        Assert.Equal({"Sand", "Clay"}, {s(1).GEOL(2).DESC, s(3).GEOL(1).DESC})
+    End Sub
+
     ' Short PROJ rows give only id and name; seven-field LOCA rows are id, type, X, Y, Z, depth;
     ' blank and one-field lines are skipped.
     <Fact>
