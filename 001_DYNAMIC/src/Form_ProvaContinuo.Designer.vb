@@ -225,7 +225,7 @@ Partial Class Form_ProvaContinuo
 		'
 		Me.FG3.BackColor = System.Drawing.Color.White
 		Me.FG3.BorderStyle = C1.Win.FlexGrid.Util.BaseControls.BorderStyleEnum.Light3D
-		Me.FG3.ColumnInfo = ""
+		Me.FG3.ColumnInfo = "2,0,0,0,0,90,Columns:"
 		Me.FG3.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.FG3.ForeColor = System.Drawing.Color.FromArgb(CType(CType(68, Byte), Integer), CType(CType(68, Byte), Integer), CType(CType(68, Byte), Integer))
 		Me.FG3.Location = New System.Drawing.Point(5, 20)

@@ -36,7 +36,7 @@ Friend Partial Class Form_ProvaContinuo
             End Set
         End Property
     End Structure
-    Public Sub SalvaDati()
+    Public Function SalvaDati() As Boolean
 
         'Programma per salvare campi modulo
         Dim qt As Short
@@ -50,36 +50,36 @@ Friend Partial Class Form_ProvaContinuo
         'If per controllo dati
         If Len(_Text1_0.Text) = 0 Then
             GMsgBox(Lr(854), MsgBoxStyle.Information, My.Application.Info.Title)
-            Exit Sub
+            Return False
         End If
 
 
         If Not IsNumeric(lab_lat.Text) Then
             GMsgBox(Lr(787) & ".  Latitude", MsgBoxStyle.Information, My.Application.Info.Title)
-            Exit Sub
+            Return False
         End If
 
 
         If Not IsNumeric(lab_long.Text) Then
             GMsgBox(Lr(787) & ".  Longitude", MsgBoxStyle.Information, My.Application.Info.Title)
-            Exit Sub
+            Return False
         End If
 
         If Not IsNumeric(lab_quota.Text) Then
             GMsgBox(Lr(787) & ".  Altitude", MsgBoxStyle.Information, My.Application.Info.Title)
-            Exit Sub
+            Return False
         End If
 
 
         If Cmbstrumenti.SelectedIndex = -1 Then
             GMsgBox(Lr(855), MsgBoxStyle.Information)
-            Exit Sub
+            Return False
         End If
 
 
 
         ' TestDatistrumentali returns True when any instrument parameter is invalid.
-        If TestDatistrumentali() = True Then Exit Sub
+        If TestDatistrumentali() = True Then Return False
 
         Stri2 = Trim(_Text1_0.Text)
 
@@ -90,7 +90,7 @@ Friend Partial Class Form_ProvaContinuo
             If JAnalysis <> J Then
                 If ProvaX(J).SiglaProva = Stri2 Then
                     GMsgBox(Lr(856), MsgBoxStyle.Information)
-                    Exit Sub
+                    Return False
                 End If
             End If
         Next
@@ -166,7 +166,7 @@ Friend Partial Class Form_ProvaContinuo
                 ' the grid row that failed.
                 If .Qfalda(L).Qi >= .Qfalda(L).Qs Then
                     GMsgBox(Lr(822) & L, MsgBoxStyle.Information)
-                    Exit Sub
+                    Return False
                 End If
                 'controlla la profondita e con la maggiore la scrive
                 If .Qfalda(L).Qs > ProfOld Then
@@ -178,11 +178,11 @@ Friend Partial Class Form_ProvaContinuo
             ' The deepest water level may not be below the test depth.
             If ProfOld > .Prof Then
                 GMsgBox(Lr(560), MsgBoxStyle.ApplicationModal)
-                Exit Sub
+                Return False
             End If
 
             If .Prof > 60 Then
-                If GMsgBox(Lr(823), MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
+                If GMsgBox(Lr(823), MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then Return False
             End If
 
             ' With no level rows, PreseFalda is forced off whatever the combo says.
@@ -214,7 +214,8 @@ Friend Partial Class Form_ProvaContinuo
             Put_FileTemp(MDIFORM1.File1)
 
         End With
-    End Sub
+        Return True
+    End Function
 
 
     Private Sub FRM_GenericContinuo_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -503,9 +504,7 @@ Friend Partial Class Form_ProvaContinuo
 
 
     Private Sub cmdok_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdok.Click
-        SalvaDati()
-
-        DialogResult = System.Windows.Forms.DialogResult.OK
+        If SalvaDati() Then DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub _cColor_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cColor_0.Click

@@ -1,0 +1,76 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports DYNAMIC
+
+' The continuous-test dialog (Form_ProvaContinuo) of 001 (issue 19), from the started program: a new project,
+' an instrument made in the instrument list (pane 332), then New test and Data from the plan's menu.
+Public Class ContinuousTestDialogTests
+    Implements IClassFixture(Of ProgrammaAvviato)
+    Private ReadOnly p As ProgrammaAvviato
+
+    Public Sub New(programma As ProgrammaAvviato)
+        p = programma
+        p.Risposte.Clear() : p.Chiusi.Clear()
+        Rispondi(Of FRM_Strumenti)(Sub(f)
+                                       f.FG2(1, 2) = "DPM" : f.FG2(1, 4) = 10
+                                       For c As Integer = 5 To 10 : f.FG2(1, c) = 1 : Next
+                                       f.Cmdok.PerformClick()
+                                   End Sub)
+        p.Esegui(AddressOf p.Main.NewFile)
+        p.Esegui(AddressOf p.Main.PaneStrumenti.PerformClick)
+    End Sub
+
+    ''' <summary>Answers the first dialog of type T after this call (others are closed) by running risposta on it.</summary>
+    Private Sub Rispondi(Of T As Form)(risposta As Action(Of T))
+        Dim visto As Form = Nothing
+        p.Risposte.Add(Function(f)
+                           If visto Is Nothing AndAlso TypeOf f Is T Then visto = f : f.BeginInvoke(New Action(Sub() risposta(CType(f, T))))
+                           Return f Is visto
+                       End Function)
+    End Sub
+
+    ''' <summary>New test from the plan's menu, its dialog given code, the instrument, depth 5.4 and OK.</summary>
+    Private Sub Nuova(sigla As String, Optional poi As Action(Of Form_ProvaContinuo) = Nothing)
+        Rispondi(Of Form_ProvaContinuo)(Sub(f)
+                                            f._Text1_0.Text = sigla : f.Cmbstrumenti.SelectedIndex = 0 : f._Text1_4.Text = "5.4"
+                                            If poi IsNot Nothing Then poi(f)
+                                            f.cmdok.PerformClick()
+                                        End Sub)
+        p.Esegui(Sub() p.Pianta.mnunuova.PerformClick()) ' its redraw after the dialog stops at DirectCAD's licence
+    End Sub
+
+    <Fact>
+    Public Sub WaterLevelsTypedInTheGridAreStoredAndShownAgain()
+        Nuova("P1", Sub(f)
+                        Dim m = Function(n As String) f.FG3.GetType().GetMethod(n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                        For Each c In {({1, 0, "1.5"}), ({1, 1, "2.5"}), ({2, 0, "4"}), ({2, 1, "4.5"})}
+                            m("StartEditing").Invoke(f.FG3, c) : m("FinishEditing").Invoke(f.FG3, {True})
+                        Next
+                    End Sub)
+        With Main_Mod.ProvaX(1)
+            Assert.Equal({"P1", "1", "5.4"}, {.SiglaProva, CStr(.StrumentoID), CStr(.Prof)})
+            Assert.Equal({1.5F, 2.5F, 4.0F, 4.5F}, {.Qfalda(1).Qi, .Qfalda(1).Qs, .Qfalda(2).Qi, .Qfalda(2).Qs})
+        End With
+        Dim visto = ""
+        Rispondi(Of Form_ProvaContinuo)(Sub(f)
+                                            visto = f._Text1_0.Text & " " & f._Text1_4.Text & " " & String.Join("/", {f.FG3(1, 0), f.FG3(1, 1), f.FG3(2, 0), f.FG3(2, 1)})
+                                            f.BtnCancel.PerformClick()
+                                        End Sub)
+        p.Esegui(Sub() p.Pianta.mnugenerali.PerformClick())
+        Assert.Equal("P1 5.4 1.50/2.50/4.00/4.50", visto)
+    End Sub
+
+    <Fact>
+    Public Sub SecondTestWithTheSameCodeIsRefusedAndTheDialogStaysOpen()
+        Nuova("P1")
+        Dim rifiuto = ""
+        Nuova("P1", Sub(f)
+                        Dim n = p.Chiusi.Count
+                        f.cmdok.PerformClick() ' the fixture closes its message box
+                        rifiuto = String.Join(",", p.Chiusi.Skip(n)) & " " & f.Visible & " " & f.DialogResult.ToString()
+                        f._Text1_0.Text = "P2"
+                    End Sub)
+        Assert.Equal("MessageBoxForm True None", rifiuto)
+        Assert.Equal({"P1", "P2"}, {Main_Mod.ProvaX(1).SiglaProva, Main_Mod.ProvaX(2).SiglaProva})
+    End Sub
+End Class
