@@ -28,6 +28,7 @@ Partial Class Form_ProvaForo
     Public WithEvents CbSisma As System.Windows.Forms.ComboBox
     Public WithEvents ComboFalda As System.Windows.Forms.ComboBox
     Friend WithEvents FG3 As C1.Win.FlexGrid.C1FlexGrid
+    Friend WithEvents FGSpt As C1.Win.FlexGrid.C1FlexGrid
     Public WithEvents cmdok As System.Windows.Forms.Button
     Public WithEvents BtnCancel As System.Windows.Forms.Button
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
@@ -48,10 +49,12 @@ Partial Class Form_ProvaForo
         Me.CbSisma = New System.Windows.Forms.ComboBox()
         Me.ComboFalda = New System.Windows.Forms.ComboBox()
         Me.FG3 = New C1.Win.FlexGrid.C1FlexGrid()
+        Me.FGSpt = New C1.Win.FlexGrid.C1FlexGrid()
         Me.cmdok = New System.Windows.Forms.Button()
         Me.BtnCancel = New System.Windows.Forms.Button()
         CType(Me._cColor_0, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.FG3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.FGSpt, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -108,15 +111,27 @@ Partial Class Form_ProvaForo
         Me.FG3.Cols.Count = 2
         Me.FG3.Cols.Fixed = 0
         Me.FG3.Rows.DefaultSize = 19
-        Me.FG3.Size = New System.Drawing.Size(224, 340)
+        Me.FG3.Size = New System.Drawing.Size(224, 166)
         Me.FG3.TabIndex = 12
+        '
+        'FGSpt: the start depth of each SPT, one per row
+        '
+        Me.FGSpt.BackColor = System.Drawing.Color.White
+        Me.FGSpt.Location = New System.Drawing.Point(324, 206)
+        Me.FGSpt.Name = "FGSpt"
+        Me.FGSpt.Rows.Count = 41
+        Me.FGSpt.Cols.Count = 1
+        Me.FGSpt.Cols.Fixed = 0
+        Me.FGSpt.Rows.DefaultSize = 19
+        Me.FGSpt.Size = New System.Drawing.Size(224, 166)
+        Me.FGSpt.TabIndex = 13
         '
         'cmdok
         '
         Me.cmdok.Location = New System.Drawing.Point(402, 382)
         Me.cmdok.Name = "cmdok"
         Me.cmdok.Size = New System.Drawing.Size(70, 23)
-        Me.cmdok.TabIndex = 13
+        Me.cmdok.TabIndex = 14
         Me.cmdok.Tag = "1010"
         Me.cmdok.Text = "OK"
         '
@@ -125,7 +140,7 @@ Partial Class Form_ProvaForo
         Me.BtnCancel.Location = New System.Drawing.Point(478, 382)
         Me.BtnCancel.Name = "BtnCancel"
         Me.BtnCancel.Size = New System.Drawing.Size(70, 23)
-        Me.BtnCancel.TabIndex = 14
+        Me.BtnCancel.TabIndex = 15
         Me.BtnCancel.Tag = "1011"
         Me.BtnCancel.Text = "Cancel"
         '
@@ -138,6 +153,7 @@ Partial Class Form_ProvaForo
         Me.ClientSize = New System.Drawing.Size(560, 415)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.Controls.Add(Me.FG3)
+        Me.Controls.Add(Me.FGSpt)
         Me.Controls.Add(Me.cmdok)
         Me.Controls.Add(Me.BtnCancel)
         Me.Controls.Add(Me.SSPanel7_panel)
@@ -150,6 +166,7 @@ Partial Class Form_ProvaForo
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         CType(Me._cColor_0, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.FG3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.FGSpt, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TableLayoutPanel1.ResumeLayout(False)
         Me.TableLayoutPanel1.PerformLayout()
         Me.ResumeLayout(False)

@@ -1,8 +1,10 @@
 ''' <summary>
 ''' General data of a borehole test (Tipo 200) ProvaX(Provacorrente): code, instrument, WGS84 point,
-''' depth, hole diameter, date, note, colour, ag and water levels. Laid out on Form_ProvaContinuo,
-''' without its penetrometer-only parts (certificate, variable Nspt coefficient, depth snapped to
-''' the instrument step). OK stores the data and closes with DialogResult.OK only when they pass.
+''' depth, hole diameter, date, note, colour, ag, water levels and the start depth of each SPT
+''' (one step ProvaForo(k) and one layer strati(k) each, as FRM_ImmissioneForo1 reads them).
+''' Laid out on Form_ProvaContinuo, without its penetrometer-only parts (certificate, variable Nspt
+''' coefficient, depth snapped to the instrument step). OK stores the data and closes with
+''' DialogResult.OK only when they pass.
 ''' </summary>
 Friend Class Form_ProvaForo
 
@@ -30,12 +32,20 @@ Friend Class Form_ProvaForo
         Flex_HeaderGriglia(FG3, C1.Win.FlexGrid.TextAlignEnum.CenterTop, 50)
         FG3(0, 0) = Lr(755) & " /" & Lr(782) & " (m) "
         FG3(0, 1) = Lr(755) & " /" & Lr(783) & " (m) "
+        Flex_HeaderGriglia(FGSpt, C1.Win.FlexGrid.TextAlignEnum.CenterTop, 50)
+        FGSpt(0, 0) = Lr(755) & " SPT (m) "
         With ProvaX(JAnalysis)
             If .Qfalda IsNot Nothing Then
                 If UBound(.Qfalda) >= FG3.Rows.Count Then FG3.Rows.Count = UBound(.Qfalda) + 1
                 For i As Integer = 1 To UBound(.Qfalda)
                     FG3(i, 0) = Format(.Qfalda(i).Qi, "0.00")
                     FG3(i, 1) = Format(.Qfalda(i).Qs, "0.00")
+                Next
+            End If
+            If .ProvaForo IsNot Nothing Then
+                If UBound(.ProvaForo) >= FGSpt.Rows.Count Then FGSpt.Rows.Count = UBound(.ProvaForo) + 1
+                For i As Integer = 1 To UBound(.ProvaForo)
+                    FGSpt(i, 0) = Format(.ProvaForo(i).Qi, "0.00")
                 Next
             End If
             If .ColoreProva = 0 Then .ColoreProva = 65280
@@ -87,6 +97,17 @@ Friend Class Form_ProvaForo
             If q.Qs > prof Then GMsgBox(Lr(560), MsgBoxStyle.ApplicationModal) : Return False
             livelli.Add(q)
         Next
+        ' SPT start depths: rows up to the first empty one; each a number, deeper than the one
+        ' before and not below the test depth.
+        Dim passi As New List(Of Single)
+        For r As Integer = 1 To FGSpt.Rows.Count - 1
+            If Len(Trim(FGSpt(r, 0) & "")) = 0 Then Exit For
+            If Not IsNumeric(FGSpt(r, 0)) Then GMsgBox(Lr(787), MsgBoxStyle.Information) : Return False
+            Dim q As Single = CSng(Math.Abs(ValR(FGSpt(r, 0))))
+            If passi.Count > 0 AndAlso q <= passi.Last Then GMsgBox(Lr(822) & r, MsgBoxStyle.Information) : Return False
+            If q > prof Then GMsgBox(Lr(560), MsgBoxStyle.ApplicationModal) : Return False
+            passi.Add(q)
+        Next
         If prof > 60 AndAlso GMsgBox(Lr(823), MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then Return False
 
         With ProvaX(JAnalysis)
@@ -109,6 +130,17 @@ Friend Class Form_ProvaForo
             .ag = ValR(CbSisma.Text)
             .Qfalda = livelli.ToArray()
             .PreseFalda = ComboFalda.SelectedIndex = 0 AndAlso livelli.Count > 1
+            ' A step whose depth stays keeps its readings. One layer per step, down to the next step
+            ' (the last to the test depth): FRM_ImmissioneForo1 shows its depth in a fixed column.
+            Dim vecchi As ProvaInforo() = If(.ProvaForo, New ProvaInforo() {})
+            ReDim .ProvaForo(passi.Count)
+            ReDim Preserve .strati(passi.Count)
+            For k As Integer = 1 To passi.Count
+                Dim q As Single = passi(k - 1)
+                .ProvaForo(k).Qi = q
+                .ProvaForo(k).Lettura = vecchi.Skip(1).FirstOrDefault(Function(v) v.Qi = q).Lettura
+                .strati(k).z = If(k < passi.Count, passi(k), prof)
+            Next
         End With
         If UBound(ProvaXPasso) < JAnalysis Then ReDim Preserve ProvaXPasso(JAnalysis)
         ProvaXPasso(JAnalysis) = ProvaX(JAnalysis)
