@@ -145,7 +145,7 @@ Public Class FRM_RASTER
             obj(CurObj).Distanzamisurata = ValR(TbDistanzaMisurata.Text)
 
 
-            If RastObj(idx).pic IsNot Nothing Then RastObj(idx).pic.Dispose()
+            If RastObj(idx).pic IsNot Nothing AndAlso RastObj(idx).pic IsNot imgCorrente Then RastObj(idx).pic.Dispose()
 
             RastObj(idx).pic = LoadImageNoLock(imgChoosed)
 

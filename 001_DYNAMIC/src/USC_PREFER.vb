@@ -43,8 +43,8 @@ Partial Public Class USC_PREFER
     ''' </summary>
     Public WriteOnly Property Language As LanguageEnum
         Set(value As LanguageEnum)
-            ' Each of these controls keeps a numeric caption id in its Tag. CInt throws if a Tag
-            ' is empty or not numeric, so every control added here needs one.
+            ' Each of these controls keeps a caption id in its Tag. Val reads the number a Tag
+            ' starts with (0 when none), so a Tag that is not an id gives Lr's text for 0 or less.
             Dim oArray() As Object
             oArray = New Object() {Label3, CB_MostraData, CB_MostraNote, CB_MostraDiagrammi, labelgrafica}
             Dim i As Integer
@@ -53,7 +53,7 @@ Partial Public Class USC_PREFER
                 obj = oArray(i)
                 ' The calls on Object are late-bound, so a member missing at run time fails only
                 ' when this line runs.
-                obj.text = Lr(CInt(obj.Tag), "")
+                obj.text = Lr(CInt(Val(obj.Tag)), "")
             Next
             ' Both group boxes lose their caption whatever the language, and no case below gives
             ' them one back.
