@@ -132,7 +132,7 @@ Public Class DynamicUpdater
                                                  ct As CancellationToken) As Task(Of String)
         Using http = New HttpClient()
             http.Timeout = TimeSpan.FromMinutes(10)
-            Dim client = New UpdaterClient(http, BaseUrl, "psGirders/psQASC_")
+            Dim client = New UpdaterClient(http, BaseUrl, ProductName)
             Dim manifest As UpdateManifest = Await client.FetchManifestAsync(targetVersionThreeSeg, ct).ConfigureAwait(False)
             ' This is checked before any staging path is built, so nothing is downloaded for such
             ' releases.

@@ -2010,10 +2010,10 @@ Module Main_Mod
             Module_Setup.SetupGenerale.Initialize()
             Try
                 FileGet(nf, Module_Setup.SetupGenerale)
-            Catch ex As Exception
                 If Not (Module_Setup.SetupGenerale.ID_StrumentoPreferito <= 0 And Module_Setup.SetupGenerale.GridSize <= 0 And Module_Setup.SetupGenerale.MetodoCalcoloNSPT = 0) Then
                     Module_Setup.SetupGeneraleOUT()
                 End If
+            Catch ex As Exception
                 GoTo Fine
             End Try
             Try

@@ -123,9 +123,8 @@ Public Class UpdaterClient
 
         ' Lo zip viene scaricato nella cartella temporanea di sistema.
         Dim zipDownloadUrl = ZipUrl(manifest.Version)
-        ' The product may hold a folder part ("a/b_"), which is kept out of the file name.
         Dim zipLocalPath As String = Path.Combine(Path.GetTempPath(),
-            $"{_product.Replace("/"c, "_"c)}_update_{manifest.Version}.zip")
+            $"{_product}_update_{manifest.Version}.zip")
 
         Try
             ' Download a blocchi con progress; il totale e' il Content-Length

@@ -12,15 +12,14 @@ Public Class UpdaterTests
 
     <Fact>
     Public Sub Download_FromStandInServer_ChecksHashAndStages()
-        ' Server folder: the product 001 passes holds a folder part, so the files sit in psGirders/.
+        ' Server folder: the files of the product 001 asks for, its own name.
         Dim root = NewDir(), pkg = NewDir()
         File.WriteAllText(Path.Combine(pkg, "a.txt"), "new")
-        Directory.CreateDirectory(Path.Combine(root, "psGirders"))
-        Dim zip = Path.Combine(root, "psGirders", "psQASC__1.2.3.zip")
+        Dim zip = Path.Combine(root, "dynamic_1.2.3.zip")
         ZipFile.CreateFromDirectory(pkg, zip)
         Dim json = "{""version"":""1.2.3.4"",""zip_sha256"":""" & Hash.FileSha256(zip).ToUpperInvariant() & """,""zip_size"":" & New FileInfo(zip).Length &
                    ",""files"":[{""path"":""a.txt"",""sha256"":""" & Hash.BytesSha256(Text.Encoding.ASCII.GetBytes("new")) & """,""size"":3},{""path"":""b.txt"",""sha256"":""00"",""size"":1}]}"
-        File.WriteAllText(Path.Combine(root, "psGirders", "psQASC__1.2.3.manifest.json"), json)
+        File.WriteAllText(Path.Combine(root, "dynamic_1.2.3.manifest.json"), json)
 
         Dim l As New Sockets.TcpListener(IPAddress.Loopback, 0) : l.Start()
         Dim port = CType(l.LocalEndpoint, IPEndPoint).Port : l.Stop()
@@ -30,7 +29,7 @@ Public Class UpdaterTests
             ' The base URL is the hidden default (blank) in the program, so the setting supplies it.
             Environment.SetEnvironmentVariable("DORMETO_UPDATE_URL", $"http://127.0.0.1:{port}/")
             Using http As New HttpClient()
-                Dim client As New UpdaterClient(http, "", "psGirders/psQASC_")
+                Dim client As New UpdaterClient(http, "", DYNAMIC.DynamicUpdater.ProductName)
                 Dim m = client.FetchManifestAsync("1.2.3.4", Nothing).Result
                 Assert.Equal("1.2.3.4", m.Version)
                 Dim install = NewDir()
@@ -39,8 +38,8 @@ Public Class UpdaterTests
                 Assert.Equal({"b.txt"}, plan.FilesToDownload.Select(Function(f) f.Path))
                 Assert.Equal(1L, plan.TotalDownloadBytes)
 
-                Dim staging = Path.Combine(install, "stage")
-                client.DownloadStagingAsync(m, staging, Nothing, Nothing).Wait()
+                ' 001's own download: manifest and zip of its product, staged in its folder.
+                Dim staging = New DYNAMIC.DynamicUpdater("", "1.2.3.0", install).DownloadAndStageAsync("1.2.3", Nothing, Nothing).Result
                 Assert.Equal("new", File.ReadAllText(Path.Combine(staging, "a.txt")))
 
                 ' A zip whose hash differs from the manifest is refused before anything is unpacked.

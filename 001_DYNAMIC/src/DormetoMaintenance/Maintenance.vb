@@ -45,9 +45,9 @@ Namespace DormetoMaintenance
                 ' reaching the caller.
                 Dim lang As String = Dormeto.Translation.ClassTranslate.Translate().CurrentLanguage
                 If String.IsNullOrWhiteSpace(lang) Then Return "EN"
-                ' Trimmed and upper-cased so that " it" still matches the "IT" cases in BuildText
-                ' and BlockText.
-                Return lang.Trim().ToUpperInvariant()
+                ' The language part of the code, trimmed and upper-cased, so that "it-IT" and " it"
+                ' match the "IT" cases in BuildText and BlockText.
+                Return lang.Trim().Split("-"c)(0).ToUpperInvariant()
             Catch
                 Return "EN"
             End Try

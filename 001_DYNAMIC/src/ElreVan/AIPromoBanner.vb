@@ -32,7 +32,7 @@ Public Module Promo
             Dim l As String = Dormeto.Translation.ClassTranslate.Translate().CurrentLanguage
             ' A blank or failing language lookup falls back to English.
             If String.IsNullOrWhiteSpace(l) Then Return "EN"
-            Return l.Trim().ToUpperInvariant()
+            Return l.Trim().Split("-"c)(0).ToUpperInvariant()
         Catch
             Return "EN"
         End Try
