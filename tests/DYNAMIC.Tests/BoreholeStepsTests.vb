@@ -11,17 +11,11 @@ Public Class BoreholeStepsTests
         p = programma
     End Sub
 
-    ''' <summary>A private helper of another test class (Digita of LayersEntryTests, NomeFile of SitePlanTests).</summary>
-    Private Shared Function Aiuto(t As Type, nome As String, ParamArray a() As Object) As Object
-        Return t.GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, a)
-    End Function
-
     <Fact>
     Public Sub NewBoreholeSptDepthsGiveReadingAndLayerRows_ReadingsStoredReopenedSavedAndOpened()
         Dim r As New List(Of String), dialoghi As Integer, fatto As Form = Nothing ' the dialog answered in this step
         Dim messaggi = Function() p.Chiusi.Where(Function(x) x = "MessageBoxForm").Count()
-        Dim digita = Sub(g As C1.Win.FlexGrid.C1FlexGrid, riga As Integer, c As Integer, t As String) Aiuto(GetType(LayersEntryTests), "Digita", g, riga, c, t)
-        Dim risposta =
+                Dim risposta =
             Sub(f As Form)
                 dialoghi += 1
                 If TypeOf f Is Form_ProvaForo Then
@@ -40,7 +34,7 @@ Public Class BoreholeStepsTests
                     r.Add(righe())
                     If dialoghi = 2 Then
                         For Each t In {"1,1,4", "2,1,6", "3,1,7", "5,1,8", "6,1,9", "7,1,11"}.Select(Function(x) x.Split(","c))
-                            digita(d.FG3, CInt(t(0)), CInt(t(1)), t(2))
+                            LayersEntryTests.Digita(d.FG3, CInt(t(0)), CInt(t(1)), t(2))
                         Next
                         r.Add(righe())
                     End If
@@ -59,7 +53,7 @@ Public Class BoreholeStepsTests
         For Each passo In {"dati", "dati", "generali", "214", "211", "212", "dati"} ' data entry, reopened, general data, Save As, New, Open
             Dim nome = If(passo = "214", file, If(passo = "212", file & ".gpa", Nothing))
             If passo = "212" Then r.Add(CStr(UBound(Main_Mod.ProvaX))) : IO.File.Copy(file, nome, True) ' open reads a binary project by an extension (see ProjectAndPlanTests)
-            If nome IsNot Nothing Then p.Risposte.Insert(0, CType(Aiuto(GetType(SitePlanTests), "NomeFile", nome), Func(Of Form, Boolean)))
+            If nome IsNot Nothing Then p.Risposte.Insert(0, SitePlanTests.NomeFile(nome))
             fatto = Nothing
             p.Esegui(Sub()
                          If passo = "dati" Then p.Pianta.mnuimmissionedati_Click(Nothing, EventArgs.Empty)

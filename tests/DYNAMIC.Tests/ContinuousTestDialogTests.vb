@@ -11,7 +11,7 @@ Public Class ContinuousTestDialogTests
     Public Sub New(programma As ProgrammaAvviato)
         p = programma
         p.Risposte.Clear() : p.Chiusi.Clear()
-        Rispondi(Of FRM_Strumenti)(Sub(f)
+        p.Rispondi(Of FRM_Strumenti)(Sub(f)
                                        f.FG2(1, 2) = "DPM" : f.FG2(1, 4) = 10
                                        For c As Integer = 5 To 10 : f.FG2(1, c) = 1 : Next
                                        f.Cmdok.PerformClick()
@@ -20,18 +20,9 @@ Public Class ContinuousTestDialogTests
         p.Esegui(AddressOf p.Main.PaneStrumenti.PerformClick)
     End Sub
 
-    ''' <summary>Answers the first dialog of type T after this call (others are closed) by running risposta on it.</summary>
-    Private Sub Rispondi(Of T As Form)(risposta As Action(Of T))
-        Dim visto As Form = Nothing
-        p.Risposte.Add(Function(f)
-                           If visto Is Nothing AndAlso TypeOf f Is T Then visto = f : f.BeginInvoke(New Action(Sub() risposta(CType(f, T))))
-                           Return f Is visto
-                       End Function)
-    End Sub
-
     ''' <summary>New test from the plan's menu, its dialog given code, the instrument, depth 5.4 and OK.</summary>
     Private Sub Nuova(sigla As String, Optional poi As Action(Of Form_ProvaContinuo) = Nothing)
-        Rispondi(Of Form_ProvaContinuo)(Sub(f)
+        p.Rispondi(Of Form_ProvaContinuo)(Sub(f)
                                             f._Text1_0.Text = sigla : f.Cmbstrumenti.SelectedIndex = 0 : f._Text1_4.Text = "5.4"
                                             If poi IsNot Nothing Then poi(f)
                                             f.cmdok.PerformClick()
@@ -52,7 +43,7 @@ Public Class ContinuousTestDialogTests
             Assert.Equal({1.5F, 2.5F, 4.0F, 4.5F}, {.Qfalda(1).Qi, .Qfalda(1).Qs, .Qfalda(2).Qi, .Qfalda(2).Qs})
         End With
         Dim visto = ""
-        Rispondi(Of Form_ProvaContinuo)(Sub(f)
+        p.Rispondi(Of Form_ProvaContinuo)(Sub(f)
                                             visto = f._Text1_0.Text & " " & f._Text1_4.Text & " " & String.Join("/", {f.FG3(1, 0), f.FG3(1, 1), f.FG3(2, 0), f.FG3(2, 1)})
                                             f.BtnCancel.PerformClick()
                                         End Sub)

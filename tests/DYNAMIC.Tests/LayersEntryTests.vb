@@ -71,7 +71,7 @@ Public Class LayersEntryTests
     End Sub
 
     ''' <summary>Types text into a grid cell: select it, type, Enter.</summary>
-    Private Shared Sub Digita(g As C1.Win.FlexGrid.C1FlexGrid, r As Integer, c As Integer, text As String)
+    Friend Shared Sub Digita(g As C1.Win.FlexGrid.C1FlexGrid, r As Integer, c As Integer, text As String)
         g.Select(r, c)
         Su(g, "KeyPress", New KeyPressEventArgs(text(0)))
         g.Editor.Text = text

@@ -6,7 +6,7 @@ Imports DYNAMIC
 Public Class ProjectAndPlanTests
 
     ' Two tests of three layers each, general data and one shallow foundation.
-    Private Shared Sub MakeProject()
+    Friend Shared Sub MakeProject()
         ' As Sub Main does: the licence object's fields are written into the project file.
         CalculationTests.LicenceAsSubMain()
         DatiG = New Main_Mod.DatiGenerali With {.Committente = "Rossi", .Localita = "Milano", .Data = "01/02/2026", .LatLong = ""}
@@ -54,7 +54,7 @@ Public Class ProjectAndPlanTests
     End Function
 
     ''' <summary>A ribbon command, as its button's click reaches the main window's dispatcher.</summary>
-    Private Shared Sub Comando(id As String)
+    Friend Shared Sub Comando(id As String)
         Try
             GetType(MDIFORM1).GetMethod("CommandBars_Execute", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Principale(), {New C1.Win.Ribbon.RibbonButton With {.Tag = id}, EventArgs.Empty})
         Catch ex As Reflection.TargetInvocationException

@@ -5,27 +5,18 @@ Imports DYNAMIC
 ' The project's general settings on open, and the language of the maintenance and promo bars, of 001 (issue 21).
 Public Class ProjectSettingsAndBarsTests
 
-    ''' <summary>A helper of ProjectAndPlanTests (MakeProject, Comando), as that class runs it.</summary>
-    Private Shared Sub Progetto(nome As String, ParamArray a() As Object)
-        Try
-            GetType(ProjectAndPlanTests).GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, a)
-        Catch ex As Reflection.TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Sub
-
     ' Save as (214), new (211), open (212): the graphic options saved with the project come back with it.
     <Fact>
     Public Sub GraphicOptionsSavedWithTheProjectComeBackOnOpen()
-        Progetto("MakeProject")
+        ProjectAndPlanTests.MakeProject()
         Module_Setup.SetupGenerale.Initialize() : Module_Setup.Open_Setup() : ParametriSismici.Initialize() ' as the main window's Load
         OpzChart.VistaGrafici = 2 : OpzChart.ValoreMaxN = 30 : OpzChart.SpesRD = 3
         Dim f = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "ps_proj")).FullName, "opzioni")
-        ReportsExportsOptionsTests.ConFile(f, Sub() Progetto("Comando", "214"))
+        ReportsExportsOptionsTests.ConFile(f, Sub() ProjectAndPlanTests.Comando("214"))
         IO.File.Copy(f, f & ".gpa", True) ' saved without an extension, opened as binary with one (see ProjectAndPlanTests)
-        Progetto("Comando", "211")
+        ProjectAndPlanTests.Comando("211")
         OpzChart = Nothing : OpzChart.SpesRD = 1 ' as a fresh start has them: 0/0/1
-        ReportsExportsOptionsTests.ConFile(f & ".gpa", Sub() Record.Exception(Sub() Progetto("Comando", "212")))
+        ReportsExportsOptionsTests.ConFile(f & ".gpa", Sub() Record.Exception(Sub() ProjectAndPlanTests.Comando("212")))
         Assert.Equal({2, 30, 3}, {CInt(OpzChart.VistaGrafici), CInt(OpzChart.ValoreMaxN), CInt(OpzChart.SpesRD)})
     End Sub
 

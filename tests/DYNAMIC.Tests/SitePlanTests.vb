@@ -58,6 +58,16 @@ Public Class ProgrammaAvviato
         Main.BeginInvoke(New Action(Sub() Application.ExitThread()))
         ui.Join(10000)
     End Sub
+
+    ''' <summary>Answers the first dialog of type T (others are closed) by running risposta on it after the tick.</summary>
+    Public Sub Rispondi(Of T As Form)(risposta As Action(Of T))
+        Dim visto As New HashSet(Of Form)
+        Risposte.Add(Function(f)
+                         If Not TypeOf f Is T Then Return False
+                         If visto.Count = 0 AndAlso visto.Add(f) Then f.BeginInvoke(New Action(Sub() risposta(CType(f, T))))
+                         Return visto.Contains(f)
+                     End Function)
+    End Sub
 End Class
 
 ' The site plan of 001 (issue 10), each job from the started program: ribbon buttons by their Tag
@@ -75,7 +85,7 @@ Public Class SitePlanTests
     ''' <summary>A project of two continuous tests of two layers each, as an opened file leaves it.</summary>
     Private Shared Sub DueProve()
         Main_Mod.obj = {New Main_Mod.Rk} : Main_Mod.nObj = 0 : Main_Mod.CollSezione = {0S} : Module_Draw.RastObj = {New Module_Draw.Raster}
-        Main_Mod.Strumenti = {New Main_Mod.StrumentiStruct, New Main_Mod.StrumentiStruct With {.Id = 1, .Tipo = "DPSH", .Passo = 20, .PesoMaglio = 63.5F, .Coefcorrelaznspt = 1.5F}}
+        Main_Mod.Strumenti = {New Main_Mod.StrumentiStruct, New Main_Mod.StrumentiStruct With {.Id = 1, .Tipo = "DPSH", .Passo = 20, .PesoMaglio = 63.5F, .Coefcorrelaznspt = 1.5F, .Volata = 75, .Areap = 20, .Pesoaste = 6, .Massapassiva = 1}}
         Dim x(2) As Main_Mod.ProvaSCPT
         For j As Integer = 1 To 2
             x(j).Initialize()
@@ -122,7 +132,7 @@ Public Class SitePlanTests
 
     ''' <summary>Answers the file dialog (Mono's holds its dialog in "owner") with file, a few ticks after
     ''' it shows (closing it while it still makes the thumbnails of a folder's images hangs Mono).</summary>
-    Private Shared Function NomeFile(file As String) As Func(Of Form, Boolean)
+    Friend Shared Function NomeFile(file As String) As Func(Of Form, Boolean)
         Const nf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim attesa = 0
         Return Function(f)
@@ -136,24 +146,14 @@ Public Class SitePlanTests
                End Function
     End Function
 
-    ''' <summary>Answers the first dialog of type T (others are closed) by running risposta on it after the tick.</summary>
-    Private Sub Rispondi(Of T As Form)(risposta As Action(Of T))
-        Dim visti As New HashSet(Of Form)
-        p.Risposte.Add(Function(f)
-                           If Not TypeOf f Is T Then Return False
-                           If visti.Count = 0 AndAlso visti.Add(f) Then f.BeginInvoke(New Action(Sub() risposta(CType(f, T))))
-                           Return visti.Contains(f)
-                       End Function)
-    End Sub
-
     <Fact>
     Public Sub NewTestFromTheMenuOnAnEmptyPoint_CancelledBoreholeIsRemoved()
-        Rispondi(Of Form_ProvaContinuo)(Sub(f)
+        p.Rispondi(Of Form_ProvaContinuo)(Sub(f)
                                             f._Text1_0.Text = "P3" : f.lab_lat.Text = "0" : f.lab_long.Text = "0" : f.lab_quota.Text = "0"
                                             If f.Cmbstrumenti.Items.Count > 0 Then f.Cmbstrumenti.SelectedIndex = 0
                                             f.cmdok.PerformClick()
                                         End Sub)
-        Rispondi(Of Form_ProvaForo)(Sub(f) f.BtnCancel.PerformClick())
+        p.Rispondi(Of Form_ProvaForo)(Sub(f) f.BtnCancel.PerformClick())
         Clic(40, 30, MouseButtons.Right)
         Assert.True(Pianta.mnugestione.DropDown.Visible)
         p.Esegui(Sub() Pianta.mnunuova.PerformClick())
@@ -186,7 +186,7 @@ Public Class SitePlanTests
         Comando(3060) : Clic(1, 1) : Clic(3, 1)
         Comando(358) : Clic(1, 1) : Clic(5, 1) : Clic(3, 3)
         Comando(359) : Clic(1, 1) : Clic(5, 1)
-        Rispondi(Of Form_TestoEFont)(Sub(f)
+        p.Rispondi(Of Form_TestoEFont)(Sub(f)
                                          f.TextBox1.Text = "Pozzo"
                                          f.bOk.PerformClick()
                                      End Sub)
@@ -274,7 +274,7 @@ Public Class SitePlanTests
         Using b As New Drawing.Bitmap(200, 100) : b.Save(img, Drawing.Imaging.ImageFormat.Png) : End Using
         p.Risposte.Add(NomeFile(img))
         Dim misura = 0.0
-        Rispondi(Of FRM_RASTER)(Sub(f)
+        p.Rispondi(Of FRM_RASTER)(Sub(f)
                                         Record.Exception(Sub() f.BTNOpen.PerformClick())
                                         f.MisuraDistanzaToolStripMenuItem.PerformClick()
                                         For Each x In {0, 100}
