@@ -43,7 +43,7 @@ Public Class OptionsAndNavigationTests
     <Fact>
     Public Sub GraphicOptionsApplyCloseButtonSaves()
         Dim ini As String = AppPaths.GetDinamicIniWritePath()
-        IO.File.WriteAllText(ini, " = 0" & vbCrLf) ' setup's file; its keys are hidden strings, read as one blank key
+        ReportsExportsOptionsTests.Impostazioni()
         Dim f As New FRM_OPZIONIGRAFICO()
         f.Show()
         f.Text_Logo.Text = "logo.png" : f.Cmbscalan.Text = "35" : f.Text_Firma2.Text = "Firma Due"

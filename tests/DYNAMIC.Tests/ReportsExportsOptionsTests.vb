@@ -24,18 +24,16 @@ Public Class ReportsExportsOptionsTests
         OpzChart.DimensioneFont1 = 1 : OpzChart.DimensioneFont2 = 1
     End Sub
 
-    ''' <summary>The settings file as setup leaves it. Its keys are hidden strings, read as one blank key
-    ''' (" = value"): every setting then reads v.</summary>
-    Private Shared Function Impostazioni(v As String) As String
-        Dim ini As String = AppPaths.GetDinamicIniWritePath()
-        IO.File.WriteAllText(ini, " = " & v & vbCrLf)
-        Return ini
-    End Function
+    ''' <summary>The user's settings file as a first start leaves it: Sub Main's MigrateUserFiles copies the one shipped in
+    ''' Setup beside DYNAMIC.exe (the install folder it looks in is the entry program's, here the test runner's).</summary>
+    Friend Shared Sub Impostazioni()
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDIFORM1).Assembly.Location), "Setup", "dynamic_win.ini"), AppPaths.GetDinamicIniWritePath(), True)
+    End Sub
 
     <Fact>
     Public Sub ReportOfAllAuthorsHoldsTablesAndBookmarksAndSavesAsRtfAndPdf()
         Progetto()
-        Dim ini As String = Impostazioni("0")
+        Impostazioni()
         Main_Mod.ReportTuttiAutori = True : Main_Mod.ReportSoloLetture = False
         Module_Report.SetTextControl()
         Using m As New MDIFORM1()
@@ -54,7 +52,6 @@ Public Class ReportsExportsOptionsTests
         Assert.Equal(tx.Tables.Count, back.Tables.Count)
         Assert.StartsWith("%PDF", IO.File.ReadAllText(f & ".pdf"))
         tx.FindForm().Dispose()
-        IO.File.Delete(ini)
     End Sub
 
     ''' <summary>Runs a ribbon command through the main window's own dispatch, as a click on its button does.</summary>
@@ -65,7 +62,7 @@ Public Class ReportsExportsOptionsTests
     <Fact>
     Public Sub ReadingsOnlyReportLeavesOutTheCorrelationTablesThatPerAuthorPrints()
         Progetto()
-        Dim ini As String = Impostazioni("0")
+        Impostazioni()
         Module_Setup.SetParamPrint.Correlaz_Coesivi_Cu = 1 : Module_Setup.SetParamPrint.Correlaz_Incoerenti_Fi = 1
         Dim tabelle = Function(id As String)
                           Using m As New MDIFORM1()
@@ -79,7 +76,6 @@ Public Class ReportsExportsOptionsTests
         Assert.Equal(5, letture) ' title, and per test its readings and its layers
         Assert.True(autori > letture, autori & " tables")
         Module_Setup.SetParamPrint = Nothing
-        IO.File.Delete(ini)
     End Sub
 
     ''' <summary>The plan window, shown as the started program shows it (its Load sets up the canvas).</summary>
