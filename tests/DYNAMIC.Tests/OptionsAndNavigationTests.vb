@@ -83,7 +83,7 @@ Public Class OptionsAndNavigationTests
         Dim ini As String = AppPaths.GetDinamicIniWritePath()
         If ClassPub.Aggiornamenti Is Nothing Then ClassPub.Aggiornamenti = New Class_Aggiornamenti_SenzaClickOnce("", "", 19) ' as Sub Main
         Dim f As New FRM_Preferenze()
-        f.Show() ' its Load stops at USC_PREFER.Language: the designer Tags it reads as caption ids are not numbers
+        f.Show() ' its Load stops at the first registry read, whose section is a hidden (blank) string
         For Each si As Boolean In {True, False}
             f.USER_OPZ.UmSI = si : f.USER_OPZ.UmMKS = Not si : f.USER_OPZ.ReportMargineSinistro = 3.5
             ' OK writes the file and sets the units; the registry write after it has a hidden (blank) section.
