@@ -46,7 +46,6 @@ Public Class BoreholeStepsTests
                            If f IsNot fatto Then fatto = f : f.BeginInvoke(New Action(Sub() risposta(f)))
                            Return True
                        End Function)
-        Dim comando = Sub(id As String) Record.Exception(Sub() GetType(MDIFORM1).GetMethod("CommandBars_Execute", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.Main, {New C1.Win.Ribbon.RibbonButton With {.Tag = id}, EventArgs.Empty}))
         Dim file = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "hb-foro")).FullName, "s1")
         p.Esegui(Sub() Main_Mod.Strumenti = {New Main_Mod.StrumentiStruct, New Main_Mod.StrumentiStruct With {.Id = 1, .Tipo = "SPT", .Coefcorrelaznspt = 1.5F}})
         p.Esegui(Sub() p.Pianta.mnuforo_Click(Nothing, EventArgs.Empty)) ' plan menu: Borehole
@@ -58,7 +57,7 @@ Public Class BoreholeStepsTests
             p.Esegui(Sub()
                          If passo = "dati" Then p.Pianta.mnuimmissionedati_Click(Nothing, EventArgs.Empty)
                          If passo = "generali" Then p.Pianta.mnugenerali_Click(Nothing, EventArgs.Empty)
-                         If IsNumeric(passo) Then comando(passo)
+                         If IsNumeric(passo) Then Record.Exception(Sub() ReportsExportsOptionsTests.Comando(p.Main, passo))
                      End Sub)
             If nome IsNot Nothing Then p.Risposte.RemoveAt(0)
         Next

@@ -33,9 +33,8 @@ Public Class ContinuousTestDialogTests
     <Fact>
     Public Sub WaterLevelsTypedInTheGridAreStoredAndShownAgain()
         Nuova("P1", Sub(f)
-                        Dim m = Function(n As String) f.FG3.GetType().GetMethod(n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                         For Each c In {({1, 0, "1.5"}), ({1, 1, "2.5"}), ({2, 0, "4"}), ({2, 1, "4.5"})}
-                            m("StartEditing").Invoke(f.FG3, c) : m("FinishEditing").Invoke(f.FG3, {True})
+                            LayersEntryTests.Digita(f.FG3, CInt(c(0)), CInt(c(1)), CStr(c(2)))
                         Next
                     End Sub)
         With Main_Mod.ProvaX(1)

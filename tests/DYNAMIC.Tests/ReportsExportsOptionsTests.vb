@@ -55,7 +55,7 @@ Public Class ReportsExportsOptionsTests
     End Sub
 
     ''' <summary>Runs a ribbon command through the main window's own dispatch, as a click on its button does.</summary>
-    Private Shared Sub Comando(m As MDIFORM1, id As String)
+    Friend Shared Sub Comando(m As MDIFORM1, id As String)
         GetType(MDIFORM1).GetMethod("CommandBars_Execute", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m, {New C1.Win.Ribbon.RibbonButton With {.Tag = id}, EventArgs.Empty})
     End Sub
 
