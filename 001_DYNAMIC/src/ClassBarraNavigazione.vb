@@ -556,6 +556,7 @@ Public Class ClassBarraNavigazione
         ' With no match the path is "" and nothing starts.
         If IO.File.Exists(PathProgramma) Then
             System.Diagnostics.Process.Start(New ProcessStartInfo(PathProgramma) With {.UseShellExecute = True})
+            If Err.Number = 0 Then Return 1
 
         End If
 
