@@ -105,7 +105,7 @@ Public NotInheritable Class ClassPub
             If value Is DBNull.Value Then
                 Valr = 0
             Else
-                Valr = Val(Replace(value, ".", ","))
+                Valr = Val(Replace(value, ",", "."))
             End If
 
 
@@ -190,7 +190,7 @@ Public NotInheritable Class ClassPub
         bmpSource.Dispose()
 
         ' return the result
-        bmpSource = CType(bmpDest.Clone, Bitmap)
+        bmpSource = bmpDest
         Return
 
     End Sub
@@ -208,8 +208,9 @@ Public NotInheritable Class ClassPub
 
         Dim gfx As Graphics = Graphics.FromImage(zoomImg)
         gfx.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        gfx.Dispose()
 
-        Return CType(zoomImg.Clone, Bitmap)
+        Return zoomImg
     End Function
 
 #End Region
@@ -348,14 +349,16 @@ Public NotInheritable Class ClassPub
 
         Try
 
-            Dim client As New System.Net.Mail.SmtpClient
+            Using client As New System.Net.Mail.SmtpClient
             Dim message As New System.Net.Mail.MailMessage
+            Try
 
             client.Credentials = New System.Net.NetworkCredential(Username, psw)
             ' The port text is converted to Integer; a non-numeric value throws and the result is
             ' False.
             client.Port = Porta
             client.Host = Host
+            client.EnableSsl = True
             ' 60000 ms = 60 seconds per send.
             client.Timeout = 60000
 
@@ -374,6 +377,10 @@ Public NotInheritable Class ClassPub
             End If
             ' Any send failure is discarded and reported only as False.
             client.Send(message)
+            Finally
+                message.Dispose()
+            End Try
+            End Using
 
             Return True
 
