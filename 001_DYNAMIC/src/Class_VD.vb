@@ -109,7 +109,7 @@ Public Class Class_VD
 
         Dim t As GCadObjBase
 
-        Dim f As New Font(FontName, FontSize)
+        Dim f As New Font(FontName, height)
 
         ' Under an inverted origin the two y edges are swapped before use, so _y1 is y2 and _y2 is
         ' y1.
@@ -190,7 +190,7 @@ Public Class Class_VD
             Optional ByVal HorJustify As VdConstHorJust = VdConstHorJust.VdTextHorLeft) As Objects.GCadText
 
         Dim t As GCadText
-        t = GetCad.dwPrint(Text, x, y, height, Angle, ColorTranslator.FromOle(ForeColor))
+        t = GetCad.dwPrint(Text, x, y, height, Angle, ColorTranslator.FromOle(Col))
         ' Vertical and then horizontal justification are applied to the text object after it has
         ' been drawn.
         Module_Utilities.VerJustify(t, VerJustify)
@@ -332,7 +332,9 @@ Public Class Class_VD
             Try
                 ' The current view is rendered at 1358x1920 and saved as JPEG whatever extension
                 ' file_name carries.
-                cadCanvas.GetBitmapCurrentView(1358, 1920).Save(file_name, Drawing.Imaging.ImageFormat.Jpeg)
+                Using bmp As Bitmap = cadCanvas.GetBitmapCurrentView(1358, 1920)
+                    bmp.Save(file_name, Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
             Catch ex As Exception
             End Try
         End Using
