@@ -99,7 +99,11 @@ Public Class ClosableTabControl
             Next
 
             ' Pages with blank text are never removed.
-            If p IsNot Nothing AndAlso Not String.IsNullOrEmpty(p.Text.Trim) Then TabPages.Remove(p)
+            If p IsNot Nothing AndAlso Not String.IsNullOrEmpty(p.Text.Trim) Then
+                p.Controls.Remove(f)
+                TabPages.Remove(p)
+                p.Dispose()
+            End If
         Else
             FormShowed(sender, e)
         End If
@@ -160,7 +164,7 @@ Public Class ClosableTabControl
                 End Using
             End If
         Catch ex As Exception
-            Throw New Exception(ex.Message)
+            Throw
         End Try
     End Sub
 
