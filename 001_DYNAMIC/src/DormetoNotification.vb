@@ -20,7 +20,7 @@ Public Class DormetoNotification
             notificationContainerForm.Invoke(New MethodInvoker(Sub() notificationContainerForm.Width = 0))
             notificationContainerForm.Visible = True
             Dim step_ As Integer = 40
-            For i As Integer = 0 To notificationWidth - 1 Step step_
+            For i As Integer = 0 To notificationWidth + step_ - 1 Step step_
                 Thread.Sleep(5)
                 notificationContainerForm.Width = i
                 If notificationContainerForm.Width > notificationWidth Then notificationContainerForm.Width = notificationWidth
