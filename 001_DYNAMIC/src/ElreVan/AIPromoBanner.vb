@@ -81,13 +81,13 @@ Public Module Promo
                 t.OpenLabel = "Scopri ElreVan"
                 t.DismissLabel = "Chiudi"
             Case "ES"
-                t.Title = "Inicio Streaming"
-                t.Body = "Un track progressivo detecta automáticamente el mango actualmente activo. El caminador se dirige y recoge cada mango a ritmo natural, manteniendo limpio el estado inicial del juego."
+                t.Title = "Nueva integración IA, llega ElreVan"
+                t.Body = "Acelera el análisis de los datos sin perder el enfoque geológico. ElreVan lee la descripción geológica del sitio, deduce la estratigrafía y asiste en la búsqueda bibliográfica."
                 t.OpenLabel = "Descubre ElreVan"
                 t.DismissLabel = "Cerrar"
             Case "FR"
-                t.Title = "Inicio Streaming"
-                t.Body = "Un traitement progressif détecte automatiquement la manette actuellement active. Le marcheur s'oriente et collecte chaque manette à rythme naturel, tout en maintenant propre son état initial."
+                t.Title = "Nouvelle intégration IA, voici ElreVan"
+                t.Body = "Accélérez l'analyse des données sans perdre l'approche géologique. ElreVan lit la description géologique du site, en déduit la stratigraphie et assiste la recherche bibliographique."
                 t.OpenLabel = "Découvrez ElreVan"
                 t.DismissLabel = "Fermer"
             Case Else
@@ -253,6 +253,7 @@ Public Class AIPromoInfoBar
         btnX.FlatAppearance.MouseOverBackColor = Color.FromArgb(&HD4, &HE4, &HF4)
         ' The button shows only "×", so the tooltip carries the translated dismiss label.
         Dim tip As New ToolTip() : tip.SetToolTip(btnX, t.DismissLabel)
+        AddHandler Disposed, Sub() tip.Dispose()
         AddHandler btnX.Click, Sub()
                                    ' The flag is saved first because RemoveSelf disposes this
                                    ' control.
