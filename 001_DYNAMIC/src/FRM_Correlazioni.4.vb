@@ -204,9 +204,9 @@ Partial Friend Class FRM_Correlazioni
     Public Sub mnucomprimi_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles mnucomprimi.Click
         Dim jk As Short
         jk = Trv.SelectedNode.Index
-        ' Root positions 0 to 2 are never collapsed. The index is taken among the selected node's
-        ' siblings but is applied to the root nodes.
-        If jk > 2 Then
+        ' Root positions 0 to 2 are never collapsed. Only a selected root node is collapsed, so the
+        ' index always refers to the root nodes.
+        If jk > 2 AndAlso Trv.SelectedNode.Parent Is Nothing Then
             Trv.Nodes(jk).Collapse()
         End If
     End Sub
