@@ -77,6 +77,7 @@ Partial Friend Class FRM_Correlazioni
                     ' Friction-angle report tables add column 4 for the C3 text, which moves the
                     ' name to column 5 and the value to column 6.
                     C_Codice_Servizio = 4 : RowTxt_Codice = 5 : R_Method1 = 6
+                    If FG2.ColSel <= 2 Then Exit Sub
                 ElseIf Methods = "Densita' relativa" Or Methods = "Angolo d'Attrito di Taglio (A.G.I.)" Or Methods = "Modul di Young" Or
                     Methods = "Classificazione AGI" Or Methods = "Peso di volume" Or Methods = "Modulo G" Or
                     Methods = "Modulo di Poisson" Or Methods = "Ko" Or Methods = "Potenziale di liquefazione" Or
@@ -95,6 +96,7 @@ Partial Friend Class FRM_Correlazioni
         RowEnd_Metodi = FG2.RowSel
         ' Column 1 holds the layer number. The first row whose number reads as zero ends the layer
         ' list, and NumStList is the last row before it.
+        NumStList = CShort(FG2.Rows.Count - 1)
         For ii = 1 To FG2.Rows.Count - 1
             If Val(FG2.Item(ii, 1)) = 0 Then NumStList = ii - 1 : Exit For
         Next
