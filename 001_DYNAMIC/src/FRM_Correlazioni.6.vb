@@ -73,7 +73,10 @@ Partial Friend Class FRM_Correlazioni
                     Case ir(128479), ir(128468), ir(128465)
 
                         Me.TXTR.Focus()
-                        Me.TXTR.Selection.Start = Me.TXTR.Find(Node.Text, 1, CType(16, TXTextControl.FindOptions))
+                        Dim posTrovata As Integer = Me.TXTR.Find(Node.Text, 1, CType(16, TXTextControl.FindOptions))
+                        If posTrovata >= 0 Then
+                            Me.TXTR.Selection.Start = posTrovata
+                        End If
                 End Select
 
                 Select Case Node.Parent.Name
