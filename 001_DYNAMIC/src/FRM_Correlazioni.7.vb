@@ -86,8 +86,7 @@ Partial Friend Class FRM_Correlazioni
                         FG2(Ncorsa, 7) = Densita_Skempton(strati(j).NsptMedioC, strati(j).Sigmap, 2)
                     End If
                 Next
-            Case ax.ir(130047)
-            Case ax.ir(130033)
+            Case ax.ir(130047), ax.ir(130033)
                 FG2.Cols.Count = 7
                 Label4_panel.Text = Module_Wrapper.Lr(428, "") & ax.ir(124182)
                 FG2(0, 6) = Module_Wrapper.Lr(428, "")
