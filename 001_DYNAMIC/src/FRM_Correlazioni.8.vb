@@ -169,12 +169,16 @@ Partial Friend Class FRM_Correlazioni
                     FG2(0, 5) = Lr(598, "")
 
                     For i = 1 To UBound(strati)
-                        ' Only Coesivo1 layers get a row here, so this grid can have fewer rows
-                        ' than the other correlations for the same profile.
-                        If strati(i).TipoTerr = enumTipoTerreno.Coesivo1 Then
+                        ' Only Coesivo1 layers get a value here. Coesivo2 layers keep their row
+                        ' with a blank cell, so rows match the other correlations.
+                        If strati(i).TipoTerr = enumTipoTerreno.Coesivo1 Or strati(i).TipoTerr = enumTipoTerreno.Coesivo2 Then
                             k += 1
-                            Value = CSng(UnitUser.Fat_C * Cu_Houston(strati(i).NsptMedio))
-                            FG2(k, 5) = Formatta(Value, "###,##0.0")
+                            If strati(i).TipoTerr = enumTipoTerreno.Coesivo1 Then
+                                Value = CSng(UnitUser.Fat_C * Cu_Houston(strati(i).NsptMedio))
+                                FG2(k, 5) = Formatta(Value, "###,##0.0")
+                            Else
+                                FG2(k, 5) = ""
+                            End If
                         End If
                     Next
 #End Region
