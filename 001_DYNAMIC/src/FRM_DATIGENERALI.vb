@@ -112,6 +112,7 @@ Partial Friend Class FRM_DATIGENERALI
             strFile.Save(Filename)
             nomefile = Filename
         End If
+        strFile.Dispose()
     End Sub
 
     Private Sub PushButtonIndividuaZona_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PushButtonIndividuaZona.Click
@@ -175,6 +176,7 @@ Partial Friend Class FRM_DATIGENERALI
         Dim CaptureScreen As New System.Drawing.Bitmap(WebBrowser1.ClientRectangle.Width - 18, WebBrowser1.ClientRectangle.Height - 18)
         Dim GraphcisImage As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(CaptureScreen)
         GraphcisImage.CopyFromScreen(WebBrowser1.PointToScreen(New System.Drawing.Point(0, 0)), New System.Drawing.Point(0, 0), New System.Drawing.Size(WebBrowser1.Width - 18, WebBrowser1.Height - 18))
+        GraphcisImage.Dispose()
         Return CaptureScreen
     End Function
 
