@@ -220,7 +220,7 @@ err_:
         Passo = Strumenti(Strumento).Passo / 100
         If Passo = 0 Then
             GMsgBox(Lr(844), MsgBoxStyle.Information, Nothing)
-
+            Exit Sub
         End If
 
 
@@ -253,7 +253,7 @@ err_:
 
         ' Without blow counts, the number of steps comes from the depth and the step, rounded up.
         If UBound(ProvaX(ProvaCorrente).NColpi) = 0 Then
-            s2 = Int(ProvaX(ProvaCorrente).Prof * 100 / Passo + 0.99)
+            s2 = Int(ProvaX(ProvaCorrente).Prof / Passo + 0.99)
         Else
             s2 = UBound(ProvaX(ProvaCorrente).NColpi)
 
