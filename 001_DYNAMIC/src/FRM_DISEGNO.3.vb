@@ -36,6 +36,7 @@ Partial Friend Class FRM_DISEGNO
         CoefCorrelazione = Strumenti(IndiceStrumento).Coefcorrelaznspt
         If passo = 0 Then
             Call GMsgBox(Lr(844, ir(10676)), MsgBoxStyle.Information, Nothing)
+            Exit Sub
         End If
 
         Il = UBound(ProvaX(Provacorrente).strati, 1)
