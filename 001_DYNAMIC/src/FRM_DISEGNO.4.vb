@@ -40,7 +40,7 @@ Partial Friend Class FRM_DISEGNO
         N = CollSezione(1)
         ascisse(1) = 0
         Quote(1) = ProvaX(N).VertCad.z
-        tutti_a_zero = True
+        tutti_a_zero = (Quote(1) = 0)
         For i = 2 To Dimensioni Step 1
             col = CollSezione(i)
             NumCol = CollSezione(i - 1)
@@ -327,7 +327,7 @@ Partial Friend Class FRM_DISEGNO
     End Sub
 
     Public Sub mnuesporta_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuesporta.Click
-        ' From here on, any runtime error in this routine is skipped silently.
+        ' Until the export starts, any runtime error in this routine is skipped silently.
         On Error Resume Next
         Dim i As Integer
         Dim sFilename As String
@@ -341,9 +341,10 @@ Partial Friend Class FRM_DISEGNO
         oDialog.InitialDirectory = My.Application.Info.DirectoryPath & ax.ir(52881)
         oDialog.Filter = ax.ir(52919)
         oDialog.FileName = sFilename
-        oDialog.ShowDialog(Me)
+        If oDialog.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Exit Sub
         If Len(oDialog.FileName) = 0 Then Exit Sub  'Controllo se ha inserito il nome del file
         sFilename = (oDialog.FileName)
+        On Error GoTo ErroreEsporta
         ' The first filter writes EDP; any other filter index writes XML.
         Select Case oDialog.FilterIndex
             Case 1
@@ -352,6 +353,9 @@ Partial Friend Class FRM_DISEGNO
                 CreaFileXML(sFilename)
         End Select
         oDialog = Nothing
+        Exit Sub
+ErroreEsporta:
+        MessageBox.Show(Err.Description, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
     End Sub
 
