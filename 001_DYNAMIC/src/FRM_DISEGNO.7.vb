@@ -11,9 +11,10 @@ Partial Friend Class FRM_DISEGNO
     ''' block lists one value for every segment of that layer; the values are not averaged.
     ''' </summary>
     Public Sub CreaFileXML(ByRef NomeFile As String)
-        ' Any failing statement is skipped and execution goes on, so a run that hits errors can
-        ' still produce a partial file.
-        On Error Resume Next
+        ' A failing statement is skipped and execution goes on, except for errors from opening,
+        ' writing or closing the file, which end the export and reach the caller.
+        On Error GoTo ErrEsporta
+        Dim exEsporta As Exception
         Dim stratiProva As Main_Mod.Strato()
         Dim ns As Short
         Dim pp As Short
@@ -292,6 +293,15 @@ Partial Friend Class FRM_DISEGNO
         ' The channel from FreeFile stays taken until this close. It is only reached when the file
         ' was opened.
         Call FileClose(pp)
+        Exit Sub
+
+ErrEsporta:
+        exEsporta = Err.GetException()
+        If TypeOf exEsporta Is System.IO.IOException OrElse TypeOf exEsporta Is System.UnauthorizedAccessException Then
+            Call FileClose(pp)
+            Throw exEsporta
+        End If
+        Resume Next
 
 
     End Sub
