@@ -44,6 +44,7 @@ Partial Class FRM_DISEGNO
                 ProvaXPasso(i) = ProvaXPasso(i + 1)
             Next i
             ReDim Preserve ProvaXPasso(c - 1)
+            If Provacorrente > c - 1 Then Provacorrente = CShort(c - 1)
             ReDim CollSezione(0)
             Dim i32 As Integer = 0
             Call Redraw(canvasVD, 1, i32)
