@@ -212,6 +212,8 @@ Partial Friend Class FRM_DISEGNO
                     ' A left-button drag on other objects previews a red line from the picked knot
                     ' to the cursor.
                     tmpObj = canvasVD.dwLine(obj(CurObj).Vert(CurKnot).X, obj(CurObj).Vert(CurKnot).Y, X, Y, Color.Red.ToArgb())
+                    canvasVD.GetCad().RemoveLastObject()
+                    VD.dwTempLines(New List(Of GCadLine) From {tmpObj})
                 ElseIf CurKnot <> -1 Then
                     obj(CurObj).Vert(CurKnot).X = X
                     obj(CurObj).Vert(CurKnot).Y = Y
