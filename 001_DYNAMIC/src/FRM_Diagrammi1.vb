@@ -45,11 +45,13 @@ Friend Class FRM_Diagrammi1
             .dwCLS()
 
             For JAnalysis = 1 To UBound(ProvaX)
+                If ProvaX(JAnalysis).Selected Then
                 Call FillMatrix_S(JAnalysis, PassoStrumento, Rivestimento, Me.CanvasVD)
 
-                Call Class_VD.SetLayout("Analysis" & CStr(JAnalysis))
+                Call Class_VD.SetLayout("Chart" & CStr(JAnalysis))
 
                 Call Draw_Mod(CanvasVD, JAnalysis, PassoStrumento, Rivestimento, 0, 0, False, False, True)
+                End If
 
 
             Next JAnalysis
@@ -132,6 +134,7 @@ Friend Class FRM_Diagrammi1
 
         Next iProva
 
+        Dim JScelto As Short = JAnalysis
 
         With Me.CanvasVD
             .dwCLS()
@@ -150,6 +153,7 @@ Friend Class FRM_Diagrammi1
                 End If
 
             Next JAnalysis
+            JAnalysis = JScelto
             ' Zooming after the loop fits all drawn charts at once.
             Call .DwZoomAll()
 
