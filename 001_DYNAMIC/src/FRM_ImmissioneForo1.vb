@@ -187,7 +187,7 @@ Friend Class FRM_ImmissioneForo1
             FGStrati.Cursor = System.Windows.Forms.Cursors.IBeam
         End If
 
-        If FGStrati.Col = 10 Then
+        If FGStrati.MouseCol = 10 Then
             Dim str As String = FGStrati.GetUserData(FGStrati.MouseRow, 10)
             toolTip1.SetToolTip(FGStrati, str)
         Else
@@ -249,8 +249,12 @@ Friend Class FRM_ImmissioneForo1
         Shift = (e.Modifiers = Keys.Control)
         With FGStrati
             If e.KeyCode = Keys.Enter Then
-                ' Only this row is recomputed after a gamma edit.
-                If FGStrati.Col = 2 Then RicalcolaValorin60(FGStrati.Row)
+                ' This row and the rows below it are recomputed after a gamma edit.
+                If FGStrati.Col = 2 Then
+                    For I = FGStrati.Row To UBound(ProvaX(Provacorrente).strati)
+                        RicalcolaValorin60(I)
+                    Next I
+                End If
             ElseIf e.KeyCode = Keys.Delete Then '46 = Canc
                 For I = .Row To .RowSel
                     For J = .Col To .ColSel
@@ -261,7 +265,7 @@ Friend Class FRM_ImmissioneForo1
                 My.Computer.Clipboard.Clear()
                 For I = .Row To .RowSel
                     For J = .Col To .ColSel
-                        s = s & FGStrati.Item(I, J) & vbCrLf
+                        s = s & FGStrati.Item(I, J) & Chr(9)
                     Next J
                     s = s & vbCrLf
                 Next I
@@ -270,7 +274,7 @@ Friend Class FRM_ImmissioneForo1
                 My.Computer.Clipboard.Clear()
                 For I = .Row To .RowSel
                     For J = .Col To .ColSel
-                        s = s & FGStrati.Item(I, J) & vbCrLf
+                        s = s & FGStrati.Item(I, J) & Chr(9)
                     Next J
                     s = s & vbCrLf
                 Next I
@@ -357,7 +361,10 @@ Friend Class FRM_ImmissioneForo1
             End If
             ' This runs after column 2 is written, because CalcoloCN reads gamma from that column.
             If .Col = 3 Or .Col = 4 Or .Col = 5 Then
-                RicalcolaValorin60(FGStrati.Row)
+                Dim I As Integer
+                For I = FGStrati.Row To UBound(ProvaX(Provacorrente).strati)
+                    RicalcolaValorin60(I)
+                Next I
             End If
 
         End With
