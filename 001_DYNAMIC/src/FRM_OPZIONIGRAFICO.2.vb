@@ -87,8 +87,8 @@ Partial Class FRM_OPZIONIGRAFICO
             .SelectedIndex = OpzChart_VistaStratigrafia
         End With
         '*** data ***
-        If ScalaColori.Colore1 = 0 Then ScalaColori.Colore1 = &H80FF80
-        If ScalaColori.Colore2 = 0 Then ScalaColori.Colore2 = &H80FF
+        If ScalaColori.Colore1 = 0 Then ScalaColori.Colore1 = System.Drawing.ColorTranslator.FromOle(&H80FF80).ToArgb
+        If ScalaColori.Colore2 = 0 Then ScalaColori.Colore2 = System.Drawing.ColorTranslator.FromOle(&H80FF).ToArgb
         If ScalaColori.NrColori = 0 Then ScalaColori.NrColori = 15
         _Pic1_1.BackColor = Color.FromArgb(ScalaColori.Colore1)
         _Pic1_2.BackColor = Color.FromArgb(ScalaColori.Colore2)
@@ -322,8 +322,9 @@ Partial Class FRM_OPZIONIGRAFICO
             With CommonDialog
                 .FileName = ""
                 .Filter = ir(76749)
-                .ShowDialog(Me)
-                TextNomeFileFirme.Text = .FileName
+                If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    TextNomeFileFirme.Text = .FileName
+                End If
             End With
         End Using
 
@@ -418,15 +419,19 @@ Partial Class FRM_OPZIONIGRAFICO
 
     Private Sub _Pic1_1_Click(sender As Object, e As EventArgs) Handles _Pic1_1.Click
         Dim clr As New ColorDialog
-        clr.ShowDialog(Me)
-        _Pic1_1.BackColor = clr.Color
+        clr.Color = _Pic1_1.BackColor
+        If clr.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            _Pic1_1.BackColor = clr.Color
+        End If
         clr.Dispose()
     End Sub
 
     Private Sub _Pic1_2_Click(sender As Object, e As EventArgs) Handles _Pic1_2.Click
         Dim clr As New ColorDialog
-        clr.ShowDialog(Me)
-        _Pic1_2.BackColor = clr.Color
+        clr.Color = _Pic1_2.BackColor
+        If clr.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            _Pic1_2.BackColor = clr.Color
+        End If
         clr.Dispose()
 
     End Sub
