@@ -239,6 +239,7 @@ Friend Class FRM_Preferenze
         If Not FileExists(nome_File) Then Exit Sub
         With Me.USER_OPZ
             FileOpen(FF, nome_File, OpenMode.Input)
+            Try
             While Not EOF(FF) = True
                 num2 = LineInput(FF)
                 occorrenza = InStr(num2, ax.ir(11825))
@@ -305,7 +306,9 @@ Friend Class FRM_Preferenze
                     End Select
                 End If
             End While
-            FileClose(FF)
+            Finally
+                FileClose(FF)
+            End Try
         End With
     End Sub
 
