@@ -70,8 +70,10 @@ Public Class FRM_RASTER
 
 
             Me.TBimg.Text = OFD.FileName
-            ' The old image is disposed before it is replaced so its memory is released.
-            If Not imgCorrente Is Nothing Then imgCorrente.Dispose() : imgCorrente = Nothing
+            ' The old image is disposed before it is replaced so its memory is released, unless a
+            ' raster entry still uses it.
+            If Not imgCorrente Is Nothing AndAlso Not ImmagineCondivisa(imgCorrente) Then imgCorrente.Dispose()
+            imgCorrente = Nothing
             imgCorrente = LoadImageNoLock(OFD.FileName)
         End Using
 
@@ -131,6 +133,16 @@ Public Class FRM_RASTER
                 End If
             Next
             Dim idx As Integer = UBound(RastObj)
+            If CurObj <> 0 Then
+                idx = 0
+                For i = 1 To UBound(RastObj)
+                    If RastObj(i).Text = obj(CurObj).Text Then idx = i : Exit For
+                Next
+                If idx = 0 Then
+                    idx = UBound(RastObj) + 1
+                    ReDim Preserve RastObj(idx)
+                End If
+            End If
             ' Only a new object takes the origin from TBX/TBY. An existing selected object keeps
             ' its first vertex.
             If CurObj = 0 Then
@@ -148,10 +160,11 @@ Public Class FRM_RASTER
             If RastObj(idx).pic IsNot Nothing AndAlso RastObj(idx).pic IsNot imgCorrente Then RastObj(idx).pic.Dispose()
 
             RastObj(idx).pic = LoadImageNoLock(imgChoosed)
+            RastObj(idx).Text = imgChoosed
 
 
-            obj(CurObj).W = imgCorrente.Width * moltiplicatore
-            obj(CurObj).h = imgCorrente.Height * moltiplicatore
+            obj(CurObj).W = RastObj(idx).pic.Width * moltiplicatore
+            obj(CurObj).h = RastObj(idx).pic.Height * moltiplicatore
             obj(CurObj).Text = imgChoosed
 
             obj(CurObj).Risoluzione = 1
@@ -161,6 +174,13 @@ Public Class FRM_RASTER
 
         End If
     End Sub
+
+    Private Function ImmagineCondivisa(ByVal img As Image) As Boolean
+        For i = 0 To UBound(RastObj)
+            If RastObj(i).Pic Is img Then Return True
+        Next
+        Return False
+    End Function
 
     Private Sub BtnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnCancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
