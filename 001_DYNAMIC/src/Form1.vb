@@ -24,6 +24,11 @@ Public Class Form1
         Zoom = 18
         Lato = 800
 
+        If WebView IsNot Nothing Then
+            Me.Controls.Remove(WebView)
+            WebView.Dispose()
+        End If
+
         WebView = New WebView2()
         WebView.Dock = DockStyle.None               ' lasciamo manuale
         ' Placed far outside the form so the page loads without being seen, while the control
@@ -60,6 +65,8 @@ Public Class Form1
             ' double quotes.
             If result <> """complete""" Then
                 MessageBox.Show("Caricamento non completato", "Attenzione")
+                WebView.Dispose()
+                Me.Controls.Remove(WebView)
                 Return
             End If
 
@@ -118,6 +125,8 @@ Public Class Form1
             Me.Controls.Remove(WebView)
         Else
             MessageBox.Show("Caricamento fallito", "Attenzione")
+            WebView.Dispose()
+            Me.Controls.Remove(WebView)
         End If
 
     End Sub
