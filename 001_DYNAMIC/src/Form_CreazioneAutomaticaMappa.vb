@@ -133,7 +133,7 @@ Public Class Form_CreazioneAutomaticaMappa
                     If full.Width <> 0 AndAlso full.Height <> 0 Then
                         ' L'area utile è centrata: (gap,gap) to (gap+lato, gap+lato)
                         ' Ritagliare quell'area per riempire un bitmap LatoInPixel x LatoInPixel
-                        Dim cropped As New Bitmap(Me.LatoInPixel, Me.LatoInPixel)
+                        Using cropped As New Bitmap(Me.LatoInPixel, Me.LatoInPixel)
                         Using g As Graphics = Graphics.FromImage(cropped)
                             ' Only the central square from (HtmlGap, HtmlGap) is kept, e.g.
                             ' (200,200) to (1000,1000) for 800 pixels.
@@ -143,7 +143,10 @@ Public Class Form_CreazioneAutomaticaMappa
                         Using outStream As New MemoryStream()
                             cropped.Save(outStream, Imaging.ImageFormat.Png)
                             outStream.Seek(0, SeekOrigin.Begin)
-                            Me.Image = DirectCast(Bitmap.FromStream(outStream), Bitmap)
+                            Using loaded = Bitmap.FromStream(outStream)
+                                Me.Image = New Bitmap(loaded)
+                            End Using
+                        End Using
                         End Using
                     End If
                 End Using
