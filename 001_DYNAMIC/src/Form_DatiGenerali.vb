@@ -98,11 +98,11 @@ Public Class Form_DatiGenerali
             Try
                 Dim latoOriginale As Single = lato
                 Dim ZoomCalcolato As Double = CalcolaZoomBing(ValR(TextWGS84Lat.Text), 800, lato)
-                While (Module_Draw.Zoom > 20)
+                While (ZoomCalcolato > 20)
                     lato += 1
                     ZoomCalcolato = CalcolaZoomBing(ValR(TextWGS84Lat.Text), 800, lato)
                 End While
-                Dim dlg_Mappa = New Form_CreazioneAutomaticaMappa(TextWGS84Lat.Text, TextWGS84Long.Text, ZoomCalcolato, 800)
+                Using dlg_Mappa = New Form_CreazioneAutomaticaMappa(TextWGS84Lat.Text, TextWGS84Long.Text, ZoomCalcolato, 800)
                 dlg_Mappa.ShowDialog()
                 ' If the side was widened, the 800-pixel image is cropped back to the requested
                 ' area. For example, a 200 m side widened to 250 m gives ceil(800 * 200 / 250) =
@@ -134,6 +134,13 @@ Public Class Form_DatiGenerali
                         CurObj = NewObj(9, 0)
                         ' inserisce il punto angolare
                         NewVert(CurObj, mom1 - (lato / 2), mom2 - (lato / 2))
+                    Else
+                        For j = LBound(RastObj) To UBound(RastObj)
+                            If RastObj(j).Text = nom Then
+                                iNUM = j
+                                Exit For
+                            End If
+                        Next
                     End If
                     obj(CurObj).DistanzaReale = dlg_Mappa.Image.Width
                     obj(CurObj).Distanzamisurata = lato
@@ -151,9 +158,11 @@ Public Class Form_DatiGenerali
                     MessageBox.Show(Lr(nErr, sStr), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Return False
                 End If
+                End Using
             Catch ex As Exception
-                ' The error is only written to the console. No message is shown to the user.
+                ' The error is written to the console and shown to the user.
                 Console.WriteLine($"{ex.Message}")
+                MessageBox.Show(Lr(5012, "Attention, technical problem with the service") & Environment.NewLine & ex.Message, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End Try
         End If
