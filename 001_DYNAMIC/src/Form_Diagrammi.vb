@@ -106,7 +106,7 @@ Public Class Form_Diagrammi
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(Me, ex.Message)
         End Try
 
     End Sub
@@ -114,9 +114,9 @@ Public Class Form_Diagrammi
     Private Sub Form_Diagrammi_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The overlay covers the form whenever the version is not FULL.
         DormetoTrial.DemoOverlay.Cover(Me, ClassRegistrazione.VersioneGPA_WP <> ClassRegistrazione.EVersion.FULL, Translate().CurrentLanguage)
-        ' Raises SelectedIndexChanged, which draws the first listed test. Index 1 exists only if
-        ' at least one test was listed.
-        cbProve.SelectedIndex = 1
+        ' Raises SelectedIndexChanged, which draws the first listed test, or the comparison when
+        ' no test was listed.
+        cbProve.SelectedIndex = If(cbProve.Items.Count > 1, 1, 0)
     End Sub
 
     Private Sub check_Istogrammi_CheckedChanged(sender As Object, e As EventArgs) Handles check_Istogrammi.CheckedChanged
@@ -213,6 +213,7 @@ uscita:
         Select Case e.Button
             Case MouseButtons.Right
                 Dim cms As New ContextMenuStrip
+                AddHandler cms.Closed, Sub() BeginInvoke(New Action(AddressOf cms.Dispose))
                 Dim tsZT As New ToolStripMenuItem(ZoomTuttoToolStripMenuItem.Text)
                 AddHandler tsZT.Click, AddressOf ZoomTuttoToolStripMenuItem_Click
                 Dim tsZL As New ToolStripMenuItem(ZoomLarghezzaToolStripMenuItem.Text)
