@@ -29,7 +29,7 @@ Public Class Form_Mappa
 
     Public Sub New(latlong As String)
 
-        Me.New(latlong.Replace("(", "").Replace(")", ""), latlong, "")
+        Me.New(latlong.Replace("(", "").Replace(")", ""), latlong.Replace("(", "").Replace(")", ""), "")
         ' Overrides the 1 set by the chained constructor, so on Shown the place text is searched
         ' instead of the connection string being opened.
         Me.ricercaAllAvvio = 2
