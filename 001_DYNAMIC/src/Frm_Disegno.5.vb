@@ -31,6 +31,7 @@ Partial Friend Class FRM_DISEGNO
             KFile = FreeFile()
 
             FileOpen(KFile, NomeFileEDA, OpenMode.Output)
+            Try
 
 
             For Ns = 1 To UBound(ProvaX)
@@ -163,7 +164,9 @@ Partial Friend Class FRM_DISEGNO
 
             Next
 
-            FileClose(KFile)
+            Finally
+                FileClose(KFile)
+            End Try
 
         End If
     End Sub
