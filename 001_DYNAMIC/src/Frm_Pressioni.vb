@@ -75,7 +75,7 @@ Friend Class FRM_PRESSIONI
             .Item(0, 3) = Lr(777, "") & " (" & UnitUser.Lc
             ' JLetture is still 0 here, so columns 4 to 7 get their titles in the header row.
             .Item(JLetture, 4) = "Peso Unità di Volume" & Lr(925, " (kN/m3)")
-            .Item(JLetture, 5) = "Peso Unità di Volume Saturo" & Lr(927, " (kN/m2)")
+            .Item(JLetture, 5) = "Peso Unità di Volume Saturo" & Lr(925, " (kN/m3)")
             .Item(JLetture, 6) = "Coesione non Drenata" & Lr(927, " (kN/m2)")
             .Item(JLetture, 7) = "Au" & Lr(927, " (kN/m2)")
             For JLetture = 1 To UBound(ProvaX(JAnalysis).NColpi)
@@ -151,7 +151,7 @@ Friend Class FRM_PRESSIONI
             For J = 1 To NSpessore Step 1
                 .Item(J, 1) = ProvaX(JAnalysis).NColpi(J)
                 Nc = CShort(Val(Replace(CStr(.Item(J, 1)), "|", "")))
-                Pam = CSng(Val(Replace(CStr(.Item(J, 0)), "|", "")))
+                Pam = CSng(Replace(CStr(.Item(J, 0)), "|", ""))
 
                 ResDinamic_Pamm(IndiceStrumento, Cf, Pam, NSpessore, Nc, RD, L, s, Szi, QIAmm, False)
 
