@@ -29,7 +29,7 @@ Partial Friend Class Frm_Strati
 	''' </summary>
 	Private Sub Calcolo_ResD_Vmed(ByRef R1 As Integer, ByRef r2 As Integer, Optional ByRef Deb As Boolean = False)
 		' After an error the message is shown and Resume Next goes on with the statement after the
-		' failing one, so one bad row does not stop the others.
+		' failing one, so one bad row does not stop the others. A row that failed keeps its old values.
 		On Error GoTo ERR_CMD
 
 		Dim I As Integer
@@ -42,11 +42,13 @@ Partial Friend Class Frm_Strati
 
 		Dim TipoInd As Short
 		Dim NRtg As Integer
+		Dim RigaErrata As Boolean
 
 		With Fg2
 			' This is the last row index, not the row count.
 			NRtg = .Rows.Count - 1
 			For I = R1 To r2
+				RigaErrata = False
 				TipoInd = CShort(ValR(.Item(I, 1)))
 				' A negative type leaves the whole sub. Later rows keep their old values and
 				' ValoriMedi is not called.
@@ -55,6 +57,7 @@ Partial Friend Class Frm_Strati
 
 
 				ResDinamic_Pamm(IndiceStrumento, DatiG_Coeff_Sicurezza, DatiG_Resist_Dinam, NRtg, TipoInd, ResDin, PasDin, VelOnds, VelV, DinEff, Deb)
+				If RigaErrata Then Continue For
 
 				.Item(I, 2) = Format(ResDin, Num_Format)
 				' Pressure and wave velocity are scaled by the user unit factor, but the
@@ -72,6 +75,7 @@ Partial Friend Class Frm_Strati
 		Exit Sub
 ERR_CMD:
 		GMsgBox(Err.Description, MsgBoxStyle.Information, Nothing)
+		RigaErrata = True
 		Resume Next
 
 	End Sub
