@@ -22,8 +22,8 @@ Partial Friend Class Frm_Strati
         Dim DevStandNcolpi, DevStandNspt As Single
         Dim SommaQuad_varNcolpi, SommaQuad_varNspt As Single
         Dim i, A As Short
-        Dim NcolpiSicuri() As Short
-        Dim NsptSicuri() As Short
+        Dim NcolpiSicuri() As Single
+        Dim NsptSicuri() As Single
         Dim NumeroLettureSicure As Short
         Dim indice_spessore As Single
         Dim RidCorrelazione As Single
@@ -288,6 +288,7 @@ PROC_ERR:
         Dim QuotaFalda As Single
         Dim Zrif As Single
         Dim I, J As Integer
+        Dim DentroFalda As Boolean
         Dim Sigma, s_primo, R As Single
         Dim Spessore(Numstrati) As Single
         Dim GammaUmido(Numstrati) As Single
@@ -313,15 +314,17 @@ PROC_ERR:
             z = (strati(I - 1).z + strati(I).z) / 2 * 100
             Call CalcPress(Spessore, GammaUmido, GammaSaturo, Numstrati, z, Zrif, QuotaFalda * 100, Sigma, s_primo, R)
 
-            ' A midpoint outside a groundwater interval gets effective stress equal to total
+            ' A midpoint outside every groundwater interval gets effective stress equal to total
             ' stress.
+            DentroFalda = (UBound(Qfalda) < 1)
             For J = 1 To UBound(Qfalda)
-                If z < Qfalda(J).Qi * 100 Or z > Qfalda(J).Qs * 100 Then
-                    s_primo = Sigma
-                    R = 0
-
-                End If
+                If z >= Qfalda(J).Qi * 100 And z <= Qfalda(J).Qs * 100 Then DentroFalda = True
             Next J
+            If Not DentroFalda Then
+                s_primo = Sigma
+                R = 0
+
+            End If
             strati(I).Sigma = Sigma
             strati(I).Sigmap = s_primo
         Next I
@@ -384,7 +387,7 @@ PROC_ERR:
             ElseIf FG3.GetCellCheck(i, 4) = C1.Win.FlexGrid.CheckEnum.Checked Then
                 strati(i).TipoTerr = 1
             End If
-            strati(i).Clay_Fraction = Val(FG3(i, 9))
+            strati(i).Clay_Fraction = ValR(FG3(i, 9))
             strati(i).colore = ColorTranslator.ToOle(Flex_Get_Colore(FG3, i, 10))
             strati(i).descrizione = FG3(i, 11)
             strati(i).pathretini = FG3(i, 12)
