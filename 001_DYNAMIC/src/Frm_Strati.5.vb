@@ -162,7 +162,7 @@ Partial Class Frm_Strati
 
                 ' Maps the reading depth to the whole-unit slot of Coefcorrelaznspt. IProf 2.3
                 ' gives 3, and IProf 3.0 stays 3.
-                Iptot = Int(IProf + 0.99)   'profondita intera
+                Iptot = Math.Min(Int(IProf + 0.99), UBound(Coefcorrelaznspt))   'profondita intera
                 t2 = ProvaX(JAnalysis).NColpi(I) * Coefcorrelaznspt(Iptot)
                 Fg2(I, 5) = t2.ToString("#0.0")   'Nkt
             Next
