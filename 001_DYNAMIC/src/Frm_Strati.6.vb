@@ -63,7 +63,8 @@ Partial Friend Class Frm_Strati
         Dim Al As Single, z2 As Single
         Dim Prof(), y(), yp() As Single
 
-        np = FG3.Rows.Count
+        np = FG3.Rows.Count - 1
+        I = np
         For K = 1 To np
             If Not IsNumeric(FG3(K, 1)) Then
                 I = K - 1
@@ -98,14 +99,18 @@ Partial Friend Class Frm_Strati
         If Sigmapalda = 3200000.0! Then Sigmapalda = 0
         If Presefalda = False Then Sigmapalda = 0
         CalcPress(Prof, y, yp, I, zi * 100, DeltaP, Sigmapalda * 100, R, Sigmap, P)
-        ' If zi lies outside any one water table interval, Sigmap is replaced by R and P is
+        ' If zi lies outside every water table interval, Sigmap is replaced by R and P is
         ' zeroed.
+        Dim Infalda As Boolean = False
         For J = 1 To UBound(qfalda)
-            If zi * 100 < qfalda(J).Qi * 100 Or zi * 100 > qfalda(J).Qs * 100 Then
-                Sigmap = R
-                P = 0
+            If zi * 100 >= qfalda(J).Qi * 100 And zi * 100 <= qfalda(J).Qs * 100 Then
+                Infalda = True
             End If
         Next J
+        If Not Infalda And UBound(qfalda) >= 1 Then
+            Sigmap = R
+            P = 0
+        End If
         R = R
         Sigmap = Sigmap
         CN = 1
@@ -193,10 +198,10 @@ Partial Friend Class Frm_Strati
         ElseIf QsPu > 0.7 Then
             Litologia = Lr(943, "")
         ElseIf QsPu > 0.4 Then
-            Litologia = Lr(943, "")
+            Litologia = Lr(944, "")
         ElseIf QsPu > 0.25 Then
             Litologia = Lr(945, "")
-        ElseIf QsPu < 0.25 Then
+        ElseIf QsPu <= 0.25 Then
             Litologia = Lr(946, "")
         End If
         Litologia_presunta = Litologia
@@ -264,7 +269,7 @@ Partial Friend Class Frm_Strati
     Public Sub mnucolore_Click(sender As Object, e As EventArgs) Handles mnucolore.Click
         Dim CD1 As ColorDialog = New ColorDialog()
         CD1.Color = FG3.BackColor
-        CD1.ShowDialog(Me)
+        If CD1.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         With FG3
             .Row = .RowSel
             .Col = 10
@@ -378,7 +383,7 @@ Partial Friend Class Frm_Strati
             TableLayoutPanel1.RowStyles(1).Height = x
         End If
 
-        My.Settings.GridLayerHeighth = x
+        My.Settings.GridLayerHeighth = TableLayoutPanel1.RowStyles(1).Height
         My.Settings.Save()
 
 
