@@ -32,7 +32,7 @@ Partial Friend Class Frm_Strati
                     ' NumMaxRighe becomes the last row before the first empty number in column 1.
                     ' If no such row is found, it stays 0 and nothing is shifted.
                     For i = 1 To FG3.Rows.Count - 1
-                        If FG3(i, 1).ToString = "" Then
+                        If Convert.ToString(FG3(i, 1)) = "" Then
                             NumMaxRighe = i - 1
                             Exit For
                         End If
@@ -52,7 +52,7 @@ Partial Friend Class Frm_Strati
                     ' Layers are renumbered 1, 2, 3 and so on. Rows whose number is empty stay
                     ' empty.
                     For j = 1 To NumMaxRighe
-                        If FG3(j, 1).ToString <> "" Then
+                        If Convert.ToString(FG3(j, 1)) <> "" Then
                             FG3(j, 1) = j
                         End If
                     Next
@@ -100,7 +100,8 @@ Partial Friend Class Frm_Strati
             ElseIf e.KeyCode = Keys.V And ctrl Then
                 Flex_Copia_Incolla_Seleziona(FG3, OPERAZIONEFLEX.flxINCOLLA, False)
             ElseIf e.KeyCode = Keys.Insert Then            'Inserisce
-                For i = 1 To .Rows.Count
+                NumMaxRighe = .Rows.Count - 1
+                For i = 1 To .Rows.Count - 1
                     If FG3(i, 1) = "" Then
                         NumMaxRighe = i - 1
                         Exit For
@@ -108,6 +109,7 @@ Partial Friend Class Frm_Strati
                 Next
                 ' verifico ci sono righe da spostare
                 r = .RowSel - .Row + 1
+                If NumMaxRighe + r > .Rows.Count - 1 Then .Rows.Count = NumMaxRighe + r + 1
                 ' Rows are shifted from the bottom up so that none is overwritten before it is
                 ' copied. For example, with rows 2 to 3 selected, r is 2 and rows 2 to N move to 4
                 ' to N+2. Column 0 is left in place.
@@ -115,12 +117,14 @@ Partial Friend Class Frm_Strati
                     For i = 1 To .Cols.Count - 1
                         FG3(j + r, i) = FG3(j, i)
                     Next
+                    Call Flex_AssegnaRetino(FG3, j + r, 10, Flex_Get_Immagine(FG3, j, 10))
                 Next
 
                 For j = .Row To .RowSel
                     For i = 1 To .Cols.Count - 1
                         FG3(j, i) = ""
                     Next
+                    .SetCellImage(j, 10, Nothing)
                 Next
 
                 ' Renumbering includes the blank rows just opened.
@@ -139,6 +143,7 @@ Partial Friend Class Frm_Strati
 
         '-----------------------------------------------------------------------
 Errore:
+        skip = False
         Call GMsgBox(Err.Description, MsgBoxStyle.Information, Nothing)
     End Sub
     Private Sub VD_MouseMove(sender As Object, e As MouseEventArgs) Handles VD.MouseMove
@@ -205,9 +210,7 @@ Errore:
 
                                 ' The texture is laid over a white fill.
                                 Call Flex_AssegnaColore(FG3, e.Row, e.Col, Color.White)
-                                Using img As New IO.MemoryStream(IO.File.ReadAllBytes(LowerPathFile))
-                                    .SetCellImage(e.Row, e.Col, Image.FromStream(img))
-                                End Using
+                                .SetCellImage(e.Row, e.Col, Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(LowerPathFile))))
 
                                 ' The path is kept in column 12 alongside the image.
                                 .Item(.Row, 12) = frm2.FileName
