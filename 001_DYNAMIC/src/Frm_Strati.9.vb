@@ -100,7 +100,7 @@ Partial Friend Class Frm_Strati
                     ' scaling by plscala/100; e.g. PosV 250, origin 50, plscala 100 gives 200.
                     valore = ((PosV - YOrigineGrafici) * (plscala / 100))
                     Dim MinimoPasso As Single = PassoStrumento / 100 'Minimo del passo
-                    If MinimoPasso > 0 Then valore = (valore / MinimoPasso) * MinimoPasso
+                    If MinimoPasso > 0 Then valore = Math.Round(valore / MinimoPasso) * MinimoPasso
                     'Inserisci Quota
                     '-------------Aggiorno testo nella tabella in base alla quota inserita-----------------
                     Dim ii As Integer
