@@ -113,9 +113,11 @@ Partial Public Class MDIFORM1
 
             ' The first line only sets the separator. The file is then closed and read again from
             ' the start, so this line is also parsed as data.
-            StrScpt = LineInput(LineNum)   ' Legge la prima riga di testo (formato di importazione)
-
-            FileClose(LineNum)
+            Try
+                StrScpt = LineInput(LineNum)   ' Legge la prima riga di testo (formato di importazione)
+            Finally
+                FileClose(LineNum)
+            End Try
 
             If InStr(StrScpt, "") > 0 Then strSeparator = "" ' Tabulazione
 
@@ -137,6 +139,7 @@ Partial Public Class MDIFORM1
 
             ' Arrays are 1-based and index 0 stays unused. Errnum ends up as the number of lines
             ' read.
+            Try
             Do Until EOF(LineNum)
                 Dim Arr
                 StrScpt = LineInput(LineNum)   ' Legge una riga di testo
@@ -148,8 +151,9 @@ Partial Public Class MDIFORM1
                 Prof(Errnum) = Arr(0)
                 qc(Errnum) = Arr(1)
             Loop
-
-            FileClose(LineNum)
+            Finally
+                FileClose(LineNum)
+            End Try
 
             'Ora i dati sono nei due array Prof e qc (di ordine 1 a errnum)
 
