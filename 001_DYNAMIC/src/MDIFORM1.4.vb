@@ -301,7 +301,7 @@ Partial Public Class MDIFORM1
                     FRM_COMPARE.Show()
                     Exit Sub
                 Case 3122
-                    Stop
+                    If Debugger.IsAttached Then Stop
                 Case 961
                     ShellExecuteEntryGPA_WP(Me.Handle.ToInt32, "")
                     Exit Sub
