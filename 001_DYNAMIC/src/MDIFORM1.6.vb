@@ -92,9 +92,9 @@ Partial Public Class MDIFORM1
 				MaxMin(IngM)
 				Redraw(FRM_DISEGNO.canvasVD, 1, 0, False)
 				FRM_DISEGNO.canvasVD.Zoom(ir(106077), 0, 0, 0, 0)
-				OpenDoc.Dispose()
 			End If
 		End With
+		OpenDoc.Dispose()
 	End Sub
 
 	Friend Sub Save_i_Click()
@@ -274,7 +274,7 @@ ExitSub:
 																ByRef ForeColor_Renamed As Object) As Short
 
 		''For Automatic Saving
-		backcolor_Renamed = GetSetting_D(ir(106112), "")
+		backcolor_Renamed = Val(GetSetting_D(ir(106112), ""))
 		ForeColor_Renamed = GetSetting_D(ir(106159), "")
 		SaveAutomatic = False
 		' Val gives 0 for text that is not numeric. A value outside the Short range raises an
@@ -324,6 +324,7 @@ ExitSub:
 	End Sub
 	Private Sub mnupdf_Click()
 		On Error Resume Next
+		If GetActiveMDIChild() Is Nothing Then Exit Sub
 
 		If GetActiveMDIChild().Name.ToUpper() = ir(106314) Then
 			CObj(GetActiveMDIChild()).canvasVD.Pdf()
