@@ -819,7 +819,7 @@ Module Main_Mod
             Next
         End If
         file.WriteLine(prova.SiglaProva & "")
-        file.WriteLine(prova.Note & "")
+        file.WriteLine(Correggi(prova.Note) & "")
         If prova.Vert Is Nothing Then
             file.WriteLine("")
         Else
@@ -1023,11 +1023,11 @@ Module Main_Mod
         FilePut(nf, NumElementi)
         FilePut(nf, Module_CategorieSuolo.ProvaXCat)
         FilePut(nf, Module_Modello_Draw.OpzioniModello)
-        ReDim Module_Draw.RastObjWriter(UBound(Module_Draw.RastObj))
+        ReDim Module_Draw.RastObjWriter(If(Module_Draw.RastObj Is Nothing, 0, UBound(Module_Draw.RastObj)))
         Dim j As Short
         Dim licenza As String
         Dim bytes() As Byte
-        For j = 1 To CShort(UBound(Module_Draw.RastObj))
+        For j = 1 To CShort(UBound(Module_Draw.RastObjWriter))
             Module_Draw.RastObjWriter(j).Text = Module_Draw.RastObj(j).Text
             Module_Draw.RastObjWriter(j).Pic = GetBytesFromPicture(Module_Draw.RastObj(j).Pic)
         Next
@@ -1080,9 +1080,8 @@ Module Main_Mod
     End Function
 
     Public Function GetPictureFromBytes(ByRef B() As Byte) As Image
-        Using ms As New MemoryStream(B)
-            Return Image.FromStream(ms)
-        End Using
+        Dim ms As New MemoryStream(B)
+        Return Image.FromStream(ms)
     End Function
 
     Public Sub OpenDocument(ByRef File As String)
@@ -1929,7 +1928,7 @@ Module Main_Mod
     End Function
 
     Public Function NucleoOpenDocument(ByRef fName As String, ByRef numFile As Integer) As Boolean
-        Dim NumFondazP, NumFondaz, NumProve, NumSezioni, NumStrumenti, NumElementi, NumRaster As Short
+        Dim NumFondazP, NumFondaz, NumProve, NumSezioni, NumStrumenti, NumElementi, NumRaster, NumCategorie As Short
         Dim Metodo, LenLicenza As Integer
         Dim nf As Integer
         Dim e As Short
@@ -1939,6 +1938,7 @@ Module Main_Mod
         Dim Licenza() As Byte
         nf = numFile
         FileOpen(nf, fName, OpenMode.Binary, OpenAccess.Read)
+        Try
         FileGet(nf, Intestazione)
         FileGet(nf, DatiG)
         FileGet(nf, NumProve)
@@ -1968,6 +1968,7 @@ Module Main_Mod
             ReDim NuoviStrumenti(NumStrumenti)
             FileGet(nf, NuoviStrumenti)
             FileGet(nf, NumElementi)
+            NumCategorie = NumElementi
             ReDim Module_CategorieSuolo.ProvaXCat(NumElementi)
             FileGet(nf, Module_CategorieSuolo.ProvaXCat)
             FileGet(nf, Module_Modello_Draw.OpzioniModello)
@@ -2042,13 +2043,17 @@ Module Main_Mod
         End If
 Fine:
         FileClose(nf)
+        Catch ex As Exception
+            FileClose(nf)
+            Throw
+        End Try
         If MetodoCalcoloNSPT < 0 Or MetodoCalcoloNSPT > 7 Then
             MetodoCalcoloNSPT = StatNcolpi.stat_Media
         End If
         If NumStrumenti > 0 And NumStrumenti < 100 AndAlso NuoviStrumenti(1).Coefcorrelaznspt <> 0 Then
             Strumenti = NuoviStrumenti
         End If
-        If NumElementi > 1000 Or NumElementi = 0 Then
+        If NumCategorie > 1000 Or NumCategorie = 0 Then
             ReDim Module_CategorieSuolo.ProvaXCat(0)
         End If
         Module_Draw.MaxMin(Module_Draw.IngM)
@@ -2424,7 +2429,7 @@ Fine:
 
         'Terreni Coesivi
         With ColorLitosTable(2)
-            .Num = 6
+            .Num = 7
             .TipoTerr = Lr(934, "")
             .Descrizione(1) = Lr(927, "")
             .IntervalloN(1).e1 = 30
@@ -2442,23 +2447,23 @@ Fine:
             .IntervalloN(4).e1 = 50
             .IntervalloN(4).E2 = 60
             .Color(4) = 5091427
-            .Descrizione(4) = Lr(929, "")
-            .IntervalloN(4).e1 = 60
-            .IntervalloN(4).E2 = 70
-            .Color(4) = 8509777
-            .Descrizione(5) = Lr(930, "")
-            .IntervalloN(5).e1 = 70
-            .IntervalloN(5).E2 = 80
-            .Color(5) = 7587162
-            .Descrizione(6) = Lr(931, "")
-            .IntervalloN(6).e1 = 80
-            .IntervalloN(6).E2 = 200
-            .Color(6) = 5292348
+            .Descrizione(5) = Lr(929, "")
+            .IntervalloN(5).e1 = 60
+            .IntervalloN(5).E2 = 70
+            .Color(5) = 8509777
+            .Descrizione(6) = Lr(930, "")
+            .IntervalloN(6).e1 = 70
+            .IntervalloN(6).E2 = 80
+            .Color(6) = 7587162
+            .Descrizione(7) = Lr(931, "")
+            .IntervalloN(7).e1 = 80
+            .IntervalloN(7).E2 = 200
+            .Color(7) = 5292348
 
         End With
         'Terreni Misti
         With ColorLitosTable(3)
-            .Num = 4
+            .Num = 5
             .TipoTerr = Lr(424, "")
             .Descrizione(1) = Lr(924, "")
             .IntervalloN(1).e1 = 0
@@ -2476,10 +2481,10 @@ Fine:
             .IntervalloN(4).e1 = 15
             .IntervalloN(4).E2 = 20
             .Color(4) = 14077554
-            .Descrizione(4) = Lr(930, "")
-            .IntervalloN(4).e1 = 50
-            .IntervalloN(4).E2 = 100
-            .Color(4) = 11904855
+            .Descrizione(5) = Lr(930, "")
+            .IntervalloN(5).e1 = 50
+            .IntervalloN(5).E2 = 100
+            .Color(5) = 11904855
         End With
         With OpzChart
             .ColorIstogramma = &H8000000F
@@ -2869,7 +2874,7 @@ error_:
                 Client.Port = CInt(hostPort)
                 Client.Host = hostName
                 Client.EnableSsl = True
-                Client.Timeout = 500
+                Client.Timeout = 100000
 
                 MessageMail.From = New MailAddress(mailFrom)
                 MessageMail.To.Add(mailTo)
@@ -2888,6 +2893,7 @@ error_:
                     GMsgBox("", MsgBoxStyle.ApplicationModal, Nothing)
                 Catch ex As Exception
                     GMsgBox(ex.ToString(), MsgBoxStyle.ApplicationModal, Nothing)
+                    Return False
                 End Try
                 Return True
             End Using
