@@ -138,6 +138,7 @@ Friend Module Module_BarraStatoTexInfo
         '
         If System.IO.File.Exists(prgpath) Then
             Process.Start(prgpath)
+            Return 1
         End If
 
     End Function
