@@ -113,8 +113,8 @@ Module Module_Coesivi
             CC = Lr(3103, ir(58883))
             Ci = ir(58924)
         ElseIf Nsptm > 30 Then
-            CC = ir(58953)
-            Ci = Lr(3104, ir(59913))
+            CC = Lr(3104, ir(59913))
+            Ci = ir(58953)
         End If
 
     End Sub
@@ -590,9 +590,9 @@ Module Module_Coesivi
             Case Method_Cu.TERZAGHI_PECK_1948
                 For i = 1 To UBound(strati)
                     CuConsist_TerZaghiPecK(strati(i).NsptMedio, violo, violino)
-                    ' Cu is taken from the text Ci set by CuConsist_TerZaghiPecK through implicit
-                    ' conversion, whereas the step version converts it with ValR.
-                    strati(i).P_Coesivi.Cu = violino
+                    ' Cu is taken from the text Ci set by CuConsist_TerZaghiPecK, converted with
+                    ' ValR as in the step version.
+                    strati(i).P_Coesivi.Cu = ValR(violino)
                     strati(i).P_Coesivi.Correlazione.CorCu = ir(40577)
                 Next
 
