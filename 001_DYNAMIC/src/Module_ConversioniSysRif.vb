@@ -38,8 +38,9 @@ Module Module_ConversioniSysRif
 
         Dim ans As Double = PI / 4 + LatGrd * GRD_TO_RAD / 2
         ' Mercator y = R·ln(tan(π/4 + φ/2)). The clamp keeps Tan finite at 90°, where y tops out
-        ' near 13.8 × 6,356,751 ≈ 8.8e7, inside Integer range. Only the upper end is clamped.
+        ' near 13.8 × 6,356,751 ≈ 8.8e7, inside Integer range. Both ends are clamped.
         If ans >= PI / 2 Then ans = PI / 2 - 0.000001
+        If ans <= 0 Then ans = 0.000001
         ans = Log(Tan(ans))
         LatGrdToMm = CType(ans * R_TERRA_M, Integer)
 
@@ -49,6 +50,7 @@ Module Module_ConversioniSysRif
 
         Dim ans As Double = PI / 4 + GmsToRad(LatGms) / 2
         If ans >= PI / 2 Then ans = PI / 2 - 0.000001
+        If ans <= 0 Then ans = 0.000001
         ans = Log(Tan(ans))
         LatGmsToMm = CType(ans * R_TERRA_M, Integer)
 
@@ -498,7 +500,7 @@ GESTIONE_errori:
     ''' <summary>
     ''' UTMZone must start with the zone number and carry the band after a separator.
     ''' </summary>
-    Public Sub UTMtoLL(ReferenceEllipsoid As Integer, UTMNorthing As Double, UTMEasting As Double, UTMZone As String, lat As Double, lng As Double)
+    Public Sub UTMtoLL(ReferenceEllipsoid As Integer, UTMNorthing As Double, UTMEasting As Double, UTMZone As String, ByRef lat As Double, ByRef lng As Double)
 
         If EllipsoidT(1).Name = "" Then Ellipsoid()
 
@@ -539,7 +541,7 @@ GESTIONE_errori:
         N1 = equatorialRadius / Sqrt(1 - eccentricitySquared * Sin(phi1Rad) * Sin(phi1Rad))
         T1 = Tan(phi1Rad) * Tan(phi1Rad)
         C1 = ep2 * Cos(phi1Rad) * Cos(phi1Rad)
-        R1 = equatorialRadius * (1 - eccentricitySquared) / (1 - eccentricitySquared * Pow(Sin(phi1Rad) * Sin(phi1Rad), 1.5))
+        R1 = equatorialRadius * (1 - eccentricitySquared) / Pow(1 - eccentricitySquared * Sin(phi1Rad) * Sin(phi1Rad), 1.5)
         ' D = 0 at easting 500000, which leaves lat = phi1Rad and lng = longOrigin.
         D = (E - falseEasting) / (N1 * k0)
 
