@@ -156,8 +156,8 @@ Module Module_Draw
         On Error Resume Next
 
         ' Min starts very large so the first point always lowers it.
-        IngM.Max.X = 0
-        IngM.Max.Y = 0
+        IngM.Max.X = -3200000000.0#
+        IngM.Max.Y = -3200000000.0#
         IngM.Min.X = 3200000000.0#
         IngM.Min.Y = 3200000000.0#
 
@@ -290,7 +290,7 @@ Module Module_Draw
                         Testo = Testo & .Note & Environment.NewLine
                     End If
 
-                    p.dwPrintToRect(Testo, .Vert(1).X + r + 0.2, .Vert(1).Y + (.DimensioneForo + .DimensioneForo * 0.3), 0, 0, OpzChart.DimensioneFont1, 0, 0, 0)
+                    p.dwPrintToRect(Testo, .Vert(1).X + .DimensioneForo + 0.2, .Vert(1).Y + (.DimensioneForo + .DimensioneForo * 0.3), 0, 0, OpzChart.DimensioneFont1, 0, 0, 0)
 
                 End If
 
@@ -303,7 +303,7 @@ Module Module_Draw
             ' short of the upper bound.
             Try
                 k = CollSezione(i)
-                If k <= ProvaX.GetUpperBound(0) Then
+                If k <= ProvaX.GetUpperBound(0) AndAlso CollSezione(i + 1) <= ProvaX.GetUpperBound(0) Then
                     x1 = ProvaX(k).Vert(1).X
                     y1 = ProvaX(k).Vert(1).Y
                     k = CollSezione(i + 1)
@@ -438,7 +438,7 @@ Module Module_Draw
             y1 = P1.Y
             x2 = P1.X
             Y2 = P3.Y + r
-            l = p.dwLine(x1, y1, x2, Y2, 0)
+            l = p.dwLine(x1 / plscala, y1 / plscala, x2 / plscala, Y2 / plscala, 0)
             Module_Utilities.Dispose(l)
 
 
@@ -485,7 +485,7 @@ Module Module_Draw
             x2 = P3.X - r
             Y2 = P1.Y
 
-            l = p.dwLine(x1, y1, x2, Y2, 0)
+            l = p.dwLine(x1 / plscala, y1 / plscala, x2 / plscala, Y2 / plscala, 0)
             Module_Utilities.Dispose(l)
 
             If P2.X > P3.X Then
@@ -499,7 +499,7 @@ Module Module_Draw
             x2 = P3.X - r
             Y2 = P2.Y
 
-            l = p.dwLine(x1, y1, x2, Y2, 0)
+            l = p.dwLine(x1 / plscala, y1 / plscala, x2 / plscala, Y2 / plscala, 0)
             Module_Utilities.Dispose(l)
             x1 = P3.X
             y1 = P1.Y
@@ -686,7 +686,7 @@ Module Module_Draw
                             ' object is drawn as a closed outline.
                             P1 = .Vert(1)
 
-                            p.dwLine(P1.X, P1.Y, P2.X, P2.Y, obj(N).Color)
+                            If .nv > 1 Then p.dwLine(P1.X, P1.Y, P2.X, P2.Y, obj(N).Color)
 
                         End If
 
