@@ -469,6 +469,7 @@ Module Module_DrawChart
             ' Integer conversion rounds to nearest, with halves to even. For example, 40 gives a
             ' step of 4 with ticks 4 * 23.5 / 40 = 2.35 units apart, and 25 gives 2.
             Dim maxNtemp As Integer = MaxColpi / 10
+            If maxNtemp = 0 Then maxNtemp = 5
 
             plx = maxNtemp * Larghezza / MaxColpi
 
@@ -569,14 +570,16 @@ Module Module_DrawChart
                                 Ptemp(I2).x(5) = plxmis
                                 Ptemp(I2).Y(5) = OrizzPoint2
                             Next
-                            For i3 = 1 To UBound(Ptemp) - 1
+                            For i3 = 1 To UBound(Ptemp)
                                 Canvas.dwLine(Ptemp(i3).x(1), Ptemp(i3).Y(1), Ptemp(i3).x(1), Ptemp(i3).Y(2), ProvaX(Nprova).ColoreProva)
                                 Canvas.dwLine(Ptemp(i3).x(4), Ptemp(i3).Y(4), Ptemp(i3).x(3), Ptemp(i3).Y(3), ProvaX(Nprova).ColoreProva)
 
                                 If i3 > 1 Then
                                     Canvas.dwLine(Ptemp(i3 - 1).x(4), Ptemp(i3 - 1).Y(4), Ptemp(i3).x(3), Ptemp(i3).Y(3), ProvaX(Nprova).ColoreProva)
                                 End If
-                                Canvas.dwLine(Ptemp(i3).x(4), Ptemp(i3).Y(4), Ptemp(i3 + 1).x(3), Ptemp(i3 + 1).Y(3), ProvaX(Nprova).ColoreProva)
+                                If i3 < UBound(Ptemp) Then
+                                    Canvas.dwLine(Ptemp(i3).x(4), Ptemp(i3).Y(4), Ptemp(i3 + 1).x(3), Ptemp(i3 + 1).Y(3), ProvaX(Nprova).ColoreProva)
+                                End If
                             Next
 
 
@@ -1297,8 +1300,7 @@ Module Module_DrawChart
                 Canvas.dwLine(OrizzPoint - 0.1, OrizzPoint2, OrizzPoint, OrizzPoint2, 0)
             Next 'FINE del ciclo di riempimento della matrice dei nrcolpi
 
-            If OpzChart.VistaGrafici <> 2 Then
-                If MaxCpenetrometria = 0 Then Exit Sub
+            If OpzChart.VistaGrafici <> 2 AndAlso MaxCpenetrometria <> 0 Then
 
                 ' Color.FromArgb reads the top byte as alpha, so a plain RGB value would draw
                 ' fully transparent. When that byte is 0 it is forced to 255, for example &H0000FF
@@ -1609,6 +1611,7 @@ Module Module_DrawChart
         Dim Rw As Short
 
         ' The layers are the rows before the first non-numeric depth in column 0.
+        Numstrati = FG3.Rows.Count - 1
         For Rw = 1 To FG3.Rows.Count - 1
             If Not IsNumeric(FG3(Rw, 0)) Then
                 Numstrati = Rw - 1
@@ -1693,7 +1696,7 @@ Module Module_DrawChart
             If Path.GetExtension(PathTexture(Rw)) = ir(45887) Then
                 Dim myPathTexture As String = PathTexture(Rw).Replace(ir(45887), ir(46088))
                 If System.IO.File.Exists(myPathTexture) Then
-                    Stop
+                    PathTexture(Rw) = myPathTexture
                 End If
             End If
         Next
@@ -1789,7 +1792,7 @@ Module Module_DrawChart
             If Path.GetExtension(PathTexture(I)) = ir(46166) Then
                 Dim myPathTexture As String = PathTexture(I).Replace(ir(46166), ir(46186))
                 If System.IO.File.Exists(myPathTexture) Then
-                    Stop
+                    PathTexture(I) = myPathTexture
                 End If
             End If
         Next
