@@ -109,16 +109,17 @@ Module Module_FlexC1
     End Sub
 
     Public Sub Flex_SaveGrid(ByRef Grid As C1FlexGrid)
-        Dim dlg As New SaveFileDialog
+        Using dlg As New SaveFileDialog
 
 
         dlg.Filter = ir(11875)
         Dim fr As String
 
-        dlg.ShowDialog()
+        If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         fr = dlg.FileName
         Flex_salvaE(Grid, fr)
+        End Using
 
     End Sub
 
@@ -197,7 +198,9 @@ Module Module_FlexC1
             FG.SetCellImage(r, c, Nothing)
             ' The old image is cleared first, and the new one is loaded from the file on every
             ' call.
-            FG.SetCellImage(r, c, New Bitmap(texture))
+            Using img As New Bitmap(texture)
+                FG.SetCellImage(r, c, New Bitmap(img))
+            End Using
             s.BackColor = Col
 
             FG.SetCellStyle(r, c, s)
@@ -242,9 +245,8 @@ Module Module_FlexC1
     End Sub
 
     Public Sub Flex_AssegnaColore(ByRef FG As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, Col As System.Drawing.Color)
-        ' The style name depends only on r, so calls for different columns of the same row use the
-        ' same name.
-        Dim s As CellStyle = FG.Styles.Add(r.ToString())
+        ' The style name joins row and column, so each cell gets its own style.
+        Dim s As CellStyle = FG.Styles.Add(r.ToString & ir(11967) & c.ToString)
         s.BackColor = Col
         FG.SetCellStyle(r, c, s)
     End Sub
@@ -252,7 +254,7 @@ Module Module_FlexC1
     Public Sub Flex_AssegnaColore(ByRef FG As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal r1 As Integer, ByVal c1 As Integer,
                                   ByVal Col As System.Drawing.Color)
 
-        Dim s As CellStyle = FG.Styles.Add(r.ToString())
+        Dim s As CellStyle = FG.Styles.Add(r.ToString & ir(11967) & c.ToString & ir(11967) & r1.ToString & ir(11967) & c1.ToString)
         s.BackColor = Col
 
         ' An error, such as a cell out of range, ends the loop silently. Cells already set keep
@@ -274,7 +276,7 @@ Module Module_FlexC1
     Public Sub Flex_AssegnaColore(ByRef FG As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal r1 As Integer,
                                   ByVal c1 As Integer, ByVal ColBk As System.Drawing.Color, ByVal ColFor As System.Drawing.Color)
 
-        Dim s As CellStyle = FG.Styles.Add(r.ToString())
+        Dim s As CellStyle = FG.Styles.Add(r.ToString & ir(11967) & c.ToString & ir(11967) & r1.ToString & ir(11967) & c1.ToString & ir(11967) & ColFor.ToArgb().ToString)
         s.BackColor = ColBk
         s.ForeColor = ColFor
 
@@ -344,11 +346,11 @@ Module Module_FlexC1
                     If Intestazione = True Then
                         cnt = ""
                         My.Computer.Clipboard.Clear()
-                        ' The header line takes row 0 from column 1 on. Its cells are joined by
+                        ' The header line takes row 0 for the selected columns. Its cells are joined by
                         ' the same separator used for data, and the last one is followed by the
                         ' row terminator. The selection clip is then appended after it.
-                        For indextemp = 1 To .Cols.Count - 1
-                            If indextemp <> .Cols.Count - 1 Then
+                        For indextemp = Math.Min(.Col, .ColSel) To Math.Max(.Col, .ColSel)
+                            If indextemp <> Math.Max(.Col, .ColSel) Then
                                 cnt = cnt & Replace(gr1x.Item(0, indextemp), ir(12018), ir(12060)) & ir(12058)
                             Else
                                 cnt = cnt & Replace(gr1x.Item(0, indextemp), ir(12018), ir(12060)) & ir(12018)
