@@ -63,10 +63,13 @@ Module Module_Geolocalizzazione
     ''' <returns>Array contenente coordinate x, y e quota</returns>
     Friend Function WGS84ToCadCoord(latcad As Double, longcad As Double, quotacad As Double) As Double()
         'Da WGS84 (4326) a cad
-        Dim baseut2 As UniversalTransverseMercator = WGS84_to_UTM(latcad, longcad)
         ' This is the inverse of CadCoordToWGS84. Here, a 0,0 origin is converted like any other
         ' point.
         Dim baseut As UniversalTransverseMercator = WGS84_to_UTM(DatiG.GetLatitude, DatiG.GetLongitude)
+        ' The point is projected in the origin's UTM zone so both eastings share one grid.
+        Dim coordPunto As New Coordinate(latcad, longcad)
+        coordPunto.Lock_UTM_MGRS_Zone(baseut.LongZone)
+        Dim baseut2 As UniversalTransverseMercator = coordPunto.UTM
         ' Rounding to 2 decimals keeps centimetres, so a round trip can shift a point by up to
         ' 0.005 m.
         Dim xcad As Double = Math.Round(baseut2.Easting - baseut.Easting, 2)

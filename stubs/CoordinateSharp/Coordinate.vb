@@ -18,9 +18,22 @@ Namespace CoordinateSharp
         End Sub
         Public ReadOnly Property Latitude As CoordinatePart
         Public ReadOnly Property Longitude As CoordinatePart
+        Private _lockedZone As Integer
+
+        ''' <summary>Makes UTM use zone 1..60 instead of the point's own zone; False (and no lock) for any other number.</summary>
+        Public Function Lock_UTM_MGRS_Zone(zoneNumber As Integer) As Boolean
+            If zoneNumber < 1 OrElse zoneNumber > 60 Then Return False
+            _lockedZone = zoneNumber
+            Return True
+        End Function
+
+        Public Sub Unlock_UTM_MGRS_Zone()
+            _lockedZone = 0
+        End Sub
+
         Public ReadOnly Property UTM As UniversalTransverseMercator
             Get
-                Return UniversalTransverseMercator.FromLatLong(Latitude.DecimalDegree, Longitude.DecimalDegree)
+                Return UniversalTransverseMercator.FromLatLong(Latitude.DecimalDegree, Longitude.DecimalDegree, _lockedZone)
             End Get
         End Property
     End Class
@@ -57,7 +70,8 @@ Namespace CoordinateSharp
                         (15 * e4 / 256 + 45 * e6 / 1024) * Sin(4 * phi) - 35 * e6 / 3072 * Sin(6 * phi))
         End Function
 
-        Friend Shared Function FromLatLong(lat As Double, lon As Double) As UniversalTransverseMercator
+        ' lockedZone 1..60 projects in that zone; 0 takes the point's own zone.
+        Friend Shared Function FromLatLong(lat As Double, lon As Double, Optional lockedZone As Integer = 0) As UniversalTransverseMercator
             If lat < -80 OrElse lat > 84 Then Throw New ArgumentOutOfRangeException(NameOf(lat), "UTM covers latitudes -80..84")
             lon = ((lon + 180) Mod 360 + 360) Mod 360 - 180
             Dim zone As Integer = CInt(Floor((lon + 180) / 6)) + 1
@@ -74,8 +88,9 @@ Namespace CoordinateSharp
                     zone = 37
                 End If
             End If
+            If lockedZone > 0 Then zone = lockedZone
             Dim band As Char = Bands(Min(19, CInt(Floor((lat + 80) / 8))))
-            Dim phi As Double = lat * PI / 180, dl As Double = (lon - (zone * 6 - 183)) * PI / 180
+            Dim phi As Double = lat * PI / 180, dl As Double = (((lon - (zone * 6 - 183)) Mod 360 + 540) Mod 360 - 180) * PI / 180
             Dim n As Double = A / Sqrt(1 - E2 * Sin(phi) ^ 2), t As Double = Tan(phi) ^ 2, c As Double = EP2 * Cos(phi) ^ 2
             Dim q As Double = dl * Cos(phi)
             Dim x As Double = K0 * n * (q + (1 - t + c) * q ^ 3 / 6 + (5 - 18 * t + t * t + 72 * c - 58 * EP2) * q ^ 5 / 120) + 500000
