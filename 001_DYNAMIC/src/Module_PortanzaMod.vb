@@ -78,7 +78,7 @@ Module Module_PortanzaMod
                     SettCorreFalda = 6.8
                 ElseIf NsptMedio < 30 Then
                     SettCorreFalda = 1.6
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorreFalda = 0.88
                 End If
 
@@ -86,7 +86,7 @@ Module Module_PortanzaMod
                     SettCorrePk = 10.2
                 ElseIf NsptMedio < 30 Then
                     SettCorrePk = 2.4
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorrePk = 1.32
                 End If
 
@@ -95,14 +95,14 @@ Module Module_PortanzaMod
                     SettCorreFalda = 5.0
                 ElseIf NsptMedio < 30 Then
                     SettCorreFalda = 1.2
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorreFalda = 0.68
                 End If
                 If NsptMedio < 10 Then
                     SettCorrePk = 7.5
                 ElseIf NsptMedio < 30 Then
                     SettCorrePk = 1.8
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorrePk = 1.02
                 End If
 
@@ -111,14 +111,14 @@ Module Module_PortanzaMod
                     SettCorreFalda = 3.46
                 ElseIf NsptMedio < 30 Then
                     SettCorreFalda = 0.93
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorreFalda = 0.46
                 End If
                 If NsptMedio < 10 Then
                     SettCorrePk = 5.2
                 ElseIf NsptMedio < 30 Then
                     SettCorrePk = 1.4
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorrePk = 0.7
                 End If
 
@@ -127,14 +127,14 @@ Module Module_PortanzaMod
                     SettCorreFalda = 2.85
                 ElseIf NsptMedio < 30 Then
                     SettCorreFalda = 0.73
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorreFalda = 0.41
                 End If
                 If NsptMedio < 10 Then
                     SettCorrePk = 4.27
                 ElseIf NsptMedio < 30 Then
                     SettCorrePk = 1.09
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorrePk = 0.61
                 End If
 
@@ -143,14 +143,14 @@ Module Module_PortanzaMod
                     SettCorreFalda = 2.67
                 ElseIf NsptMedio < 30 Then
                     SettCorreFalda = 0.66
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorreFalda = 0.33
                 End If
                 If NsptMedio < 10 Then
                     SettCorrePk = 4.01
                 ElseIf NsptMedio < 30 Then
                     SettCorrePk = 0.99
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorrePk = 0.5
                 End If
 
@@ -159,14 +159,14 @@ Module Module_PortanzaMod
                     SettCorreFalda = 1.9
                 ElseIf NsptMedio < 30 Then
                     SettCorreFalda = 0.5
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorreFalda = 0.26
                 End If
                 If NsptMedio < 10 Then
                     SettCorrePk = 2.85
                 ElseIf NsptMedio < 30 Then
                     SettCorrePk = 0.75
-                ElseIf NsptMedio > 30 Then
+                ElseIf NsptMedio >= 30 Then
                     SettCorrePk = 0.4
                 End If
 
@@ -220,19 +220,19 @@ Module Module_PortanzaMod
         a = ax.ir(17385)
         s1 = PressAmmisSub - PesoMedio * Immorsamento * 0.1
 
-        ' The multiplier is fixed: 0.77 * log10(20) is about 1.002, so NL stays close to
-        ' NsptMedio.
-        NL = NsptMedio * (0.77 * Module_ParametriSismici.Log10(20.0))
+        ' The multiplier is 0.77 * log10(20 / overburden), with the overburden taken at
+        ' QuotaRifNspt.
+        NL = NsptMedio * (0.77 * Module_ParametriSismici.Log10(20.0 / (PesoMedio * QuotaRifNspt * 0.1)))
 
         Cd = 1
         ' Cw is capped at 1.
-        If (0.5 + 0.5 * (ProfFalda / Immorsamento + Larghezza)) <= 1 Then
-            Cw = 0.5 + 0.5 * (ProfFalda / Immorsamento + Larghezza)
+        If (0.5 + 0.5 * (ProfFalda / (Immorsamento + Larghezza))) <= 1 Then
+            Cw = 0.5 + 0.5 * (ProfFalda / (Immorsamento + Larghezza))
         Else
             Cw = 1
         End If
         ' The Single result is stored in a String parameter, so the caller receives its text form.
-        Cedimento = 2.6 * (2 * s1 / NL) * ((2 * Larghezza / (Larghezza + 0.3)) ^ 2) * Cd * 1
+        Cedimento = 2.6 * (2 * s1 / NL) * ((2 * Larghezza / (Larghezza + 0.3)) ^ 2) * Cd / Cw
 
         TensAmmissibile = 1 / (2.6 / NL * ((2 * Larghezza / (Larghezza + 0.3)) ^ 2) * Cd * 1 * 0.8)
 
@@ -298,9 +298,9 @@ Module Module_PortanzaMod
 
         ' The corrected count switches formula at PesoMedio * QuotaRifNspt = 0.732.
         If PesoMedio * QuotaRifNspt >= 0.732 Then
-            NCorre = 4 * NsptMedio / 3.25 + 1.024 * PesoMedio * QuotaRifNspt
+            NCorre = 4 * NsptMedio / (3.25 + 1.024 * PesoMedio * QuotaRifNspt)
         Else
-            NCorre = 4 * NsptMedio / 1 + 4.097 * PesoMedio * QuotaRifNspt
+            NCorre = 4 * NsptMedio / (1 + 4.097 * PesoMedio * QuotaRifNspt)
         End If
 
         ' The square root below needs a non-negative argument. If the ratio is negative, Cd, Cw,
@@ -443,6 +443,9 @@ Module Module_PortanzaMod
         ElseIf QuotainfAcq >= 0 And QuotaSupAcq = -100000 Then
             Zstrato = SPazioProva.strati(jstrato).z
             Spess = Zstrato - QuotainfAcq
+        ElseIf QuotainfAcq = -100000 And QuotaSupAcq >= 0 Then
+            Zstrato = QuotaSupAcq
+            Spess = QuotaSupAcq - Quotainf
         Else
             Exit Sub
         End If
