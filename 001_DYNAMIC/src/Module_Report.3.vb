@@ -243,6 +243,7 @@ Partial Module Module_Report
 
             ' The bound comes from NColpiRivestimento, which was sized above to match NColpi.
             NrighePr = UBound(ProvaX(Jprova).NColpiRivestimento)
+            If DatiG_Coeff_Sicurezza <= 0 Then DatiG_Coeff_Sicurezza = 20
             For i = 1 To NrighePr
 
 
