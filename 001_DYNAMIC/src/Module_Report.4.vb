@@ -75,6 +75,7 @@ Partial Module Module_Report
       If altezza_originale > 0 Then
         If altezza_originale > larghezza_miniatura Then altezza_miniatura = larghezza_miniatura / altezza_originale
       End If
+      Immagine.Dispose()
       StampaF(TXTextControl1, "", True, False, 0, 0)
 
     End If
@@ -171,12 +172,12 @@ Partial Module Module_Report
       StampaF(TXTextControl1, "", True, False, 0, 0)
     End If
 
-    ' Any exception ends the loop over the tests without a message. The tests not yet printed
-    ' are dropped, and the headers, footers and index below are still added.
-    Try
+    ' An exception in one test is shown in a message and the loop goes on with the next test.
+    ' The headers, footers and index below are still added.
 
       'CICLO DELLE PROVE
       For Jprova = 1 To UBound(ProvaX)
+      Try
         ' Keeps the form responsive while the tests are being written.
         Application.DoEvents()
         If ProvaX(Jprova).TipoElaborazione = 0 Then
@@ -235,11 +236,12 @@ Partial Module Module_Report
 
           End If
         End If
-      Next
 
-    Catch ex As Exception
-      'Fine al ciclo delle prove
-    End Try
+      Catch ex As Exception
+        'Fine al ciclo delle prove
+        MsgBox(ex.Message)
+      End Try
+      Next
 
     Try
       'AGGIUNGE HEADER E FOOTER SU TUTTE LE PAGINE DEL DOCUMENTO
