@@ -141,8 +141,8 @@ Partial Module Module_Report
         ' Only the five categories matched above have a description printed.
         If j > 0 Then
             S = ir(130947) & TerrenoCategoriaNTC2018(j).Categoria & ir(124799) & TerrenoCategoriaNTC2018(j).Descrizione
+            Call StampaF(tx, S, False, False, 0, 0)
         End If
-        Call StampaF(tx, S, False, False, 0, 0)
 
     End Sub
 
@@ -295,8 +295,8 @@ Partial Module Module_Report
         End Select
         If j Then
             S = ir(124829) & TerrenoCategoria(j).Categoria & ir(104301) & TerrenoCategoria(j).Descrizione
+            Call StampaF(tx, S, False, False, 0, 0)
         End If
-        Call StampaF(tx, S, False, False, 0, 0)
 
     End Sub
     Public Sub RelazioneCalcoloTeoria()
