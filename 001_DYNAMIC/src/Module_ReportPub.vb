@@ -131,7 +131,7 @@ Module Module_ReportPub
         Catch ex As Exception
             ColoreIntestazione = System.Drawing.Color.White
         End Try
-        If ColoreIntestazione = System.Drawing.Color.Black Then
+        If ColoreIntestazione.ToArgb() = System.Drawing.Color.Black.ToArgb() Then
             ColoreIntestazione = System.Drawing.Color.White
         End If
 
