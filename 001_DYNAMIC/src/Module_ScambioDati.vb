@@ -36,8 +36,11 @@ Module Module_ScambioDati
         ' File number 1 is fixed, so no other file may be open under that number during this call.
         FileOpen(1, FileName, OpenMode.Binary, OpenAccess.Write)
 
-        FilePut(1, DataExchange)
-        FileClose(1)
+        Try
+            FilePut(1, DataExchange)
+        Finally
+            FileClose(1)
+        End Try
 
     End Sub
 
@@ -49,9 +52,11 @@ Module Module_ScambioDati
         Dim tmp As System.ValueType = New DataExchangeST
         FileOpen(1, FileName, OpenMode.Binary, OpenAccess.Read)
 
-        FileGet(1, tmp)
-
-        FileClose(1)
+        Try
+            FileGet(1, tmp)
+        Finally
+            FileClose(1)
+        End Try
 
         dataexcangeclr = CType(tmp, DataExchangeST)
 
