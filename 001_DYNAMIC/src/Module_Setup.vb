@@ -270,6 +270,7 @@ Module Module_Setup
         If Not FileExists(NomeFileSetup) Then ColorLitosTable = SetupGenerale.ColorLitosTable : OpzTabellaSintetica = SetupGenerale.OpzTabellaSintetica : Setup_Dinamic() : Exit Sub ' no setup file to read: the program's defaults
 
         FileOpen(mFn, NomeFileSetup, OpenMode.Binary, OpenAccess.Read)
+        Try
 
         ' Fields are read in exactly the order Save_Setup writes them, each with its stored
         ' layout. Reordering, adding, removing or retyping a field here or in any stored structure
@@ -301,7 +302,9 @@ Module Module_Setup
 
         OpzioniModelloR = OpzioniModello
 
-        FileClose(mFn)
+        Finally
+            FileClose(mFn)
+        End Try
 
         ' A zero instrument ID is replaced by 103.
         If ID_StrumentoPreferito = 0 Then ID_StrumentoPreferito = 103
