@@ -173,10 +173,13 @@ Module Module_Texture
         If File Is Nothing Then Exit Sub
 
         ' Image.FromFile keeps the file open until the image is disposed.
-        Image1.Image = Image.FromFile(File)
+        If Image1.Image IsNot Nothing Then Image1.Image.Dispose()
+        Using fileImg As Image = Image.FromFile(File)
+            Image1.Image = New Bitmap(fileImg)
+        End Using
         namefil = System.IO.Path.GetFileName(File)
 
-        IMG.Images.Add(namefil, Image1.Image)
+        IMG.Images.Add(namefil, New Bitmap(Image1.Image))
         Lv.LargeImageList = IMG
         Lv.SmallImageList = IMG
 
@@ -194,10 +197,13 @@ Module Module_Texture
 
         If File Is Nothing Then Exit Sub
 
-        Image1.Image = Image.FromFile(File)
+        If Image1.Image IsNot Nothing Then Image1.Image.Dispose()
+        Using fileImg As Image = Image.FromFile(File)
+            Image1.Image = New Bitmap(fileImg)
+        End Using
         namefil = System.IO.Path.GetFileName(File)
 
-        IMG.Images.Add(namefil, Image1.Image)
+        IMG.Images.Add(namefil, New Bitmap(Image1.Image))
         Lv.LargeImageList = IMG
         If Len(Dex) = 0 Then Dex = namefil
 
