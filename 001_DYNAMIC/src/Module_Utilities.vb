@@ -28,9 +28,10 @@ Module Module_Utilities
     End Sub
 
     Public Sub Notify(ByVal title As String, ByVal nIco As Icon, ByVal message As String)
-        ' The tray icon exists only for this call, because Using disposes it as soon as
-        ' ShowBalloonTip returns.
-        Using notice As NotifyIcon = New NotifyIcon()
+        ' The tray icon is disposed once its balloon is closed or clicked.
+        Dim notice As NotifyIcon = New NotifyIcon()
+        AddHandler notice.BalloonTipClosed, Sub(s, e) notice.Dispose()
+        AddHandler notice.BalloonTipClicked, Sub(s, e) notice.Dispose()
             notice.Icon = nIco
             notice.Visible = True
             notice.BalloonTipTitle = title
@@ -38,7 +39,6 @@ Module Module_Utilities
             notice.BalloonTipIcon = ToolTipIcon.Info
             notice.Text = title
             notice.ShowBalloonTip(2000)
-        End Using
     End Sub
 
     Public Sub HorJustify(ByRef t As GCadText, val As Class_VD.VdConstHorJust)
@@ -56,7 +56,8 @@ Module Module_Utilities
                 ElseIf Not t.CAD.InvertOrigin AndAlso t.Angle = 90 Then
                     t.InsertPoint.y = t.InsertPoint.y - t.CAD.TextWidth(t.Text, t.Height) * 0.5
                 Else
-                    Stop
+                    t.InsertPoint.x = t.InsertPoint.x - t.CAD.TextWidth(t.Text, t.Height) * 0.5 * Math.Cos(t.Angle * Math.PI / 180)
+                    t.InsertPoint.y = t.InsertPoint.y - t.CAD.TextWidth(t.Text, t.Height) * 0.5 * Math.Sin(t.Angle * Math.PI / 180)
                 End If
 
             Case Class_VD.VdConstHorJust.VdTextHorRight
@@ -67,7 +68,8 @@ Module Module_Utilities
                 ElseIf Not t.CAD.InvertOrigin AndAlso t.Angle = 90 Then
                     t.InsertPoint.y = t.InsertPoint.y - t.CAD.TextWidth(t.Text, t.Height)
                 Else
-                    Stop
+                    t.InsertPoint.x = t.InsertPoint.x - t.CAD.TextWidth(t.Text, t.Height) * Math.Cos(t.Angle * Math.PI / 180)
+                    t.InsertPoint.y = t.InsertPoint.y - t.CAD.TextWidth(t.Text, t.Height) * Math.Sin(t.Angle * Math.PI / 180)
                 End If
             Case Else
 
