@@ -255,7 +255,7 @@ Partial Module Module_Utility
             ' Non-numeric input returns 0 instead of raising an error.
             Return 0
         End If
-        ValRD = Val(Replace(Number, ".", ","))
+        ValRD = Val(Replace(Number, ",", "."))
     End Function
 
     Public Sub ToolTip(ByVal c As Windows.Forms.Control, ByVal str As String)
@@ -285,7 +285,7 @@ Partial Module Module_Utility
         End If
 
         toolTip1.SetToolTip(c, str)
-        toolTip1.Dispose()
+        AddHandler c.Disposed, Sub(sender As Object, e As EventArgs) toolTip1.Dispose()
 
     End Sub
 
