@@ -69,7 +69,7 @@ Module ModulePub
         Lr = substring
         For X = 1 To ResFile.Count
             If ResFile.Res(X).ID = ID Then
-                Lr = Trim(ResFile.Res(X).Value)
+                If ResFile.Res(X).Value IsNot Nothing Then Lr = Trim(ResFile.Res(X).Value)
                 Exit For
             End If
         Next 'X For
@@ -141,7 +141,7 @@ Module ModulePub
                 Case "FRA"
                     dvar = 3
                 Case "DEU"
-                    dvar = 4
+                    dvar = 5
             End Select
         End If
 
@@ -157,6 +157,7 @@ Module ModulePub
 
                 ResFile.Res(x).Value = lngrec.Split(";")(dvar)
             Catch ex As Exception
+                ResFile.Res(x).Value = Nothing
 
             End Try
 
