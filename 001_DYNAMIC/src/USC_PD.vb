@@ -120,14 +120,14 @@ Friend Class USC_PD
             .Items.Clear()
             .Items.Add(Lr(906, "con Foro media campione"))
             .Items.Add(Lr(907, "solo Dati Grezzi"))
-            .SelectedIndex = 0
+            .SelectedIndex = If(SintesiUscite = 1, 1, 0)
         End With
 
         With CMBCaratteristicheStrumentali
             .Items.Clear()
             .Items.Add(Lr(737, "Landscape"))
             .Items.Add(Lr(736, "Portrait"))
-            .SelectedIndex = 0
+            .SelectedIndex = If(OpzChart.CarattStrumentali, 0, 1)
         End With
 
         Select Case SintesiUscite
