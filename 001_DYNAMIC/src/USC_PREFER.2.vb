@@ -156,8 +156,7 @@ Partial Public Class USC_PREFER
         OpenFileDialog = cmdDialog
         OpenFileDialog.FileName = ""
         OpenFileDialog.Filter = translateForms(126388)
-        OpenFileDialog.ShowDialog(Me)
-        TextLogo.text = OpenFileDialog.FileName
+        If OpenFileDialog.ShowDialog(Me) = 1 Then TextLogo.text = OpenFileDialog.FileName
     End Sub
 
     Private Sub PushButton1_Click(sender As Object, e As EventArgs) Handles PushButton1.Click
@@ -165,8 +164,7 @@ Partial Public Class USC_PREFER
         OpenFileDialog = cmdDialog
         OpenFileDialog.FileName = ""
         OpenFileDialog.Filter = translateForms(102936)
-        OpenFileDialog.ShowDialog(Me)
-        TextLogoA.Text = OpenFileDialog.FileName
+        If OpenFileDialog.ShowDialog(Me) = 1 Then TextLogoA.Text = OpenFileDialog.FileName
     End Sub
 
 
@@ -297,8 +295,7 @@ Partial Public Class USC_PREFER
     End Sub
 
     Private Sub cPath_22_Click(sender As Object, e As EventArgs) Handles cPath_22.Click
-        CommonDialog1Open.ShowDialog(Me)
-        Text1_22.Text = CommonDialog1Open.SelectedPath
+        If CommonDialog1Open.ShowDialog(Me) = 1 Then Text1_22.Text = CommonDialog1Open.SelectedPath
     End Sub
 
 #End Region
@@ -470,7 +467,7 @@ Partial Public Class USC_PREFER
 
     End Sub
 
-    Private Sub OnDownloadTexturesCompleted(downloadError As Exception)
+    Private Async Sub OnDownloadTexturesCompleted(downloadError As Exception)
 
         Me.ProgressBar1.Visible = False
 
@@ -484,25 +481,27 @@ Partial Public Class USC_PREFER
         If File.Exists(Me.NomefileScaricato) Then
 
             Dim TimeoutInstallazione As Integer = 30000
-            Dim prs As Process = Process.Start(New ProcessStartInfo() With {.FileName = Me.NomefileScaricato})
-            prs.WaitForInputIdle()
+            Using prs As Process = Process.Start(New ProcessStartInfo() With {.FileName = Me.NomefileScaricato})
+                Await System.Threading.Tasks.Task.Run(Sub() prs.WaitForInputIdle())
 
-            prs.WaitForExit(TimeoutInstallazione)
-            If Not prs.HasExited Then
-                If prs.Responding Then
-                    prs.CloseMainWindow()
-                    Sleep(4000)
-                    Dim ConfigTexturesDirectoryName As String = GetSetting(translateNotForm(103200), translateForms(103247), translateForms(103262), Application.StartupPath)
-                    If Directory.Exists(ConfigTexturesDirectoryName) Then
-                        Me.Text1_0.Text = ConfigTexturesDirectoryName & translateForms(103248)
-                        Me.Text1_1.Text = ConfigTexturesDirectoryName & translateForms(103266)
-                        Me.Text1_2.Text = ConfigTexturesDirectoryName & translateForms(103288)
-                        Me.Text1_3.Text = ConfigTexturesDirectoryName & translateForms(103281)
+                Await System.Threading.Tasks.Task.Run(Sub() prs.WaitForExit(TimeoutInstallazione))
+                If Not prs.HasExited Then
+                    If prs.Responding Then
+                        prs.CloseMainWindow()
+                        Await System.Threading.Tasks.Task.Delay(4000)
+                    Else
+                        prs.Kill()
+                        MessageBox.Show((translateForms(103305)))
+                        Exit Sub
                     End If
-                Else
-                    prs.Kill()
-                    MessageBox.Show((translateForms(103305)))
                 End If
+            End Using
+            Dim ConfigTexturesDirectoryName As String = GetSetting(translateNotForm(103200), translateForms(103247), translateForms(103262), Application.StartupPath)
+            If Directory.Exists(ConfigTexturesDirectoryName) Then
+                Me.Text1_0.Text = ConfigTexturesDirectoryName & translateForms(103248)
+                Me.Text1_1.Text = ConfigTexturesDirectoryName & translateForms(103266)
+                Me.Text1_2.Text = ConfigTexturesDirectoryName & translateForms(103288)
+                Me.Text1_3.Text = ConfigTexturesDirectoryName & translateForms(103281)
             End If
 
         End If
