@@ -54,10 +54,10 @@ Public Class USR_FONTDIALOG
 
         With Cmbsize
             .Items.Clear()
-            ' Single steps add up with a little error, so each value is rounded to two decimals
+            ' Each value is built from a whole-number step and rounded to two decimals
             ' before becoming a list item, giving "0.3" rather than a long fraction.
-            For f As Single = 0.1 To 1.5 Step 0.1
-                .Items.Add(CStr(Math.Round(f, 2)))
+            For i As Integer = 1 To 15
+                .Items.Add(CStr(Math.Round(i / 10, 2)))
             Next
             .Text = "0.3"
         End With
@@ -143,7 +143,8 @@ Public Class USR_FONTDIALOG
                     ChkSottolineato.Text = "Underlined"
                 Case languageE.RO
                     LblAltezza.Text = "Inaltime (cm)-Grosime (mm)"
-                    LblColor.Text = "Bold"
+                    LblColor.Text = "Culoare"
+                    ChkBold.Text = "Bold"
                     ChkItalic.Text = "Italic"
                     ChkSottolineato.Text = "Underlined"
             End Select
