@@ -10,6 +10,7 @@ Namespace DeCompression
 Public Class UnZipClass
     Public Sub UnZip(ByVal args() As String)
         Dim zipFile As ZipInputStream = New ZipInputStream(File.OpenRead(args(0)))
+        Try
         Dim strUnZipPath As String = Path.GetDirectoryName(args(1))
         ' Entries must resolve inside this folder. When args(1) has no folder part, this is the
         ' current directory.
@@ -30,6 +31,7 @@ Public Class UnZipClass
                 ' Directory entries have no file name, so they only create the folder.
                 If strFileName <> String.Empty Then
                     Dim writer As FileStream = File.Create(targetFile)
+                    Try
                     Dim size As Integer = 2048
                     Dim data(size) As Byte
                     While True
@@ -37,13 +39,17 @@ Public Class UnZipClass
                         If size <= 0 Then Exit While
                         writer.Write(data, 0, size)
                     End While
-                    writer.Close()
+                    Finally
+                        writer.Close()
+                    End Try
                 End If
             End If
 
             zipEntry = zipFile.GetNextEntry()
         End While
-        zipFile.Close()
+        Finally
+            zipFile.Close()
+        End Try
 
     End Sub
 
