@@ -197,7 +197,9 @@ Public Module Swapper
             ' cosi' install torna com'era e la cartella .old-* non lascia macerie
             ' per la prossima corsa.
             RollbackMoved(moved)
-            TryDeleteDir(backupDir)
+            If Not moved.Any(Function(m) File.Exists(m(1)) OrElse Directory.Exists(m(1))) Then
+                TryDeleteDir(backupDir)
+            End If
             Return False
         End Try
 
@@ -209,11 +211,13 @@ Public Module Swapper
             CopyDir(stagingDir, installDir)
         Catch
             ' Install e' ora vuoto (le voci sono tutte in backup). Pulisci i resti di
-            ' CopyDir, ripristina dal backup e rimuovi il backup: lo stato finale e'
-            ' identico a prima, niente .old-* pendenti.
+            ' CopyDir, ripristina dal backup e rimuovi il backup solo se ogni voce e'
+            ' tornata in install; altrimenti il backup resta con le voci non ripristinate.
             TryClearDirContents(installDir)
             RollbackMoved(moved)
-            TryDeleteDir(backupDir)
+            If Not moved.Any(Function(m) File.Exists(m(1)) OrElse Directory.Exists(m(1))) Then
+                TryDeleteDir(backupDir)
+            End If
             Return False
         End Try
 
