@@ -1270,6 +1270,7 @@ errHandler:
 
         m_canUpdate = False
         m_updateAvailable = False
+        m_updateMinor = False
         m_updateLinkExe = ""
 
         If m_Activated Then
