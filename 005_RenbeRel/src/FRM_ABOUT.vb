@@ -276,8 +276,8 @@ Partial Friend Class FRM_ABOUT
     End Sub
     Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
 
-        ' Hide keeps the form alive, so a late server result is still applied to it.
-        Me.Hide()
+        ' Close releases a modeless form; a late server result is then skipped by the background task.
+        Me.Close()
 
     End Sub
 End Class
