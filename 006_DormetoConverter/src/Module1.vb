@@ -71,8 +71,10 @@ Friend Module Module1
             FI = Math.Atan(Math.Tan(H) * Math.Cos(AGEO * G))
             RAD = FI
             CONVERTE_IN_GRADI()
+            FFI = Segn & Format(GR, "0") & "." & Format(PR, "00") & Format(SE * 1000.0, "00000")
             RAD = LAM
             CONVERTE_IN_GRADI()
+            LLAM = Segn & Format(GR, "0") & "." & Format(PR, "00") & Format(SE * 1000.0, "00000")
 
         Catch ex As Exception
 
