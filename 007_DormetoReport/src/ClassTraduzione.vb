@@ -61,17 +61,17 @@ Partial Public Class ClassTraduzione
                     Dim digits() As String = str.Split(vbTab)
                     ' Lines with fewer than four tab-separated fields are skipped.
                     If digits.Length >= 4 Then
-                        ' A first field that is not an integer throws here, and nothing in this
-                        ' method catches it, so the remaining files are not loaded.
-                        Dim id As Int32 = Integer.Parse(digits(0))
+                        ' A line whose first field is not an integer is skipped.
+                        Dim id As Int32
+                        If Not Integer.TryParse(digits(0), id) Then Continue For
                         ' When a number repeats within one file, the first line wins.
                         If Not rows.ContainsKey(id) Then rows.Add(id, digits(3))
                     End If
                 End If
             Next
-            ' Add throws on a key already present, so two files that reduce to the same key stop
-            ' the load, even when they sit in different subfolders.
-            lingue.Add(nome, rows)
+            ' When two files reduce to the same key, even in different subfolders, the first one
+            ' read is kept.
+            If Not lingue.ContainsKey(nome) Then lingue.Add(nome, rows)
         Next
     End Sub
 
@@ -171,14 +171,14 @@ Partial Public Class ClassTraduzione
     Public Shared Sub translateForm(ByRef frm As Form)
         translateControls(frm.Controls)
         ' Tag is converted to Integer implicitly, so a non-numeric Tag throws. A number with no
-        ' entry sets the title to an empty string, because no default is passed.
-        frm.Text = lr(frm.Tag)
+        ' entry keeps the current title, which is passed as the default.
+        frm.Text = lr(frm.Tag, frm.Text)
     End Sub
 
     Public Shared Sub translateControls(ByRef controls As Control.ControlCollection)
 
-        ' Children are handled before their parent. The type checks below are exact, so subclasses
-        ' such as MenuStrip or StatusStrip fall to the last branch as single controls.
+        ' Children are handled before their parent. The ribbon and toolbar type checks below are
+        ' exact; ToolStrip subclasses such as MenuStrip or StatusStrip have their items translated.
         For Each ct As Control In controls
             ' Controllo se il controllo ha figli, in questo caso, controllo che i figli siano stati tradotti
             If ct.Controls.Count > 0 Then
@@ -237,7 +237,7 @@ Partial Public Class ClassTraduzione
                     End If
                 Next
 
-            ElseIf ct.GetType() Is GetType(System.Windows.Forms.ToolStrip) Then
+            ElseIf TypeOf ct Is System.Windows.Forms.ToolStrip Then
                 ' Only top-level items are passed; dropdown children are not walked.
                 For Each tsi As Object In DirectCast(ct, System.Windows.Forms.ToolStrip).Items
                     translateCore(tsi)
