@@ -399,10 +399,10 @@ Partial Friend Class FormOutput
         ' open at once.
         Dim DialogVariabili As New FormSegnalibri
         DialogVariabili.StartPosition = FormStartPosition.Manual
-        ' Left and Top are screen coordinates but are worked out from this form's size, not its
-        ' position. With a 1200-pixel-wide form and a 250-pixel panel, Left is 920.
-        DialogVariabili.Left = Me.Width - DialogVariabili.Width - 30
-        DialogVariabili.Top = Me.Height - DialogVariabili.Height
+        ' Left and Top are screen coordinates worked out from this form's position and size.
+        ' With a 1200-pixel-wide form at the screen's left edge and a 250-pixel panel, Left is 920.
+        DialogVariabili.Left = Me.Left + Me.Width - DialogVariabili.Width - 30
+        DialogVariabili.Top = Me.Top + Me.Height - DialogVariabili.Height
         DialogVariabili.TopMost = True
         DialogVariabili.Show()
     End Sub
@@ -505,7 +505,7 @@ Partial Friend Class FormOutput
         s = ComboFont.SelectedItem.Text
         For Each f As String In ComboBoxFont.Items
             If f = s Then
-                ComboFont.Text = s
+                ComboBoxFont.Text = s
                 Exit For
             End If
         Next
