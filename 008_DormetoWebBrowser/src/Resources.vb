@@ -63,7 +63,7 @@ Public Class Myrect
     Public Trasparenza As Single
     Public Spessore As Integer
     Public Function find(x, y) As Boolean
-        Dim r As New RectangleF(P1.X, P1.Y, P2.X - P1.X, P2.Y - P1.Y)
+        Dim r As New RectangleF(Math.Min(P1.X, P2.X), Math.Min(P1.Y, P2.Y), Math.Abs(P2.X - P1.X), Math.Abs(P2.Y - P1.Y))
         Return r.IntersectsWith(New RectangleF(x, y, 1, 1))
     End Function
 End Class
