@@ -113,7 +113,7 @@ Public Class Canvas
     <Browsable(False)> _
     Public Property AngleDistance() As String
         Get
-            Return "Angle=" & _distance.ToString("0.00000") & "°" & _Angle.ToString("0.00000")
+            Return "Distance=" & _distance.ToString("0.00000") & " Angle=" & _Angle.ToString("0.00000") & "°"
         End Get
         Set(value As String)
             If value.ToUpper() = "ANGLEDISTANCE" Then
@@ -977,6 +977,7 @@ Public Class Canvas
                 t.Font = ActiveDocument.FontDefault.Clone
                 inst.TextObj = t
                 inst.ShowDialog(Me)
+                inst.Dispose()
                 ' Nothing is added when the dialog leaves the Tag as "begin" or the text empty.
                 If t.Tag = "begin" OrElse String.IsNullOrEmpty(t.Text) Then
                 Else
@@ -1264,6 +1265,7 @@ Public Class Canvas
                         Dim screenGr As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
                         screenGr.DrawImage(previewImage, New Point(0, 0))
                         screenGr.Dispose()
+                        previewGr.Dispose()
                         previewImage.Dispose()
                     Catch ex As Exception
                     End Try
@@ -1286,6 +1288,7 @@ Public Class Canvas
                         H = p.Y - tmpSy
                     End If
 
+                    myPen.Dispose()
                     myPen = New Pen(System.Drawing.Color.Black)
                     myPen.Width = 1.2F
                     myPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
@@ -1345,7 +1348,7 @@ Public Class Canvas
                 'non fare nulla
 
             Case DirectCAD.EnumTool.ESelection
-                If idx > -1 Then
+                If gr.Valid Then
                     Cursor = Cursors.Cross
                 Else
                     Cursor = Cursors.Default
@@ -1623,6 +1626,7 @@ Public Class Canvas
     Private Sub SetMousePos(ByVal x As Single, ByVal y As Single)
         GraphicOpen()
 
+        myPen.Dispose()
         myPen = New Pen(System.Drawing.Color.Cyan)
         myBrush = New SolidBrush(Color.FromArgb(127, System.Drawing.Color.Cyan))
 
@@ -1765,8 +1769,8 @@ Public Class Canvas
                 Dim a As GCadArc = o
                 Dim new_vector As Single
                 With a
-                    new_vector = CSng(Math.Abs(ActiveDocument.xPixToPt(.Radius) - ActiveDocument.xPixToPt(0)))
-                    myGr.DrawArc(myPen, .Center.xPix - new_vector, .Center.yPix - new_vector, .Center.xPix + (2 * new_vector), .Center.yPix + (2 * new_vector), -a.StartAngle, -a.SweepAngle)
+                    new_vector = CSng(Math.Abs(ActiveDocument.xToPix(.Radius) - ActiveDocument.xToPix(0)))
+                    myGr.DrawArc(myPen, .Center.xPix - new_vector, .Center.yPix - new_vector, 2 * new_vector, 2 * new_vector, -a.StartAngle, -a.SweepAngle)
 
                 End With
         End Select
