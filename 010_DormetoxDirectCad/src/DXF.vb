@@ -122,11 +122,11 @@ Public Class DXF
             ' AddLayer only refreshes its colour in that case.
             If Group = 2 Then LayerName = Value
             ' ColorVal carries over, so a layer with no 62 group takes the previous layer's
-            ' colour. The stored value is the QBColor result, not the raw group 62 number.
-            If Group = 62 Then ColorVal = QBColor(ConvColor(CInt(Value)))
+            ' colour. The stored value is the raw group 62 colour number.
+            If Group = 62 Then ColorVal = CInt(Value)
             If Group = 0 Then
-                ' Reaching the next SECTION heading means the TABLES section is over.
-                If Value = "SECTION" Then
+                ' Reaching the end of the LAYER table or the next SECTION heading ends the layers.
+                If Value = "ENDTAB" OrElse Value = "SECTION" Then
                     'Exit the havin just read a section heading
                     Exit Do
                 End If
@@ -569,8 +569,9 @@ Public Class DXF
         PrintLine(hF, "ENDSEC")
     End Sub
     Public Sub CloseFile()
-        ' hDXF keeps its old number after closing; only CurLine is reset.
+        ' hDXF is cleared after closing, and CurLine is reset.
         If hDXF > 0 Then FileClose(hDXF)
+        hDXF = 0
         CurLine = 0
     End Sub
 
