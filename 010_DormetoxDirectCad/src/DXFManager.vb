@@ -23,8 +23,7 @@ Public Class DXFManager
                         path As String,
                         dxfVer As DxfVersion,
                         invertOrigin As Boolean)
-        ' The document is created with the requested version, and the same version is checked
-        ' again when saving.
+        ' The document is created with the requested version and saved as text DXF.
         Dim doc As DxfDocument = New DxfDocument(dxfVer)
         ' Every writer reads this field, so it must be set before the loop. Because it is
         ' instance state, concurrent ScriviDXF calls on the same instance would interfere with
@@ -68,7 +67,7 @@ Public Class DXFManager
         doc.Comments.Add(String.Format(StringLookup.kc(22746), DateTime.Now))
 
         ' Salva il documento (dopo aver aggiunto i commenti)
-        doc.Save(path, dxfVer <> DxfVersion.Unknown)
+        doc.Save(path, False)
     End Sub
 #End Region
 
@@ -426,7 +425,7 @@ Public Class DXFManager
         gcText.XLeft = CSng(o.Position.X)
         gcText.XRight = CSng(o.Position.X + o.RectangleWidth)
         gcText.YTop = CSng(o.Position.Y)
-        gcText.YBottom = CSng(o.Position.Y - o.RectangleWidth)
+        gcText.YBottom = CSng(o.Position.Y - o.Height)
         gcText.Font = New Font(o.Style.FontFamilyName, CSng(o.Height))
         Return gcText
     End Function
@@ -566,15 +565,17 @@ Public Class DXFManager
         Dim punti As List(Of GCadPoint) = New List(Of GCadPoint)
         Dim inVertici As Boolean = False
         Dim valido As Boolean = True
+        Dim primaX As Integer = -1
 
         'cerco la sezione VERTEX dentro la polyline
         While i < righe.Length - 1
             Dim codice = righe(i).Trim()
             Dim valore = righe(i + 1).Trim()
             i += 2
+            If primaX < 0 AndAlso codice = StringLookup.kc(30200) Then primaX = i - 2
             ' This scan stops at the first entity marker. A vertex marker switches to
             ' per-vertex reading; any other marker ends the polyline header. In both cases i
-            ' is rewound so the marker is read again below.
+            ' is rewound so the marker, or the first X coordinate before it, is read again below.
             If codice = StringLookup.kc(30156) Then
                 If valore.ToUpper() = StringLookup.kc(30145) Then
                     inVertici = True
@@ -583,6 +584,7 @@ Public Class DXFManager
                 Else
                     'Trovata nuova entità: stop sezione verticies
                     i -= 2
+                    If primaX >= 0 Then i = primaX
                     Exit While
                 End If
             End If
