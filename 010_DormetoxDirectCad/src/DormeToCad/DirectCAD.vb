@@ -587,10 +587,7 @@ Public Class DirectCAD
             If PrintPreview OrElse CopyMode Then
             Else
                 If ShowRulers OrElse ShowGrid Then
-                    If GridAndRulers Is Nothing Then Return
-
-
-                    GridAndRulers.Draw()
+                    If GridAndRulers IsNot Nothing Then GridAndRulers.Draw()
                 End If
                 RaiseEvent PaintComplete(Me, DrawBuffer)
             End If
@@ -782,7 +779,10 @@ Public Class DirectCAD
     Public Function TextHeight(ByVal text As String, ByVal dimen As Double) As Single
         Dim f As Font
         f = New Font(FontDefault.Name, CSng(dimen), FontDefault.Style, GraphicsUnit.Pixel)
-        dimen = getGraphics.MeasureString(text, f).Height
+        Dim g As Graphics = getGraphics()
+        dimen = g.MeasureString(text, f).Height
+        If _g Is Nothing Then g.Dispose()
+        f.Dispose()
         Return CSng(dimen)
     End Function
 
@@ -796,11 +796,12 @@ Public Class DirectCAD
         ' The sample mixes an accented capital with a descender, so the measured height spans
         ' both.
         dimen = g.MeasureString("AÀQ", f).Height
-        If getGraphics() Is Nothing Then
+        If _g Is Nothing Then
             If Not g Is Nothing Then
                 g.Dispose()
             End If
         End If
+        f.Dispose()
         Return CSng(dimen)
     End Function
 
@@ -815,11 +816,12 @@ Public Class DirectCAD
         End If
 
         dimen = g.MeasureString(text, f).Width
-        If getGraphics() Is Nothing Then
+        If _g Is Nothing Then
             If Not g Is Nothing Then
                 g.Dispose()
             End If
         End If
+        f.Dispose()
 
         Return dimen
     End Function
@@ -842,6 +844,8 @@ Public Class DirectCAD
 
 
         Rectan.Dispose()
+        p.Dispose()
+        If _g Is Nothing Then g.Dispose()
     End Sub
 
     Public Sub DrawLine(ByVal g As Graphics, ByVal p As Pen, ByVal A As PointF, ByVal B As PointF)
@@ -1816,6 +1820,7 @@ Public Class DirectCAD
         ' A new handler is attached on every call.
         AddHandler PrintDocument.PrintPage, New PrintPageEventHandler(AddressOf pd_PrintPage)
         PrintDocument.Print()
+        RemoveHandler PrintDocument.PrintPage, AddressOf pd_PrintPage
         ' PrintDocument.Print runs the page loop before returning, so the flag is cleared only
         ' after every page.
         fastPrintEnabled = False
@@ -1826,6 +1831,7 @@ Public Class DirectCAD
         pagesObj = l
         pagesQueue = q
         PrintDocument.Print()
+        RemoveHandler PrintDocument.PrintPage, AddressOf pd_PrintMultiPage
     End Sub
 
     ''' <summary>
@@ -2042,6 +2048,8 @@ Public Class DirectCAD
 
         p.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
         g.DrawLine(p, x1, y1, x2, y2)
+        p.Dispose()
+        If _g Is Nothing Then g.Dispose()
 
         invalidated(Me, EventArgs.Empty)
         DrawBuffer = CType(conta.Clone(), Bitmap)
@@ -2284,8 +2292,8 @@ Public Class DirectCAD
                     _ob.InsertPoint.Y += CSng(DY)
                 Case ClassEnum.EnumObjectType.EText
                     With CType(obj, GCadText)
-                        .InsertPoint.X = CSng(DX)
-                        .InsertPoint.Y = CSng(DY)
+                        .InsertPoint.X += CSng(DX)
+                        .InsertPoint.Y += CSng(DY)
                     End With
             End Select
         Next
@@ -2715,7 +2723,7 @@ Public Class DirectCAD
         a.Width = CSng(Width)
         a.Height = CSng(Height)
         a.Stretch = Stretch
-        a.DIB = SearchOrAddInPool(a.File, CType(Img.Clone, Image))
+        a.DIB = SearchOrAddInPool(a.File, If(Pool.ContainsKey(a.File), Nothing, CType(Img.Clone, Image)))
 
         a.MaskColor = MaskColor
         a.BackColor = ModifyBackColor
@@ -2964,7 +2972,7 @@ Public Class DirectCAD
         Dim a As New GCadRectangle With {.Angle = Angle, .Width = CSng(Math.Abs(x2 - x1)), _
                                         .Height = CSng(Math.Abs(y2 - y1)), .BorderWidth = mDrawWidth, _
                                         .InsertPoint = New GCadPoint With {.X = CSng(x1), .Y = CSng(y1)}}
-        If ColorB = Nothing OrElse ColorF = Color.Transparent Then
+        If ColorB = Nothing OrElse ColorB = Color.Transparent Then
             a.BorderColor = Color.Black
         Else
             a.BorderColor = ColorB
@@ -3842,7 +3850,6 @@ Public Class DirectCAD
         p.GradientMode = GradientMode
         p.FillMode = ClassEnum.EnumFill.Gradient
         p.BorderWidth = _PenWidth
-        p.FillMode = ClassEnum.EnumFill.Color
 
         p.LayerName = _activeLayer.LayerName
         p.CAD = Me
@@ -3867,7 +3874,6 @@ Public Class DirectCAD
         p.FillMode = ClassEnum.EnumFill.Bitmap
         p.BorderWidth = _PenWidth
 
-        p.FillMode = ClassEnum.EnumFill.Color
         p.LayerName = _activeLayer.LayerName
         AddHandler p.Invalidated, AddressOf invalidated
 
