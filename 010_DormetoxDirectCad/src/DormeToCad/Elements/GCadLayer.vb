@@ -10,6 +10,7 @@ Namespace DormeToCad.Elements
 #Region "Fields"
         Protected Friend _CountID As Integer = 0 ' contiene il valore dell'ultimo ID usato , serve per far inserire un
         ' nuovo ID
+        Private Shared _LastID As Integer = 0 ' ultimo ID assegnato, condiviso tra tutti i Layer
         Private _ID As Integer         'è un identificativo , non può essere modificato.
         Private _LayerName As String 'rappresenta il nome del Layer, è l'unico elemento che può essere inserito dall'utente
         Private _Visible As Boolean 'Determina la esibizione del Layer su Schermo
@@ -65,7 +66,7 @@ Namespace DormeToCad.Elements
         ''' serve per assegnare un valore valido per un nuovo ID.
         ''' </summary>
         Protected Friend Function NextID() As Integer
-            _CountID += 1
+            _CountID = Threading.Interlocked.Increment(_LastID)
             Return _CountID
         End Function
 
