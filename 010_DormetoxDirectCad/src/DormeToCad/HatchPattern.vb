@@ -117,7 +117,7 @@ Namespace DormeToCad
             End Sub
 
             Private Sub readFromFile()
-                Dim reader As New StreamReader(Data)
+                Using reader As New StreamReader(Data)
                 While reader.Peek() <> -1
                     Dim line As String = reader.ReadLine()
                     If line.Length > 0 AndAlso line(0) <> StringLookup.kc(31341) AndAlso line(0) <> StringLookup.kc(31250) Then
@@ -127,9 +127,9 @@ Namespace DormeToCad
                             Dim values(parts.Length - 1) As Single
                             For i As Integer = 0 To parts.Length - 1
                                 If i = 0 Then
-                                    ' The angle field is parsed with the current culture and the
+                                    ' The angle field is parsed with the invariant culture and the
                                     ' rest with a fixed culture.
-                                    values(i) = Convert.ToSingle(parts(i))
+                                    values(i) = Convert.ToSingle(parts(i), CultureInfo.InvariantCulture)
                                 Else
                                     values(i) = Single.Parse(parts(i), New CultureInfo(StringLookup.kc(31254)))
                                 End If
@@ -138,7 +138,7 @@ Namespace DormeToCad
                         End If
                     End If
                 End While
-                reader.Dispose()
+                End Using
             End Sub
 
             Private Sub readContent()
@@ -151,7 +151,7 @@ Namespace DormeToCad
                             Dim values(parts.Length - 1) As Single
                             For i As Integer = 0 To parts.Length - 1
                                 If i = 0 Then
-                                    values(i) = Convert.ToSingle(parts(i))
+                                    values(i) = Convert.ToSingle(parts(i), CultureInfo.InvariantCulture)
                                 Else
                                     values(i) = Single.Parse(parts(i), New CultureInfo(StringLookup.kc(31236)))
                                 End If
@@ -338,8 +338,9 @@ Namespace DormeToCad
                         Dim cosA As Single = CSng(Math.Cos(rad))
                         Dim sinB As Single = CSng(Math.Sin(rad + Math.PI / 2))
                         Dim cosB As Single = CSng(Math.Cos(rad + Math.PI / 2))
-                        px = listN(1) + listN(3) * cosA * iter + listN(4) * cosB * iter
-                        py = listN(2) + listN(3) * sinA * iter + listN(4) * sinB * iter
+                        Dim n As Integer = If(reversed, -iter, iter)
+                        px = listN(1) + listN(3) * cosA * n + listN(4) * cosB * n
+                        py = listN(2) + listN(3) * sinA * n + listN(4) * sinB * n
                     Else
                         px = listN(1)
                         py = listN(2)
@@ -353,6 +354,9 @@ Namespace DormeToCad
             End Function
 
             Public Sub update(pAngle As Single, pLineColor As Color, pBackColor As Color, pFactor As Single)
+                If pFactor <= 0 Then
+                    Throw New ArgumentException(StringLookup.kc(23813))
+                End If
                 If pLineColor = Nothing Then pLineColor = Color.Black
                 If pBackColor = Nothing Then pBackColor = Color.White
                 _lineColor = pLineColor
