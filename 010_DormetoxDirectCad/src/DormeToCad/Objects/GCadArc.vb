@@ -182,7 +182,8 @@ Namespace DormeToCad.Objects
 
             Dim X1, X2, Y1, Y2 As Single
 
-            ' The box is taken from the arc's start and end points. For centre (0,0), radius 10,
+            ' The box is taken from the arc's start and end points, then widened to each axis
+            ' direction that the sweep passes. For centre (0,0), radius 10,
             ' start 0 and sweep 90, the ends are (10,0) and (0,10), giving a box at (0,0) of size
             ' 10 by 10.
             X1 = CSng(_Center.X + _Radius * Math.Cos(DegToRad(_StartAngle)))
@@ -203,6 +204,17 @@ Namespace DormeToCad.Objects
                 Y1 = Y2
                 Y2 = A
             End If
+
+            Dim s As Single = Math.Min(_StartAngle, _StartAngle + _SweepAngle)
+            Dim e As Single = Math.Max(_StartAngle, _StartAngle + _SweepAngle)
+            For k As Integer = CInt(Math.Ceiling(s / 90)) To CInt(Math.Floor(e / 90))
+                Select Case ((k Mod 4) + 4) Mod 4
+                    Case 0 : X2 = Math.Max(X2, CSng(_Center.X + _Radius))
+                    Case 1 : Y2 = Math.Max(Y2, CSng(_Center.Y + _Radius))
+                    Case 2 : X1 = Math.Min(X1, CSng(_Center.X - _Radius))
+                    Case 3 : Y1 = Math.Min(Y1, CSng(_Center.Y - _Radius))
+                End Select
+            Next
 
             Return New System.Drawing.RectangleF(X1, Y1, X2 - X1, Y2 - Y1)
 
@@ -337,14 +349,15 @@ Namespace DormeToCad.Objects
 
             Dim a As Double
 
-            ' Atan only returns -90 to 90 degrees. Adding 180 to negative values folds the result
-            ' into 0 to 180, so points on opposite sides of the centre get the same angle.
-            a = Math.Atan((y - Center.Y) / (x - Center.X))
+            ' Atan2 gives the full -180 to 180 range. The angle is taken relative to the start and
+            ' brought into 0 to 360, so it can be compared with the sweep directly.
+            a = Math.Atan2(y - Center.Y, x - Center.X)
             a = (a * 180) / Math.PI
 
-            If a < 0 Then a = a + 180
+            a = a - Me.StartAngle
+            a = a - 360 * Math.Floor(a / 360)
 
-            If a < Me.StartAngle Or a > Me.StartAngle + Me.SweepAngle Then
+            If a > Me.SweepAngle Then
                 Return False
             End If
 
@@ -449,9 +462,21 @@ Namespace DormeToCad.Objects
                 .SweepAngle = Me.SweepAngle,
                 .LayerName = Me.LayerName,
                 .ArcType = Me.ArcType,
-                .P1 = Me.P1,
-                .P2 = Me.P2,
-                .P3 = Me.P3,
+                .P1 = New GCadPoint() With {
+                    .X = Me.P1.X,
+                    .Y = Me.P1.Y,
+                    .Z = Me.P1.Z
+                },
+                .P2 = New GCadPoint() With {
+                    .X = Me.P2.X,
+                    .Y = Me.P2.Y,
+                    .Z = Me.P2.Z
+                },
+                .P3 = New GCadPoint() With {
+                    .X = Me.P3.X,
+                    .Y = Me.P3.Y,
+                    .Z = Me.P3.Z
+                },
                 .Visible = Me.Visible
             }
 
