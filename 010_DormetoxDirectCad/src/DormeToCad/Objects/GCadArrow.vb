@@ -60,10 +60,10 @@ Namespace DormeToCad.Objects
             If Me.EndPoint.Y > Y2 Then Y2 = Me.EndPoint.Y
 
 
-            ' Drawing.Rectangle takes integers, so the corners and sizes are rounded before being
-            ' widened back to RectangleF. Points (1.4,2.6) and (3.7,0.2) give X 1, Y 0, width 2
-            ' and height 2.
-            Return New Drawing.Rectangle(X1, Y1, Math.Abs(X2 - X1), Math.Abs(Y2 - Y1))
+            ' Drawing.RectangleF takes singles, so the corners and sizes keep their fractions.
+            ' Points (1.4,2.6) and (3.7,0.2) give X 1.4, Y 0.2, width 2.3
+            ' and height 2.4.
+            Return New Drawing.RectangleF(X1, Y1, Math.Abs(X2 - X1), Math.Abs(Y2 - Y1))
 
         End Function
 
