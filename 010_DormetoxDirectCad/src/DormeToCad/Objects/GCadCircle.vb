@@ -175,7 +175,8 @@ Namespace DormeToCad.Objects
         Public Overrides Function RectangleDrawn() As RectangleF
 
             ' Used as the bounds of the gradient brush, so the gradient spans the drawn circle.
-            Return New RectangleF(BaseXToPix(_Center.X - _Radius), BaseYToPix(_Center.Y - _Radius), BaseXToPix(2 * _Radius), BaseYToPix(2 * _Radius))
+            Dim d As Single = Abs(BaseXToPix(_Radius) - BaseXToPix(0))
+            Return New RectangleF(_Center.xPix - d, _Center.yPix - d, 2 * d, 2 * d)
 
         End Function
 
@@ -210,10 +211,12 @@ Namespace DormeToCad.Objects
                 Case EnumFill.Bitmap
                     ' FillTexture is a file path. An empty or missing path makes the Bitmap
                     ' constructor throw.
-                    Dim bitmap As New Bitmap(New Bitmap(_FillTexture))
+                    Dim source As New Bitmap(_FillTexture)
+                    Dim bitmap As New Bitmap(source)
+                    source.Dispose()
                     Dim t As TextureBrush = New TextureBrush(bitmap, WrapMode.Tile)
-                    ' The alpha channel is scaled by 1 - Transparency/100. Example: 40 gives
-                    ' factor 0.6. The copy is cleared to white first, so the faded texture is
+                    ' The alpha channel is scaled by Transparency/100. Example: 40 gives
+                    ' factor 0.4. The copy is cleared to white first, so the faded texture is
                     ' blended onto white and the result is opaque, lighter, and hides what lies
                     ' beneath.
                     If _Transparency <> 100 Then 'Se la trasparenza è presente
@@ -223,7 +226,7 @@ Namespace DormeToCad.Objects
                             New Single() {1, 0, 0, 0, 0},
                             New Single() {0, 1, 0, 0, 0},
                             New Single() {0, 0, 1, 0, 0},
-                            New Single() {0, 0, 0, 1 - _Transparency / 100, 0},
+                            New Single() {0, 0, 0, _Transparency / 100, 0},
                             New Single() {0, 0, 0, 0, 1}
                         }
                         Dim colorMatrix As New ColorMatrix(colorMatrixElements)
@@ -232,7 +235,11 @@ Namespace DormeToCad.Objects
                         Dim graphs As Graphics = Graphics.FromImage(b)
                         graphs.Clear(Color.White)
                         graphs.DrawImage(bitmap, New System.Drawing.Rectangle(0, 0, bitmap.Width, bitmap.Height), 0, 0, bitmap.Width, bitmap.Height, GraphicsUnit.Pixel, attributes)
+                        graphs.Dispose()
+                        attributes.Dispose()
+                        t.Dispose()
                         t = New TextureBrush(b)
+                        b.Dispose()
                     End If
                     Dim mx As New Matrix()
                     ' Anchors the tile pattern at the center pixel, so the texture moves with the
@@ -242,6 +249,7 @@ Namespace DormeToCad.Objects
 
                     Dim FormX As Single = 1
                     Dim FormY As Single = 1
+                    p.Dispose()
                     p = New Pen(BorderColor)
                     p.Width = BorderWidth
                     ' In print preview the pen width is scaled as in the other branches, and the
@@ -262,6 +270,7 @@ Namespace DormeToCad.Objects
                     ' Alpha is Transparency times 2.55. Example: 50 gives 127.5, which CInt rounds
                     ' to 128.
                     Dim s As New SolidBrush(Color.FromArgb(CInt(_Transparency * 2.55), FillColor))
+                    p.Dispose()
                     p = New Pen(BorderColor)
                     p.Width = BorderWidth
                     If CAD.PrintPreview Then
@@ -274,6 +283,7 @@ Namespace DormeToCad.Objects
 
                 Case EnumFill.Gradient
                     Dim lgb As New LinearGradientBrush(RectangleDrawn(), System.Drawing.Color.FromArgb(CInt(_Transparency * 2.55), GradientColor1), System.Drawing.Color.FromArgb(CInt(_Transparency * 2.55), GradientColor2), GradientMode)
+                    p.Dispose()
                     p = New Pen(BorderColor)
                     p.Width = BorderWidth
                     If CAD.PrintPreview Then
@@ -314,7 +324,9 @@ Namespace DormeToCad.Objects
                 Dim g As GCadPoint() = New GCadPoint(1) {}
                 g(0) = New GCadPoint()
                 g(0).Width = 8
-                g(0) = _Center
+                g(0).X = _Center.X
+                g(0).Y = _Center.Y
+                g(0).Z = _Center.Z
                 g(1) = New GCadPoint()
                 g(1).Width = 8
                 g(1).X = g(0).X + _Radius
