@@ -521,6 +521,7 @@ Public Class GCadDim
         Public Overrides Sub Draw()
             Dim Height = Me.Height
             Dim D = Me.LineOffset
+            Dim W = Me.Width
             Dim myGr As Graphics = CAD.getGraphics()
             If CAD.PrintPreview Then
                 Me._Width = Me.Width / myGr.DpiX * CAD.PrinterScaleUser
@@ -529,14 +530,16 @@ Public Class GCadDim
             End If
 
             If Me.LineOffset = 0 Then Me.LineOffset = CSng(Me.Height / 3.0)
-            Me.LineOffset = D
             Me.Height = Height
             DisegnaQuota(Me.LineOffset)
+            Me.LineOffset = D
+            Me._Width = W
             If Me.ShowGrips Then
-                For i As Integer = 0 To Me.Vertex.Length - 1
-                    Me.Vertex(i).Width = 4.0F
-                    Me.Vertex(i).Color = Color.Black
-                    Me.Vertex(i).DrawGrip()
+                Dim grips = Me.Vertex
+                For i As Integer = 0 To grips.Length - 1
+                    grips(i).Width = 4.0F
+                    grips(i).Color = Color.Black
+                    grips(i).DrawGrip()
                 Next
             End If
 
@@ -1176,7 +1179,7 @@ Public Class GCadDim
                 Return ""
             End If
             If Text.Contains("<>") Then
-                Return Text.Replace("<>", Math.Round(size, decimalsToShow).ToString("N" & StrDup(decimalsToShow, "0")).Replace(",", "."))
+                Return Text.Replace("<>", Math.Round(size, decimalsToShow).ToString("N" & CStr(decimalsToShow)).Replace(",", "."))
             Else
                 Return Text
             End If
@@ -1202,6 +1205,7 @@ Public Class GCadDim
                 End If
 
                 Dim size As SizeF = If(isDXF = False, (myGr.MeasureString(Testo, fnt)), New SizeF(0.0F, 0.0F))
+                fnt.Dispose()
                 sw = size.Width
 
                 If P1.Y = P2.Y Then
