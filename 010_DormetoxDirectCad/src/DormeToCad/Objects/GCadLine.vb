@@ -53,18 +53,20 @@ Namespace DormeToCad.Objects
 
     Public Overrides Function Rectangle() As RectangleF
         Dim temp As New GCadPoint
+        Dim q0 As GCadPoint = _P0
+        Dim q1 As GCadPoint = _P1
 
-        If _P1.X < _P0.X Then
-            temp = _P0
-            _P0 = _P1
-            _P1 = temp
+        If q1.X < q0.X Then
+            temp = q0
+            q0 = q1
+            q1 = temp
         End If
 
-        Dim h As Double = Math.Abs(_P0.Y - _P1.Y)
-        Dim w As Double = Math.Abs(_P0.X - _P1.X)
-        Dim y As Double = MathModule.Min(_P0.Y, _P1.Y) ' top
+        Dim h As Double = Math.Abs(q0.Y - q1.Y)
+        Dim w As Double = Math.Abs(q0.X - q1.X)
+        Dim y As Double = MathModule.Min(q0.Y, q1.Y) ' top
 
-        Return New RectangleF(_P0.X, y, w, h)
+        Return New RectangleF(q0.X, y, w, h)
     End Function
 
     Public Function Dist() As Single
@@ -252,6 +254,7 @@ Namespace DormeToCad.Objects
         ' Must follow Colore, because setting Colore clears ColorByLayer.
         g1.ColorByLayer = Me.ColorByLayer
         g1.DashStyle = Me.DashStyle
+        g1.DashPattern = If(Me.DashPattern Is Nothing, Nothing, DirectCast(Me.DashPattern.Clone(), Single()))
         g1.EndCap = Me.EndCap
         g1.Label = Me.Label
         g1.LayerName = Me.LayerName
