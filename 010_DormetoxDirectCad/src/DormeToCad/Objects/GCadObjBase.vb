@@ -249,7 +249,7 @@ Namespace DormeToCad.Objects
         PubFun.Logger.Debug("Debug Perimetro oggetto: " & Me.Type.ToString)
         PubFun.Logger.Debug(Me.PerimeterPoits.Length & " Punti in coordinate punto")
 
-        For i As Integer = 0 To Me.PerimeterPoits.Length - 2
+        For i As Integer = 0 To Me.PerimeterPoits.Length - 1
             PubFun.Logger.Debug(Me.PerimeterPoits(i).X & "; " & Me.PerimeterPoits(i).Y)
         Next
 
