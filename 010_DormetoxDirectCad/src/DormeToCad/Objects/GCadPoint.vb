@@ -143,9 +143,9 @@ Public Class GCadPoint
         Dim yt As Single = Me.CAD.yToPix(Me.Y)
 
         ' Calcola le dimensioni corrette in base al nuovo zoom
-        Dim W As Single = If(IsWidthPixel, _Width, Me.CAD.xToPix(_Width) - Me.CAD.xToPix(0))
-
         If _Width = 0 Then _Width = 1
+
+        Dim W As Single = If(IsWidthPixel, _Width, Me.CAD.xToPix(_Width) - Me.CAD.xToPix(0))
 
         Dim g As Graphics = Me.CAD.getGraphics
 
