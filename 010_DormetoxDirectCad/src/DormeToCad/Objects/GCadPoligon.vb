@@ -451,7 +451,9 @@ Namespace DormeToCad.Objects
                             colour.Dispose()
 
                         Case ClassEnum.EnumFill.Bitmap
-                            Dim Img As New Bitmap(New Bitmap(FillTexture))
+                            Dim ImgFile As New Bitmap(FillTexture)
+                            Dim Img As New Bitmap(ImgFile)
+                            ImgFile.Dispose()
                             Dim bmush As New TextureBrush(Img, WrapMode.Clamp)
                             If Transparency <> 100.0F Then
                                 'gestione trasparenza immagine
@@ -460,7 +462,7 @@ Namespace DormeToCad.Objects
                                     New Single() {1.0F, 0.0F, 0.0F, 0.0F, 0.0F},
                                     New Single() {0.0F, 1.0F, 0.0F, 0.0F, 0.0F},
                                     New Single() {0.0F, 0.0F, 1.0F, 0.0F, 0.0F},
-                                    New Single() {0.0F, 0.0F, 0.0F, 1.0F - Transparency / 100, 0.0F},
+                                    New Single() {0.0F, 0.0F, 0.0F, Transparency / 100, 0.0F},
                                     New Single() {0.0F, 0.0F, 0.0F, 0.0F, 1.0F}
                                 }
                                 Dim alphaMatrix As New ColorMatrix(colorMatrixElements)
@@ -476,7 +478,11 @@ Namespace DormeToCad.Objects
                                     Img.Height, GraphicsUnit.Pixel, imgAtt)
                                 ' This brush is built without WrapMode.Clamp, so it takes the
                                 ' default wrap mode, unlike the brush it replaces.
+                                g.Dispose()
+                                imgAtt.Dispose()
+                                bmush.Dispose()
                                 bmush = New TextureBrush(bm0)
+                                bm0.Dispose()
                             End If
 
                             'FILLNG
@@ -488,6 +494,7 @@ Namespace DormeToCad.Objects
                             bmush.MultiplyTransform(m)
                             Dim PX As Single = 1
                             Dim PY As Single = 1
+                            colour.Dispose()
                             colour = New Pen(BorderColor)
                             colour.Width = BorderWidth
                             If CAD.PrintPreview Then
@@ -511,6 +518,7 @@ Namespace DormeToCad.Objects
                             ' Transparency * 2.55, so 100 gives 255 and 50 gives CInt(127.5) =
                             ' 128, because CInt rounds half to even.
                             Dim CA As New SolidBrush(Color.FromArgb(CInt(_Transparency * 2.55R), FillColor))
+                            colour.Dispose()
                             colour = New Pen(BorderColor)
                             colour.Width = BorderWidth
                             If CAD.PrintPreview Then
@@ -524,6 +532,7 @@ Namespace DormeToCad.Objects
 
                         Case ClassEnum.EnumFill.Gradient
                             'Gradienti
+                            colour.Dispose()
                             If RectangleDrawn().Width > 0.0F Then
                                 Dim Gr As New LinearGradientBrush(RectangleDrawn(),
                                     Color.FromArgb(CInt(_Transparency * 2.55R), _GradientColor1),
@@ -607,9 +616,9 @@ Namespace DormeToCad.Objects
             newPoligon.Tag = Tag
             newPoligon.Visible = Visible
             For i As Integer = 0 To UBound(_Vertici)
-                ' Only X and Y are copied, so every cloned vertex has Z = 0. CAD comes from the
+                ' X, Y and Z are copied for every vertex. CAD comes from the
                 ' default constructor, not from this object.
-                newPoligon.AddVertex(_Vertici(i).X, _Vertici(i).Y)
+                newPoligon.AddVertex(_Vertici(i).X, _Vertici(i).Y, _Vertici(i).Z)
             Next
 
             Return newPoligon
@@ -628,7 +637,9 @@ Namespace DormeToCad.Objects
                 PoinTypes(savedCounter) = 1
             Next
 
-            Return New Region(New GraphicsPath(PointArrayPix, PoinTypes))
+            Using path As New GraphicsPath(PointArrayPix, PoinTypes)
+                Return New Region(path)
+            End Using
         End Function
 
 #Region "Interface Implementations"
