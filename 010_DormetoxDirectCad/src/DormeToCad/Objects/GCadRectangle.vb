@@ -336,12 +336,18 @@ Namespace DormeToCad.Objects
                         ' local rectangle about (0,0) before moving it to the insert point, so the
                         ' shape rotates about its insert point.
                         gr.TranslateTransform(X, Y, MatrixOrder.Append)
-                        gr.RotateTransform(-90 - Me._Angle)
-                        gr.DrawRectangle(drawPen, 0, 0, wpix, hpix)
+                        If Not PubFun.IsInverted Then
+                            gr.RotateTransform(-Me._Angle)
+                        Else
+                            gr.RotateTransform(Me._Angle)
+                        End If
+                        gr.DrawRectangle(drawPen, 0 - offsetW, 0 - offsetY, wpix, hpix)
                         gr.Restore(grsave)
                     End If
                 Case ClassEnum.EnumFill.Bitmap
-                    Dim Bmp As New Bitmap(New Bitmap(Me.FillTexture))
+                    Dim srcBmp As New Bitmap(Me.FillTexture)
+                    Dim Bmp As New Bitmap(srcBmp)
+                    srcBmp.Dispose()
                     Dim myBrush As New TextureBrush(Bmp, WrapMode.Tile)
                     ' Transparency 100 leaves the texture as loaded. Any other value rebuilds it
                     ' through a color matrix.
@@ -352,8 +358,8 @@ Namespace DormeToCad.Objects
                         colorMatrix(1) = New Single() {0, 1, 0, 0, 0}
                         colorMatrix(2) = New Single() {0, 0, 1, 0, 0}
                         ' Only the alpha row is scaled. Transparency 25 multiplies each pixel's
-                        ' alpha by 0.75, and Transparency 0 multiplies it by 1.
-                        colorMatrix(3) = New Single() {0, 0, 0, 1 - (Transparency) / 100, 0}
+                        ' alpha by 0.25, and Transparency 0 multiplies it by 0.
+                        colorMatrix(3) = New Single() {0, 0, 0, (Transparency) / 100, 0}
                         colorMatrix(4) = New Single() {0, 0, 0, 0, 1}
 
                         ' Create the ImageAttributes object and set the color matrix
@@ -383,7 +389,11 @@ Namespace DormeToCad.Objects
 
                         ' The brush is replaced by one built from the faded copy, which tiles by
                         ' default.
+                        g.Dispose()
+                        colorImageAttributes.Dispose()
+                        myBrush.Dispose()
                         myBrush = New TextureBrush(imageSource)
+                        imageSource.Dispose()
                     End If
 
 
@@ -476,6 +486,7 @@ Namespace DormeToCad.Objects
                     'verifico l'esistenza del file di campitura
                     If Not Me._hIsContent AndAlso Not File.Exists(Me._hPName) Then
                         'Attenzione il file di campitura non esiste
+                        drawPen.Dispose()
                         GoTo END_FCT
                     End If
                     ' The Using block disposes the pattern brush after each draw, and a new one is
@@ -709,6 +720,7 @@ END_FCT:
             objRectangle.FillMode = Me.FillMode
             objRectangle.FillColor = Me.FillColor
             objRectangle.BorderColor = Me.BorderColor
+            objRectangle.BorderStyle = Me.BorderStyle
             objRectangle.FillTexture = Me.FillTexture
             objRectangle.GradientColor1 = Me.GradientColor1
             objRectangle.GradientColor2 = Me.GradientColor2
