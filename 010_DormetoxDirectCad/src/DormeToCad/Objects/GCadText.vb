@@ -118,6 +118,7 @@ Namespace DormeToCad.Objects
             End If
 
             sizePix = Gr.MeasureString(Text, Fnt)
+            Fnt.Dispose()
             Dim hh As Single = sizePix.Height
             Dim ww As Single = sizePix.Width
 
@@ -192,8 +193,9 @@ Namespace DormeToCad.Objects
                     s = Mid(Text, i, 1)
                     xc = (i - 1) * 120
                     yc = 0
-                    SetLetter(Gr, s, xi, yi, xc, yc, Font.Size, Angle)
+                    SetLetter(Gr, s, xi, yi, xc, yc, Fnt.Size, Angle)
                 Next
+                Fnt.Dispose()
             Else
                 Dim Brush As New SolidBrush(Color)
 
