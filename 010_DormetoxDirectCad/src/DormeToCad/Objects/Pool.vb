@@ -277,7 +277,7 @@ Namespace DormeToCad.Objects
                 End If
             Else
                 ' use new height
-                If picBiggerHeight Then
+                If DIB.Width * h <= DIB.Height * w Then
                     r1 = New RectangleF(0, 0, (DIB.Height * w) / h, DIB.Height)
                 Else
                     r1 = New RectangleF(0, 0, DIB.Width, (DIB.Width * h) / w)
@@ -388,7 +388,6 @@ Namespace DormeToCad.Objects
             Dim im As Image = Nothing
             If AlphaPercent <> 100 Then
                 im = SetImageOpacity(DIB, AlphaPercent)
-                gr.DrawImage(im, r2, r1, GraphicsUnit.Pixel)
                 br = New TextureBrush(im)
             Else
                 br = New TextureBrush(DIB)
@@ -502,7 +501,7 @@ Namespace DormeToCad.Objects
                 .Y = Y,
                 .Width = Width,
                 .Height = Height,
-                .DIB = CType(DIB.Clone(), Image),
+                .DIB = If(DIB Is Nothing, Nothing, CType(DIB.Clone(), Image)),
                 .File = File,
                 .Stretch = Stretch,
                 .BackColor = BackColor,
@@ -701,11 +700,11 @@ Namespace DormeToCad.Objects
                 sfont = fontSize * CAD.Eye / CAD.PrinterScaleUser
                 ' Text that works out below 0.01 or above 500 is not drawn, and neither is its
                 ' border.
-                If sfont < 0.01 Or sfont > 500 Then Return
+                If sfont < 0.01 Or sfont > 500 Then br.Dispose() : Return
                 fo = New Font(Font.Name(), sfont, Font.Style(), GraphicsUnit.Point)
             Else
                 sfont = fontSize
-                If sfont < 0.01 Or sfont > 500 Then Return
+                If sfont < 0.01 Or sfont > 500 Then br.Dispose() : Return
                 fo = New Font(Font.Name(), sfont, Font.Style(), GraphicsUnit.Point)
             End If
 
@@ -756,7 +755,7 @@ Namespace DormeToCad.Objects
                 DrawPerimeter(gr, True)
             End If
 
-            fo.Dispose() : br.Dispose()
+            fo.Dispose() : br.Dispose() : sf.Dispose()
         End Sub
 
         Dim _rectangle As RectangleF
@@ -821,6 +820,8 @@ Namespace DormeToCad.Objects
                 .TextColor = TextColor,
                 .Justification = Justification,
                 .VAlign = VAlign,
+                .showBorder = showBorder,
+                .BorderWidth = BorderWidth,
                 .Visible = Visible
                 }
             Return obj
