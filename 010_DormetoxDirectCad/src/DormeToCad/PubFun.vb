@@ -183,7 +183,7 @@ Namespace DormeToCad
         End Sub
 
         Public Function ConvDBL(value As String) As Double
-            Return (Val(value.Replace(".", ",")))
+            Return (Val(value))
         End Function
 
         Public Function CreateFont(fontName As String, fontSize As Single, isBold As Boolean, isItalic As Boolean, isStrikeout As Boolean) As Font
@@ -392,9 +392,9 @@ Namespace DormeToCad
                 Case 70 To 119
                     vbColor = 10
                 Case 120 To 149
-                    vbColor = 9
-                Case 150 To 199
                     vbColor = 11
+                Case 150 To 199
+                    vbColor = 9
                 Case 200 To 249
                     vbColor = 13
                 Case 250
