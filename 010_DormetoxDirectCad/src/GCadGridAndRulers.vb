@@ -216,12 +216,12 @@ Public Class GCadGridAndRulers
                         End If
                         lastYGrid.Add(pt)
                     End If
-                    If CAD.ShowGrid Then
+                    If CAD.ShowGrid AndAlso CAD.yToPix(pt) > dimensioneRighello Then
                         g.DrawLine(guideLinePen, dimensioneRighello, CAD.yToPix(pt), CAD.PScale.Width, CAD.yToPix(pt))
                     End If
                     For i = 1 To nTick
                         If CAD.yToPix(pt + (ptDistanzaNumeri / (nTick + 1)) * i) < dimensioneRighello Then
-                            Exit For
+                            Continue For
                         End If
                         If CAD.yToPix(pt + (ptDistanzaNumeri / (nTick + 1)) * i) < CAD.PScale.Height Then
                             If CAD.ShowRulers Then
@@ -287,14 +287,14 @@ Public Class GCadGridAndRulers
                     Dim newValue As Single = 0
                     Dim iNewV As String = InputBox(StringLookup.kc(23817), StringLookup.kc(22545), Math.Round(CAD.yPixToPt(e.Y), 2))
                     If Not String.IsNullOrWhiteSpace(iNewV) Then
-                        ' If parsing fails, TryParse sets newValue to 0, so a guide is added
-                        ' at 0. Parsing uses the invariant culture after the character
-                        ' replacement.
-                        Single.TryParse(iNewV.Replace(StringLookup.kc(23004), StringLookup.kc(23006)), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, newValue)
-                        ' Only exact Single equality counts as a duplicate; values that differ
-                        ' by rounding are both kept.
-                        If Not RiferimentiOrizzontali.Contains(newValue) Then
-                            RiferimentiOrizzontali.Add(newValue)
+                        ' If parsing fails, no guide is added. Parsing uses the invariant
+                        ' culture after the character replacement.
+                        If Single.TryParse(iNewV.Replace(StringLookup.kc(23004), StringLookup.kc(23006)), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, newValue) Then
+                            ' Only exact Single equality counts as a duplicate; values that differ
+                            ' by rounding are both kept.
+                            If Not RiferimentiOrizzontali.Contains(newValue) Then
+                                RiferimentiOrizzontali.Add(newValue)
+                            End If
                         End If
                     End If
                 End If
@@ -313,9 +313,10 @@ Public Class GCadGridAndRulers
                     Dim newValue As Single = 0
                     Dim iNewV As String = InputBox(StringLookup.kc(22992), StringLookup.kc(22545), Math.Round(CAD.xPixToPt(e.X), 2))
                     If Not String.IsNullOrWhiteSpace(iNewV) Then
-                        Single.TryParse(iNewV.Replace(StringLookup.kc(23004), StringLookup.kc(23006)), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, newValue)
-                        If Not RiferimentiVerticali.Contains(newValue) Then
-                            RiferimentiVerticali.Add(newValue)
+                        If Single.TryParse(iNewV.Replace(StringLookup.kc(23004), StringLookup.kc(23006)), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, newValue) Then
+                            If Not RiferimentiVerticali.Contains(newValue) Then
+                                RiferimentiVerticali.Add(newValue)
+                            End If
                         End If
                     End If
                 End If
