@@ -67,11 +67,11 @@ Module MathModule
     Public Function AddAlfa(Alpha As Integer, c As Integer) As Integer
 
         If Alpha > 127 Then
-            Return (c <> 0) Or ((Alpha - 128) * 16777216) <> 0 Or True
+            Return c Or ((Alpha - 128) * 16777216) Or &H80000000
         ElseIf Alpha > 0 Then
-            Return (c <> 0) Or (Alpha * 16777216) <> 0
+            Return c Or (Alpha * 16777216)
         Else
-            Return c <> 0
+            Return c
         End If
     End Function
 
@@ -1002,8 +1002,8 @@ Module MathModule
 
         cBox.xmin = Gr.VisibleClipBounds.Left
         cBox.ymin = Gr.VisibleClipBounds.Top
-        cBox.xmax = Gr.VisibleClipBounds.Width
-        cBox.ymax = Gr.VisibleClipBounds.Height
+        cBox.xmax = Gr.VisibleClipBounds.Right
+        cBox.ymax = Gr.VisibleClipBounds.Bottom
 
         DrawClipCircle(Gr, cBox, Pc.X, Pc.Y, Rg, Color.Black, Hs, AmP, 1)
 
@@ -1161,9 +1161,9 @@ Module MathModule
                                ByVal p3a As Coord,
                                ByVal PC As Coord,
                                ByVal Dr As Double,
-                               ByVal Pint1 As Coord,
-                               ByVal Pint2 As Coord,
-                               ByVal ris As Integer)
+                               ByRef Pint1 As Coord,
+                               ByRef Pint2 As Coord,
+                               ByRef ris As Integer)
 
 
         Dim m As Double, q As Double, r As Double
@@ -1218,14 +1218,14 @@ Module MathModule
 
         ' An endpoint of the arc equal to a candidate is matched exactly, with no tolerance.
         If ConfrontaPunti(p1a, p2) Or ConfrontaPunti(p3a, p2) Then
-            ris = ris + 1 : Pint1 = p1a
+            ris = ris + 1 : Pint1 = p2
         End If
         If ConfrontaPunti(p1a, P3) Or ConfrontaPunti(p3a, P3) Then
             ris = ris + 1
             If ris = 3 Then
-                Pint2 = p1a
+                Pint2 = P3
             Else
-                Pint1 = p1a
+                Pint1 = P3
             End If
             Exit Sub
         End If
@@ -1346,7 +1346,7 @@ Module MathModule
     ''' <returns>True se esiste una sola intersezione</returns>
     Public Function IntersecArcArc(p1a As Coord, p2a As Coord, p3a As Coord, Pca As Coord, dra As Double,
                                    p1b As Coord, p2b As Coord, p3b As Coord, Pcb As Coord, drb As Double,
-                                   Pint As Coord) As Boolean
+                                   ByRef Pint As Coord) As Boolean
 
         'algoritmo che determina l'intersezione tra 2 archi distinti dalle rispettive
         'coordinate dei 3 punti del profilo piu' il centro e il raggio.
@@ -1559,7 +1559,9 @@ Module MathModule
             If idx = 2 Then
                 ' Draw a Full Circle
                 If Sdeg <> 0 Or Edeg <> 0 Then
-                    Gr.DrawArc(pc, New Rectangle(x, y, Abs(x - p1), Abs(x - p1)), Rad(Sdeg), Rad(Edeg))
+                    Dim sweep As Single = Math.Abs(Edeg) - Math.Abs(Sdeg)
+                    If sweep <= 0 Then sweep = sweep + 360
+                    Gr.DrawArc(pc, New Rectangle(x, y, Abs(x - p1), Abs(x - p1)), -Math.Abs(Edeg), sweep)
                     Exit Sub
 
                 Else
@@ -2757,12 +2759,14 @@ Module MathModule
             t1 = MDir(Vn2).EndPoint
 
             ' Each inner corner is where two consecutive shifted sides meet. If those sides are
-            ' parallel, that corner keeps its default value.
+            ' parallel, the end of the first shifted side is used.
             If Not LINE_INTERSECTION(P2.X, P2.Y,
                                      P3.X, P3.Y,
                                      t2.X, t2.Y,
                                      t1.X, t1.Y, PInt.X, PInt.Y) Then
                 VxArr(n2) = PInt
+            Else
+                VxArr(n2) = P3
             End If
         Next n2
 
