@@ -114,6 +114,19 @@ Public Class ObjectsInfo
     Public Sub LoadProperties(obj As GCadObjBase, idx As Integer)
         Dim i As Integer = 0, j As Integer, k As Integer
 
+        Dim nVert As Integer = 0
+        If obj.Type = EnumObjectType.EPolygon Then nVert = CType(obj, GCadPoligon).Vertex.Length
+        If obj.Type = EnumObjectType.EText Then nVert = CType(obj, GCadText).Vertex.Length
+        If 250 + 2 * nVert > BufferSize Then
+            BufferSize = 250 + 2 * nVert
+            ReDim panels(BufferSize)
+            ReDim labels(BufferSize)
+            ReDim buttons(BufferSize)
+            ReDim Me.Texts(BufferSize)
+            ReDim DD(BufferSize)
+            ReDim CheckBoxes(BufferSize)
+        End If
+
         For i = 0 To BufferSize
             panels(i) = New Panel
             panels(i).Visible = False
@@ -550,13 +563,21 @@ Public Class ObjectsInfo
     Private Sub ObjectTree_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles ObjectTree.AfterSelect
         ' Kind nodes have no Tag, so selecting one only clears the panel.
         If String.IsNullOrWhiteSpace(e.Node.Tag) Then
+            ClearProperties()
             pnlProperties.Controls.Clear()
             Exit Sub
         End If
         ' Val then CInt turns the Integer stored in Tag back into the list index.
         Dim idx As Integer = CInt(Val(e.Node.Tag))
+        ClearProperties()
         pnlProperties.Controls.Clear()
 
         LoadProperties(Objects.Item(idx), idx)
+    End Sub
+
+    Private Sub ClearProperties()
+        While pnlProperties.Controls.Count > 0
+            pnlProperties.Controls(0).Dispose()
+        End While
     End Sub
 End Class
