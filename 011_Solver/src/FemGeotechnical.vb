@@ -106,7 +106,7 @@ Sub MatBanda(ByRef easat(,) As Single, ByRef Stiff() As Single, ByRef npe(,) As 
     '//************************************************************************
 
 
-    Dim jstore As Short
+    Dim jstore As Integer
     Dim ic As Short, im As Short
 
     For ic = 1 To 4
