@@ -62,10 +62,11 @@ Public Class MomentoPlasticizzazione
         End If
         indice = 0
         Do While i < De
+            ' Points run from 0 (pure tension) to De (full compression); De caps the last step.
+            i = Min(indice * dx, De)
             Call modmpl_AreaTubolare(De, di, i, Aaca_y)
             ' Ring area outside the compressed part, that is the tension side.
             Ac_y = Aca_y - Aaca_y
-            i = i + dx
             indice = indice + 1
             Nu = Fy * Aaca_y
             Mu = Fy * Ac_y
@@ -167,25 +168,27 @@ Public Class MomentoPlasticizzazione
         indice = 0
         Do While i < D
 
+            ' Points run from 0 (pure tension) to D (full compression); D caps the last step.
+            i = Min(indice * dx, D)
+            indice += 1
             Call modmpl_AreaSettoreCircolare(D, i, Acca)
 
             'Determinazione della capacità rotazionale dell'arco superiore della sx acciaio.
-            i += dx
-            indice += 1
             MuT = 0
+            MuC = 0
             Nu = fcd * Acca
             For iT = 1 To nTravi
                 ' A bar above the neutral axis, with heights measured from the centre, counts as
                 ' compressed; bars on or below it count as tension.
                 If yb(iT) > D / 2 - i Then
-                    Nu = Nu + PI * db(iT) ^ 2 / 4 * fyd
+                    MuC = MuC + PI * db(iT) ^ 2 / 4 * fyd
                 Else
                     MuT = MuT + PI * db(iT) ^ 2 / 4 * fyd
                 End If
             Next
             ReDim Preserve Nd(indice)
             ReDim Preserve Md(indice)
-            Nd(indice) = Nu - MuT
+            Nd(indice) = Nu + MuC - MuT
             Md(indice) = Nu * (D / 2 - i / 2)
             For iT = 1 To nTravi
                 ' Every bar adds its yield force times |yb|, whichever side it lies on.
