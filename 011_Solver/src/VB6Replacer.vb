@@ -40,8 +40,8 @@ Friend Module VB6Replacer
     End Function
 
     Friend Function CopyArray(Of T)(values As T(,)) As T(,)
-        ' Also returns the same reference.
-        Return values
+        ' Returns a shallow copy of the array.
+        Return If(values Is Nothing, Nothing, DirectCast(values.Clone(), T(,)))
     End Function
 
 
@@ -80,9 +80,8 @@ Friend Module VB6Replacer
         If font Is Nothing Then
             Return Nothing
         End If
-        ' Replaces the whole style, so italic, underline or strikeout on the source font is lost;
-        ' False yields Regular.
-        Return New Drawing.Font(font, If(b, Drawing.FontStyle.Bold, Drawing.FontStyle.Regular))
+        ' Changes only the bold flag; italic, underline and strikeout on the source font are kept.
+        Return New Drawing.Font(font, If(b, font.Style Or Drawing.FontStyle.Bold, font.Style And Not Drawing.FontStyle.Bold))
     End Function
 
     ' Helper for replacement of VB6.FontChangeUnderline:
@@ -90,7 +89,7 @@ Friend Module VB6Replacer
         If font Is Nothing Then
             Return Nothing
         End If
-        Return New Drawing.Font(font, If(b, Drawing.FontStyle.Underline, Drawing.FontStyle.Regular))
+        Return New Drawing.Font(font, If(b, font.Style Or Drawing.FontStyle.Underline, font.Style And Not Drawing.FontStyle.Underline))
     End Function
 
     ''' <summary>
