@@ -316,6 +316,7 @@ Partial Public Class Delaunay
         Dim i As Int32
         Dim j As Int32
         Dim k As CoordXYZ
+        Dim n As Int32
 
         ReDim Tritot(nCoord)
 
@@ -331,6 +332,17 @@ Partial Public Class Delaunay
                     k = Tritot(i)
                     Tritot(i) = Tritot(j)
                     Tritot(j) = k
+                End If
+            Next
+        Next
+
+        ' Repeated points are removed the same way as in RandomSamples.
+        n = nCoord
+        For i = 1 To nCoord - 1
+            For j = n To i + 1 Step -1
+                If Tritot(j).x = Tritot(i).x And Tritot(j).y = Tritot(i).y Then
+                    Array.Copy(Tritot, j + 1, Tritot, j, n - j)
+                    n = n - 1
                 End If
             Next
         Next
@@ -956,7 +968,7 @@ ND:
         Dim m1 As Double
         Dim m2 As Double
         Dim mx1 As Double
-        Dim mx2 As Single
+        Dim mx2 As Double
         Dim my1 As Double
         Dim my2 As Double
 
@@ -964,7 +976,7 @@ ND:
         ' avoids dividing by zero in the slope.
         If Math.Abs(y2 - y1) < EPSILON Then
             m2 = CDbl(-((x3 - x2) / (y3 - y2)))
-            mx2 = CSng((x2 + x3) / 2.0)
+            mx2 = (x2 + x3) / 2.0
             my2 = (y2 + y3) / 2.0
             Xc = (x2 + x1) / 2.0
             Yc = m2 * (Xc - mx2) + my2
@@ -980,7 +992,7 @@ ND:
             m1 = CDbl(-((x2 - x1) / (y2 - y1)))
             m2 = CDbl(-((x3 - x2) / (y3 - y2)))
             mx1 = (x1 + x2) / 2.0
-            mx2 = CSng((x2 + x3) / 2.0)
+            mx2 = (x2 + x3) / 2.0
             my1 = (y1 + y2) / 2.0
             my2 = (y2 + y3) / 2.0
             Xc = (m1 * mx1 - m2 * mx2 + my2 - my1) / (m1 - m2)
@@ -1049,12 +1061,12 @@ ND:
         f = 0
         For i = 1 To nn - 1
             ntest = nn
-            For j = i + 1 To ntest
+            For j = ntest To i + 1 Step -1
                 ' Points that share x and y are dropped and counted in f, so the user sees one
                 ' message however many were found.
                 If p(j).x = p(i).x And p(j).y = p(i).y Then
                     f = f + 1
-                    p(i) = p(nn)
+                    Array.Copy(p, j + 1, p, j, nn - j)
                     nn = nn - 1
                 End If
             Next
