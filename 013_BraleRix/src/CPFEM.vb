@@ -321,13 +321,14 @@ AvanteNonLin:
                      ByRef Nonlin As Integer, ByRef ITYPE As Integer, ByRef UNITWT As Single)
         Dim Nivo, i, j, k, m
         Dim ForzaNodo, PP As Single
+        ReDim SUMP(Nlc)
         For k = 1 To Nlc
             SUMP(k) = 0
         Next k
 
         ' nodal forces
         ' from soil weight
-        If (ITYPE = 0) Or UNITWT > 0 Then
+        If (ITYPE = 0) And UNITWT > 0 Then
             m = 1
             ' Self-weight goes on displacement DOFs. Each element gives half its weight to each
             ' end, and PP carries the previous element's half to interior nodes. Example: H=1,
@@ -681,9 +682,10 @@ inc1:
     Private Sub CHECK(ByRef NP As Integer, ByRef NM As Integer, ByRef jtsoil As Integer, ByRef ITYPE As Integer,
                       ByRef ICOUN As Integer, ByRef Lcoun As Integer, ByRef Xmax As Single)
         Dim DeltaX As Single, COFF As Object, L As Integer, Lmax As Integer, Xover As Single
-        Dim Savex As Integer
+        Dim Savex As Integer, k As Integer
         Savex = 0
-        If ICOUN = 1 Then Savex = Lcoun
+        If ICOUN > 0 Then Savex = Lcoun
+        Lcoun = 0
 
         Lmax = NM + 1
         Xover = 2 * Xmax
@@ -729,11 +731,12 @@ inc0:
         End If
         Savex = Lcoun
         ICOUN = ICOUN + 1
-        Lcoun = 0
         ' Solv1 replaced P with displacements, so the loads, including the new cap forces, are
         ' reloaded before the next Modif.
         For L = 1 To NP
-            P(L, 1) = PSAVE(L, 1)
+            For k = 1 To Nlc
+                P(L, k) = PSAVE(L, k)
+            Next k
         Next L
 
     End Sub
@@ -820,8 +823,8 @@ inc0:
             Out = -100
             For I = 1 To Nlc
                 Il = 0
-                ' Only nodes 1 to NM-1 are scanned. With NM below 2 the result is -100.
-                For m = 1 To NM - 1
+                ' Nodes 1 to NM+1 are scanned.
+                For m = 1 To NM + 1
                     Il = Il + 1
                     VV = Math.Abs(OutNode(Il, I).AbbaS)
                     If VV > Out Then Out = VV
@@ -838,7 +841,7 @@ inc0:
             Out = -100
             For I = 1 To Nlc
                 Il = 0
-                For m = 1 To NM - 1
+                For m = 1 To NM + 1
                     Il = Il + 1
                     VV = Math.Abs(OutNode(Il, I).press)
                     If VV > Out Then Out = VV
