@@ -36,7 +36,7 @@ Public Class CaricoCritico
 
         ' 0.0490625 equals 3.14/64, the factor for the second moment of area of a circular
         ' section.
-        i = CSng(0.0490625 * (De ^ 4 - di ^ 4) + 0.0490625 * (1.0# / n) * (di ^ 4) + 0.0490625 * (Ki / n) * (Dp ^ 4 - De ^ 4)) 'in [cm^4]
+        i = CSng(0.0490625 * (De ^ 4 - di ^ 4) + 0.0490625 * (1.0# / n) * (di ^ 4) + 0.0490625 * (Ki / n) * ((Dp / 1000.0#) ^ 4 - De ^ 4)) 'in [cm^4]
 
         Dim P As Single
 
