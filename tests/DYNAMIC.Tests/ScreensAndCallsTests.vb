@@ -15,6 +15,16 @@ Public Class ScreensAndCallsTests
     End Sub
 
     <Fact>
+    Public Sub PlanOffsetsRoundTripAcrossAUtmZoneBorder()
+        DatiG = New Main_Mod.DatiGenerali With {.LatLong = "45.4642;11.995"} ' zone 32, 1 km east is zone 33
+        Dim ll() As Double = Module_Geolocalizzazione.CadCoordToWGS84(1000, 0, 0)
+        Assert.True(ll(1) > 12)
+        Dim back() As Double = Module_Geolocalizzazione.WGS84ToCadCoord(ll(0), ll(1), ll(2))
+        Assert.InRange(back(0), 999.9, 1000.1)
+        Assert.InRange(back(1), -0.1, 0.1)
+    End Sub
+
+    <Fact>
     Public Sub InstrumentListSavedByTheScreenLoadsBack()
         ' FileExists counts a name without ":" (no drive) as missing, hence the ":" in the name.
         Dim f As String = IO.Path.Combine(IO.Path.GetTempPath(), "hc:strumenti.mdv")
