@@ -88,11 +88,18 @@ Public Class CalculationTests
         Assert.Equal(1.9267, CDbl(c), 3)
         Module_PortanzaMod.PECK_BAZARAA(2, 1, 2, 5, 0.2, 20, 3, cd, cw, c, q, a)
         Assert.Equal(1.0F, cw)                                           ' Peso*Quota < 0.732 branch
-        Assert.Equal(1 / (2.6 / (80 + 4.097 * 0.4) * 3.02457 * (1 - 0.4 * Math.Sqrt(2 / 3)) * 0.8), q, 2)
+        Assert.Equal(1 / (2.6 / (80 / (1 + 4.097 * 0.4)) * 3.02457 * (1 - 0.4 * Math.Sqrt(2 / 3)) * 0.8), q, 2)
         Module_PortanzaMod.BURLAND(1.5, 1, 2, 5, 20, 3, cd, cw, c, q, a)
         Assert.Equal("00", c)                                            ' only exact table widths
         Module_PortanzaMod.MEIGH_HOBBS(9, 2, 1, 2, 5, 20, 3, cd, cw, c, q, a)
         Assert.Equal("00", c)                                            ' type outside 1..8
+    End Sub
+
+    <Fact>
+    Public Sub BurlandTakesAMeanCountOfExactlyThirtyInItsTopBand()
+        Dim cd, cw, q As Single, c As String = "", a As String = ""
+        Module_PortanzaMod.BURLAND(2, 1, 2, 5, 30, 3, cd, cw, c, q, a)
+        Assert.NotEqual("00", c)                                         ' both settlement factors found
     End Sub
 
     <Fact>
