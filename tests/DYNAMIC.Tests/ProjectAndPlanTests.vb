@@ -304,4 +304,15 @@ Public Class ProjectAndPlanTests
         End Using
     End Sub
 
+    ' Tests placed only at negative coordinates: the plan's extents end at their largest point.
+    <Fact>
+    Public Sub ExtentsOfTestsAtNegativeCoordinatesEndAtTheLargestPoint()
+        MakeProject()
+        Main_Mod.nObj = 0
+        Main_Mod.ProvaX(1).Vert(1).x = -3000 : Main_Mod.ProvaX(1).Vert(1).Y = -2950
+        Main_Mod.ProvaX(2).Vert(1).x = -2990 : Main_Mod.ProvaX(2).Vert(1).Y = -2940
+        Module_Draw.MaxMin(Module_Draw.IngM)
+        Assert.Equal({-2990.0, -2940.0}, {CDbl(Module_Draw.IngM.Max.X), CDbl(Module_Draw.IngM.Max.Y)})
+    End Sub
+
 End Class
