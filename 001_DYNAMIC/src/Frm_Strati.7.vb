@@ -356,6 +356,7 @@ Partial Class Frm_Strati
             ' gives 3, 2.0 gives 2 and 2.005 gives 2. The array must have an entry for the deepest
             ' reading.
             a = Int(CSng(ValR(Fg2.Item(el, 0))) + 0.99)
+            If a > UBound(Coefcorrelaznspt) Then a = UBound(Coefcorrelaznspt)
             ' Column 5 is the column 1 reading times the coefficient for that depth step, rounded
             ' to 3 decimals.
             Fg2.Item(el, 5) = Math.Round(ValR(Fg2.Item(el, 1)) * Coefcorrelaznspt(a), 3)
