@@ -103,6 +103,37 @@ Public Class DiagramsAndPressureTests
     End Sub
 
     <Fact>
+    Public Sub DiagramScreenWithNoListedTestOpensOnTheComparison()
+        Prova()
+        Main_Mod.ProvaX(1).Tipo = 200                                       ' not listed: only the comparison entry
+        CalculationTests.Quiet(Sub()
+                  Using f As New Form_Diagrammi
+                      f.Show()
+                      Assert.Equal(0, f.cbProve.SelectedIndex)
+                  End Using
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PressureDepthsWrittenWithADecimalCommaAreReadBackWhole()
+        Prova()
+        Dim c = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Try
+            Dim chi, rdcr, r, pamm, pr As Single
+            Main_Mod.ResDinamic_Pamm(1, 2, 0.2F, 5, 3, chi, rdcr, r, pamm, pr)
+            Main_Mod.DatiG_Coeff_Sicurezza = 2
+            Using f As New FRM_PRESSIONI
+                f.Show()
+                Assert.Equal("0,20", CStr(f.Fg2(1, 0)))
+                Assert.Equal(Format(pamm, "##0.00"), CStr(f.Fg2(1, 3)))       ' 0.20 m, not 0 m
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = c
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub VerticalStressWithWaterOnALayerBoundaryAndWithImposedPorePressure()
         ' Layers of 200 and 300 cm, weights in kg/cm³, point at 400 cm.
         Dim sg, sp, u As Single
