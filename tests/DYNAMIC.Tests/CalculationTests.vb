@@ -314,6 +314,19 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Public Sub ClassificationReportPrintsAnUnlistedCategoryOnce()
+        ReportsExportsOptionsTests.Impostazioni()
+        Dim n = New Single(1) {}
+        Module_CategorieSuolo.ProvaXCat = {New Module_CategorieSuolo.ProvaCategoriaSuolo, New Module_CategorieSuolo.ProvaCategoriaSuolo With {
+            .SiglaProva = "P1", .CategoriaSuolo = "S2", .z = {0, 5}, .VS = {0, 150}, .NColpi = n, .Tipo = n.Clone(), .Descrizione = New String(1) {}, .TipoDescrizione = New String(1) {}}}
+        Dim tx As New TXTextControl.TextControl()
+        Module_ReportPub.cStampa = New Dormeto.Report.ClassPrintReport(tx)
+        Module_Report.StampaStimaCategoriaNTC2018(tx, 1, "", "S2")
+        ' S2 is none of the five listed categories: its line is printed once, with no description line after it.
+        Assert.Single(tx.Text.Split(CChar(vbLf)).Where(Function(l) l.Contains("S2")))
+    End Sub
+
+    <Fact>
     Public Sub BiedermannScreenStartsFromTheFirstLayerAndComputes()
         OneTest()
         Dim s(1) As Main_Mod.Strato
