@@ -54,6 +54,16 @@ Public Class ReportsExportsOptionsTests
         tx.FindForm().Dispose()
     End Sub
 
+    <Fact>
+    Public Sub BlackHeadingColourGivesAWhiteHeading()
+        Dim tx As New TXTextControl.TextControl()
+        Module_ReportPub.cStampa = New Dormeto.Report.ClassPrintReport(tx)
+        Dim id As Integer = 7
+        Module_ReportPub.TxInserisciTabella(tx, New String(2, 2) {{"", "", ""}, {"", "z", "N"}, {"", "1.0", "12"}}, Drawing.Color.Black.ToArgb(), 0, id)
+        ' The heading's black text stays readable: a black heading colour is taken as white.
+        Assert.Equal(Drawing.Color.White.ToArgb(), tx.Tables.GetItem(id).Cells.GetItem(1, 1).CellFormat.BackColor.ToArgb())
+    End Sub
+
     ''' <summary>Runs a ribbon command through the main window's own dispatch, as a click on its button does.</summary>
     Friend Shared Sub Comando(m As MDIFORM1, id As String)
         GetType(MDIFORM1).GetMethod("CommandBars_Execute", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m, {New C1.Win.Ribbon.RibbonButton With {.Tag = id}, EventArgs.Empty})
