@@ -56,6 +56,20 @@ Public Class SolverTests
         Assert.Equal(1, r)
     End Sub
 
+    ' Bars at +-0.2 m. At depth D/2 (point 11) the concrete force acts at D/4 and each bar adds its
+    ' own force times its arm, the compressed one once; the last point is the whole section compressed.
+    <Fact>
+    Public Sub Plasticizzazione_SezioneCircolareCA_HalfAndFullCompression()
+        Dim m As New MomentoPlasticizzazione()
+        Dim xb() As Single = {0, 0, 0}, yb() As Single = {0, 0.2, -0.2}, db() As Single = {0, 0.02, 0.02}
+        Dim my As Single, nd(), md() As Single, r As Short
+        m.modmpl_MomentoPlasticizzazione_SezioneCircolareCA(0.6, 14000, xb, yb, db, 400000, 0, my, nd, md, r)
+        Dim fc = 14000 * Math.PI * 0.36 / 8, fs = Math.PI * 0.0001 * 400000
+        Assert.Equal(1, nd(11) / fc, 3)
+        Assert.Equal(1, md(11) / (fc * 0.15 + 0.4 * fs), 3)
+        Assert.Equal(1, nd(UBound(nd)) / (2 * fc + 2 * fs), 3)
+    End Sub
+
     <Fact>
     Public Sub Plasticizzazione_AreaAndInterpolation()
         Dim m As New MomentoPlasticizzazione()
