@@ -3,7 +3,7 @@ Imports BraleRix
 
 Public Class CPFEMTests
     ' Pile of 20 elements of 0.5 m, diameter 0.5 m, E 3e7 kN/m2, ks 20000 kN/m3, load H at the top.
-    Private Shared Function Pile(force As CPFEM.SystemForce, h As Single, Optional ksAssigned As Single = 0, Optional fixTop As Boolean = False) As CPFEM
+    Private Shared Function Pile(force As CPFEM.SystemForce, h As Single, Optional ksAssigned As Single = 0, Optional fixTop As Boolean = False, Optional xmax As Single = 0) As CPFEM
         Dim c As New CPFEM()
         c.Init("", force, CPFEM.SystemPress.S_KNsuMq, CPFEM.SystemPesi.S_KNSUMC)
         c.NumeroElementi = 20
@@ -21,6 +21,11 @@ Public Class CPFEMTests
         If fixTop Then
             c.NrCondizioniContorno = 1
             c.AddCondizioniContorno(1, CPFEM.cTipoCondizione.Rotazione, 0)
+        End If
+        If xmax > 0 Then
+            c.ComportamentoTerreno = CPFEM.CTerreno.NONLINEARE
+            c.MaxCedimentoLineareaTerreno = xmax
+            c.MaxNumeroIterazioni = 20
         End If
         c.AddCarichi(h, 1, 1, CPFEM.CTipocarico.ForzaOrizzontale)
         c.CalcolaPalo()
@@ -66,6 +71,16 @@ Public Class CPFEMTests
         Dim y3 = Top(Pile(CPFEM.SystemForce.S_KN, 100, 0, True), CPFEM.SystemForce.S_KN, rot, f)
         Assert.Equal(0, rot)
         Assert.InRange(y3 / y1, 0.48, 0.52)
+    End Sub
+
+    ' Nonlinear soil with a linear limit of half the linear top displacement: springs past it are
+    ' replaced by their capped force, and the run settles once a pass drops no new spring.
+    <Fact>
+    Public Sub NonLinearSoil_SettlesWithCappedSprings()
+        Dim rot, f As Single, c As CPFEM = Nothing
+        Dim y1 = Top(Pile(CPFEM.SystemForce.S_KN, 100), CPFEM.SystemForce.S_KN, rot, f)
+        Assert.Equal(0, Dialogs.Count(Sub() c = Pile(CPFEM.SystemForce.S_KN, 100, xmax:=Math.Abs(y1) / 2)))
+        Assert.True(Math.Abs(Top(c, CPFEM.SystemForce.S_KN, rot, f)) > Math.Abs(y1))
     End Sub
 
     <Fact>
