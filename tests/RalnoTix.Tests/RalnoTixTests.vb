@@ -19,6 +19,16 @@ Public Class RalnoTixTests
     End Sub
 
     <Fact>
+    Public Sub CaricoCritico_FrictionDiameterInMillimetres()
+        Dim c As New CaricoCritico()
+        Dim ki As Single = 1, pk, lambda, m As Single
+        ' De 1000 mm, Dp 1200 mm, Ki 1, n 2: i = 3.14/64 * (1 + (1.2^4 - 1) / 2), P = 1000 * 1200.
+        c.Carico_Critico(10, 1000, 0, 1200, 1, 2, ki, 0.001, pk, lambda, m)
+        Dim i = 0.0490625 * (1 + (1.2 ^ 4 - 1) / 2)
+        Assert.Equal(1, pk / (2 * Math.Sqrt(1200000.0 * 10000.0 * i)), 4)
+    End Sub
+
+    <Fact>
     Public Sub CedimentoElastico_BothBranchesAndChecks()
         Dim c As New Cedimento(), err As String = "x"
         Assert.Equal(2400 / (3.14 * 24000), c.CedimentoElastico(100, 200, 2, 0.5, 10, 1, 24000, err), 5)
