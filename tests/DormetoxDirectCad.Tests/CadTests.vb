@@ -189,4 +189,31 @@ Public Class CadTests
         Assert.NotEqual(0, d.DrawBuffer.GetPixel(100, 100).ToArgb())
         Assert.Throws(Of ArgumentException)(Sub() HatchPattern.PatternFromFile(pat & ".missing"))
     End Sub
+
+    <Fact>
+    Public Sub MovingSelectedTextShiftsIt()
+        Dim d = NewCanvas().ActiveDocument
+        Dim t = d.dwPrint("abc", 10, 80, 5, 0, Color.Black)
+        t.ShowGrips = True
+        d.Traslate(5, -5)
+        Assert.Equal({15.0F, 75.0F}, {t.InsertPoint.X, t.InsertPoint.Y})
+    End Sub
+
+    <Fact>
+    Public Sub ArcInLowerLeftQuarterIsPicked()
+        Dim d = NewCanvas().ActiveDocument
+        Dim a = d.dwArc(50, 50, 30, 180, 270, Color.Black)
+        ' The arc's midpoint, at 225 degrees from the centre.
+        Dim x = 50 - 30 * Math.Sqrt(0.5), y = 50 - 30 * Math.Sqrt(0.5)
+        Assert.Same(a, d.GetEntityFromPoint(CInt(d.xToPix(x)), CInt(d.yToPix(y))))
+    End Sub
+
+    <Fact>
+    Public Sub HatchRectKeepsItsBorderColour()
+        Dim d = NewCanvas().ActiveDocument
+        Dim pat = Path.GetTempFileName()
+        File.WriteAllText(pat, "*ANSI31, iron" & vbLf & "45, 0,0, 0,3.175" & vbLf)
+        Dim r = d.dwHatchRect(pat, False, 20, 20, 80, 80, 1, 0, Color.Red, Color.Transparent)
+        Assert.Equal(Color.Red.ToArgb(), r.BorderColor.ToArgb())
+    End Sub
 End Class
