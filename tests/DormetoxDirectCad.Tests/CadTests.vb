@@ -216,4 +216,34 @@ Public Class CadTests
         Dim r = d.dwHatchRect(pat, False, 20, 20, 80, 80, 1, 0, Color.Red, Color.Transparent)
         Assert.Equal(Color.Red.ToArgb(), r.BorderColor.ToArgb())
     End Sub
+
+    <Fact>
+    Public Sub LineBoundsLeaveItsDirection()
+        Dim d = NewCanvas().ActiveDocument
+        Dim l = d.dwLine(80, 10, 20, 30, Color.Red)
+        Assert.Equal(New RectangleF(20, 10, 60, 20), l.Rectangle())
+        Assert.Equal({80.0F, 10, 20, 30}, {l.StartPoint.X, l.StartPoint.Y, l.EndPoint.X, l.EndPoint.Y})
+    End Sub
+
+    <Fact>
+    Public Sub PointOfDefaultWidthIsDrawnAtOnce()
+        Dim d = NewCanvas().ActiveDocument
+        d.dwPoint(50, 50, Color.Red, 0)
+        d.GetObjectList.ForEach(Sub(o) o.Draw())
+        Assert.Equal(Color.Red.ToArgb(), d.DrawBuffer.GetPixel(CInt(d.xToPix(50)), CInt(d.yToPix(50))).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub PictureFitsAndCentresInAWideBox()
+        Dim d = NewCanvas().ActiveDocument
+        Dim b As New Bitmap(40, 30)
+        Using g = Graphics.FromImage(b)
+            g.Clear(Color.Red)
+        End Using
+        d.dwPicture(0, 25, b, 100, 50, 6) ' a 2:1 box, a 4:3 picture: fitted to the height
+        d.GetObjectList.ForEach(Sub(o) o.Draw())
+        Dim px = Function(x As Double, y As Double) d.DrawBuffer.GetPixel(CInt(d.xToPix(x)), CInt(d.yToPix(y))).ToArgb()
+        Assert.Equal(Color.Red.ToArgb(), px(50, 50))
+        Assert.NotEqual(Color.Red.ToArgb(), px(5, 50))
+    End Sub
 End Class
