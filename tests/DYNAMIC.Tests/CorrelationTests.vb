@@ -79,6 +79,30 @@ Public Class CorrelationTests
     End Sub
 
     <Fact>
+    Public Sub HoustonPutsEachValueOnItsOwnLayersRow()
+        OneTest(3, 2)
+        Using f As New FRM_Correlazioni
+            f.Show()
+            f.Trv.SelectedNode = f.Trv.Nodes(0).Nodes(1)                      ' rows 1 and 2: the mixed layer, then the cohesive one
+            f.TerreniCoesivi_Click(f.FG2, New Windows.Forms.TreeNode With {.Name = "Houston"})
+            Assert.Equal(Formatta(Module_Coesivi.Cu_Houston(CSng(f.FG2(2, 3))), "###,##0.0"), CStr(f.FG2(2, 5)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SendingAFrictionAngleFromTheLayerNumberColumnKeepsTheAngle()
+        OneTest(1, 1)
+        Dim f As New FRM_Correlazioni
+        f.Show()
+        f.FG2(1, 1) = "1" : f.FG2(2, 1) = "2"
+        f.Txtparent.Text = "Angolo d'Attrito di Punta" : f.Textmetodo.Text = "x"
+        f.FG2.Row = 2 : f.FG2.Col = 1
+        f.mnuinviacorrelazione.PerformClick()
+        f.Close()
+        Assert.Equal(CStr(Module_Incoerenti.Fi_Sowers(14)), CStr(Main_Mod.ProvaX(1).strati(2).P_Incoerenti.Angolo_Attrito))
+    End Sub
+
+    <Fact>
     Public Sub TableOptionsShowAndStoreColumnWidths()
         OneTest(1)
         Module_Setup.OpzTabellaSintetica.ColonneW(3) = 7
