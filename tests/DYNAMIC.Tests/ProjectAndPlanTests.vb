@@ -258,6 +258,17 @@ Public Class ProjectAndPlanTests
     End Sub
 
     <Fact>
+    Public Sub DeletingTheLastTestLeavesACurrentTestThatExists()
+        MakeProject()
+        Main_Mod.Provacorrente = 2
+        Using f As New FRM_DISEGNO
+            Record.Exception(Sub() f.mnuelimina_Click(Nothing, EventArgs.Empty)) ' the redraw stops at DirectCAD's licence
+        End Using
+        Assert.Equal(1, UBound(Main_Mod.ProvaX))
+        Assert.Equal("P1", Main_Mod.ProvaX(Main_Mod.Provacorrente).SiglaProva)
+    End Sub
+
+    <Fact>
     Public Sub PlanKeysDeleteSelectedObjectsAndEscapeLeavesTheTool()
         MakeProject()
         ReDim Preserve Main_Mod.ProvaX(0)
