@@ -1,4 +1,4 @@
-' The ribbon, status bar and tab area of the main window (the designer part MDIFORM1.2.vb's New calls).
+' The ribbon, status bar and tab area of the main window (the designer part MDIFORM1.NewAndDispose.vb's New calls).
 Partial Class MDIFORM1
     Inherits System.Windows.Forms.Form
 
