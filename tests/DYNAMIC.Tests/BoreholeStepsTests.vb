@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' A new borehole's SPT depths in its dialog give the rows of its data entry (issue 20); from the started program.
+' A new borehole's SPT depths in its dialog give the rows of its data entry; from the started program.
 Public Class BoreholeStepsTests
     Implements IClassFixture(Of ProgrammaAvviato)
     Private ReadOnly p As ProgrammaAvviato

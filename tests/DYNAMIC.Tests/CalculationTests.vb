@@ -1,7 +1,7 @@
 Imports Xunit
 Imports DYNAMIC
 
-' Calculation screens of 001 and the rules they rest on (issue 11).
+' Calculation screens of 001 and the rules they rest on.
 Public Class CalculationTests
 
     ' One test with one 20 cm-step instrument (Id 7) and five readings of 10 blows down to 1 m.

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' The continuous-test dialog (Form_ProvaContinuo) of 001 (issue 19), from the started program: a new project,
+' The continuous-test dialog (Form_ProvaContinuo) of 001, from the started program: a new project,
 ' an instrument made in the instrument list (pane 332), then New test and Data from the plan's menu.
 Public Class ContinuousTestDialogTests
     Implements IClassFixture(Of ProgrammaAvviato)

@@ -2,7 +2,7 @@ Imports Xunit
 Imports DYNAMIC
 
 ' Correlations screen (FRM_Correlazioni), its table options (FRM_OPZS) and the rules of the soil
-' correlation modules (issue 11). The tree keys are hidden strings (""), so every node of the tree
+' correlation modules. The tree keys are hidden strings (""), so every node of the tree
 ' has the same key; the screen's own steps are called with the node the tree then passes.
 Public Class CorrelationTests
 

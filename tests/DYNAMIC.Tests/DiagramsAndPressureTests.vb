@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' Allowable pressure, parameter summary, diagrams and comparison of 001 (issue 11), behind DemoOverlay.
+' Allowable pressure, parameter summary, diagrams and comparison of 001, behind DemoOverlay.
 Public Class DiagramsAndPressureTests
 
     ' Test 1: 20 cm-step instrument (Id 7), readings to 1 m; layers given by the caller.

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' Blow counts and layers of a continuous test (Frm_Strati) and of a borehole (FRM_ImmissioneForo1), issue 10; the layer chart's DXF (issue 12).
+' Blow counts and layers of a continuous test (Frm_Strati) and of a borehole (FRM_ImmissioneForo1); the layer chart's DXF.
 Public Class LayersEntryTests
 
     ''' <summary>P1 continuous (DPM, step 20 cm, readings to 3 m) and P2 borehole (three SPT steps), three layers each.</summary>

@@ -3,8 +3,8 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' 001's side of the licence (issue 8) and start (issue 9): the check MDIFORM1's Load runs, refused
-' by the licence-server stand-in; the hand-off to the updater (issue 7).
+' 001's side of the licence and start: the check MDIFORM1's Load runs, refused
+' by the licence-server stand-in; the hand-off to the updater.
 Public Class LicenceAndStartTests
     Implements IDisposable
     Private ReadOnly server As Process

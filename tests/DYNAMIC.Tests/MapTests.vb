@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' Map screens of 001 (issue 13); no WebView2 runtime here, so the map area shows its notice.
+' Map screens of 001; no WebView2 runtime here, so the map area shows its notice.
 Public Class MapTests
 
     ' Form_DatiGenerali writes "lat;long"; Main_Mod's readers, Form_Mappa and the reopened screen read the same

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' Options, language, status panes and info bars of 001 (issue 12), as their windows run them.
+' Options, language, status panes and info bars of 001, as their windows run them.
 Public Class OptionsAndNavigationTests
 
     ''' <summary>A click of the user on a control (picture boxes have no PerformClick).</summary>

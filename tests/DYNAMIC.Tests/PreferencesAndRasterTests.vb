@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' The preferences window (248) and the raster calibration (669) of 001 (issue 21).
+' The preferences window (248) and the raster calibration (669) of 001.
 Public Class PreferencesAndRasterTests
 
     ''' <summary>Runs passo with a handler of the UI thread's exceptions, as Sub Main adds one (without it Mono ends

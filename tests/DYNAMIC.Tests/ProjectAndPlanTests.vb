@@ -2,7 +2,7 @@ Imports Xunit
 Imports System.Windows.Forms
 Imports DYNAMIC
 
-' Project files, site plan and data entry of 001 (issue 10).
+' Project files, site plan and data entry of 001.
 Public Class ProjectAndPlanTests
 
     ' Two tests of three layers each, general data and one shallow foundation.

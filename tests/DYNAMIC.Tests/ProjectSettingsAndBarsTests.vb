@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' The project's general settings on open, and the language of the maintenance and promo bars, of 001 (issue 21).
+' The project's general settings on open, and the language of the maintenance and promo bars, of 001.
 Public Class ProjectSettingsAndBarsTests
 
     ' Save as (214), new (211), open (212): the graphic options saved with the project come back with it.

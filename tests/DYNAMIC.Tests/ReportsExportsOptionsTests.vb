@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports DYNAMIC
 
-' Reports, exports and options of 001 (issue 12), each from just behind its licence gate.
+' Reports, exports and options of 001, each from just behind its licence gate.
 Public Class ReportsExportsOptionsTests
 
     ''' <summary>A project of two tests (DPSH with readings and two layers), as a loaded file leaves it.</summary>

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports DYNAMIC
 
-' Missing screens/types and call-form mends of 001 (issue 9).
+' Missing screens/types and call-form mends of 001.
 Public Class ScreensAndCallsTests
 
     <Fact>

@@ -70,7 +70,7 @@ Public Class ProgrammaAvviato
     End Sub
 End Class
 
-' The site plan of 001 (issue 10), each job from the started program: ribbon buttons by their Tag
+' The site plan of 001, each job from the started program: ribbon buttons by their Tag
 ' (the command id), mouse presses on the plan canvas at the pixels of drawing points.
 Public Class SitePlanTests
     Implements IClassFixture(Of ProgrammaAvviato)
