@@ -156,7 +156,7 @@ Partial Public Class USC_PREFER
         OpenFileDialog = cmdDialog
         OpenFileDialog.FileName = ""
         OpenFileDialog.Filter = translateForms(126388)
-        If OpenFileDialog.ShowDialog(Me) = 1 Then TextLogo.text = OpenFileDialog.FileName
+        If OpenFileDialog.ShowDialog(Me) = DialogResult.OK Then TextLogo.text = OpenFileDialog.FileName
     End Sub
 
     Private Sub PushButton1_Click(sender As Object, e As EventArgs) Handles PushButton1.Click
@@ -164,7 +164,7 @@ Partial Public Class USC_PREFER
         OpenFileDialog = cmdDialog
         OpenFileDialog.FileName = ""
         OpenFileDialog.Filter = translateForms(102936)
-        If OpenFileDialog.ShowDialog(Me) = 1 Then TextLogoA.Text = OpenFileDialog.FileName
+        If OpenFileDialog.ShowDialog(Me) = DialogResult.OK Then TextLogoA.Text = OpenFileDialog.FileName
     End Sub
 
 
@@ -279,23 +279,23 @@ Partial Public Class USC_PREFER
     End Property
 
     Private Sub cPath_0_Click(sender As Object, e As EventArgs) Handles cPath_0.Click
-        If CommonDialog1Open.ShowDialog(Me) = 1 Then Text1_0.Text = CommonDialog1Open.SelectedPath
+        If CommonDialog1Open.ShowDialog(Me) = DialogResult.OK Then Text1_0.Text = CommonDialog1Open.SelectedPath
     End Sub
 
     Private Sub cPath_1_Click(sender As Object, e As EventArgs) Handles cPath_1.Click
-        If CommonDialog1Open.ShowDialog(Me) = 1 Then Text1_1.Text = CommonDialog1Open.SelectedPath
+        If CommonDialog1Open.ShowDialog(Me) = DialogResult.OK Then Text1_1.Text = CommonDialog1Open.SelectedPath
     End Sub
 
     Private Sub cPath_2_Click(sender As Object, e As EventArgs) Handles cPath_2.Click
-        If CommonDialog1Open.ShowDialog(Me) = 1 Then Text1_2.Text = CommonDialog1Open.SelectedPath
+        If CommonDialog1Open.ShowDialog(Me) = DialogResult.OK Then Text1_2.Text = CommonDialog1Open.SelectedPath
     End Sub
 
     Private Sub cPath_3_Click(sender As Object, e As EventArgs) Handles cPath_3.Click
-        If CommonDialog1Open.ShowDialog(Me) = 1 Then Text1_3.Text = CommonDialog1Open.SelectedPath
+        If CommonDialog1Open.ShowDialog(Me) = DialogResult.OK Then Text1_3.Text = CommonDialog1Open.SelectedPath
     End Sub
 
     Private Sub cPath_22_Click(sender As Object, e As EventArgs) Handles cPath_22.Click
-        If CommonDialog1Open.ShowDialog(Me) = 1 Then Text1_22.Text = CommonDialog1Open.SelectedPath
+        If CommonDialog1Open.ShowDialog(Me) = DialogResult.OK Then Text1_22.Text = CommonDialog1Open.SelectedPath
     End Sub
 
 #End Region
@@ -550,13 +550,13 @@ Partial Public Class USC_PREFER
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        If CommonDialog1Open.ShowDialog(Me) = 1 Then Text1_Hatch.Text = CommonDialog1Open.SelectedPath
+        If CommonDialog1Open.ShowDialog(Me) = DialogResult.OK Then Text1_Hatch.Text = CommonDialog1Open.SelectedPath
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim openFD As New OpenFileDialog
         openFD.Filter = "Executables|*.exe|All Files|*.*"
-        If openFD.ShowDialog(Me) = 1 Then TextBox1.Text = openFD.FileName
+        If openFD.ShowDialog(Me) = DialogResult.OK Then TextBox1.Text = openFD.FileName
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
