@@ -14,7 +14,7 @@ Public Class Form_TestoEFont
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles B_Font.Click
+    Private Sub B_Font_Click(ByVal sender As Object, ByVal e As EventArgs) Handles B_Font.Click
         fd.ShowDialog()
     End Sub
 
