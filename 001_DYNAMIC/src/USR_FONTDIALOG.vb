@@ -157,10 +157,10 @@ Public Class USR_FONTDIALOG
     End Sub
 
     Private Sub PicColore_Click(sender As Object, e As EventArgs) Handles PicColore.Click
-        Dim fnt As New System.Windows.Forms.ColorDialog()
+        Dim colorDlg As New System.Windows.Forms.ColorDialog()
         ' On Cancel the swatch, and so FontColor, keeps its old colour.
-        If fnt.ShowDialog(Me) = DialogResult.OK Then
-            PicColore.BackColor = fnt.Color
+        If colorDlg.ShowDialog(Me) = DialogResult.OK Then
+            PicColore.BackColor = colorDlg.Color
         End If
 
     End Sub
