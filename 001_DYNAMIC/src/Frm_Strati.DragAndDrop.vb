@@ -16,16 +16,16 @@ Partial Friend Class Frm_Strati
         Dim ctrl As Boolean
 
         MDIFORM1.TXTINFO.Text = ValR(e.KeyCode).ToString & " " & ctrl.ToString
-        ' 131072 is Keys.Control. The equality test means Ctrl combined with Shift or Alt does not
+        ' The equality test means Ctrl combined with Shift or Alt does not
         ' count as ctrl.
-        ctrl = CInt(e.Modifiers) = 131072
+        ctrl = e.Modifiers = Keys.Control
 
         On Error GoTo Errore
         skip = True
 
 
         With FG3
-            If e.KeyCode = 46 Then     '= canc
+            If e.KeyCode = Keys.Delete Then     '= canc
                 ' With more than one column selected, whole rows are deleted. With a single
                 ' column, only the selected cell is emptied.
                 If .ColSel <> .Col Then

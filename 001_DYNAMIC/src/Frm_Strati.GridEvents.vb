@@ -299,13 +299,13 @@ Partial Class Frm_Strati
         skip = True
 
         With Fg2
-            If e.KeyCode = 46 Then
+            If e.KeyCode = Keys.Delete Then
                 For rr = .Row To .RowSel
                     For cc = .Col To .ColSel
                         Fg2.Item(rr, cc) = ""
                     Next
                 Next
-            ElseIf e.KeyCode = 67 And ctrlCV Then
+            ElseIf e.KeyCode = Keys.C And ctrlCV Then
                 My.Computer.Clipboard.Clear()
                 For rr = .Row To .RowSel
                     For cc = .Col To .ColSel
@@ -317,7 +317,7 @@ Partial Class Frm_Strati
                     sClipboard = sClipboard & vbCrLf
                 Next
                 My.Computer.Clipboard.SetText(sClipboard)
-            ElseIf e.KeyCode = 88 And ctrlCV Then '88=X
+            ElseIf e.KeyCode = Keys.X And ctrlCV Then
 
                 My.Computer.Clipboard.Clear()
                 For rr = .Row To .RowSel
@@ -333,7 +333,7 @@ Partial Class Frm_Strati
                         Fg2.Item(rr, cc) = ""
                     Next
                 Next
-            ElseIf e.KeyCode = 86 And ctrlCV Then
+            ElseIf e.KeyCode = Keys.V And ctrlCV Then
                 Call Flex_Copia_Incolla_Seleziona(Fg2, OPERAZIONEFLEX.flxINCOLLA, False) 'Incolla N valori
             End If
         End With

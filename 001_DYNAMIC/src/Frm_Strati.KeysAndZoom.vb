@@ -12,7 +12,7 @@ Partial Friend Class Frm_Strati
 
     Private Sub FG3_KeyUp(sender As Object, e As KeyEventArgs) Handles FG3.KeyUp
         '-----Delete------
-        If e.KeyValue = 46 Then
+        If e.KeyValue = Keys.Delete Then
             ' Delete acts only when the selection is exactly column 10. It clears that cell's
             ' image and colour and the text in column 12, then rebuilds and redraws the chart.
             If FG3.ColSel = 10 And FG3.Col = 10 Then
@@ -211,7 +211,7 @@ Partial Friend Class Frm_Strati
         ' skip stays True for the whole key handling and is reset at the end.
         skip = True
         With Fg2R
-            If e.KeyCode = 46 Then ' "DEL"
+            If e.KeyCode = Keys.Delete Then ' "DEL"
                 For myrow = .Row To .RowSel
                     For mycol = .Col To .ColSel
                         Fg2R(myrow, mycol) = ""
