@@ -77,11 +77,11 @@ Partial Class Frm_Strati
         MDIFORM1.TXTINFO.Text = "CE: " & Coef_CE & " - CR: " & Coef_CR & " - CB: " & Coef_CB & " - CS: " & Coef_CS
 
         If ProvaX(JAnalysis).N160 = True Then
-            Me.CheckCalcoloN160.CheckState = 1
+            Me.CheckCalcoloN160.CheckState = CheckState.Checked
         End If
         FG3.Cols(15).Visible = Not ProvaX(JAnalysis).N160
         If ProvaX(JAnalysis).N160 = True Then
-            Me.CheckCalcoloN160.CheckState = 1
+            Me.CheckCalcoloN160.CheckState = CheckState.Checked
         End If
 
         ' Depth rounded up to whole units. 7.3 gives 8, but 7.0 gives 7. Index 0 of
@@ -258,7 +258,7 @@ Partial Class Frm_Strati
 
             ' The check box was set from the test's N160 flag above, so columns 13 to 17 follow
             ' that flag.
-            If CheckCalcoloN160.CheckState = 1 Then   'Tensioni efettive
+            If CheckCalcoloN160.CheckState = CheckState.Checked Then   'Tensioni efettive
                 FG3(0, 8) = "Vertical effective stress" & " " & UnitUser.Lm
                 .Cols(13).Visible = True
                 .Cols(14).Visible = True
@@ -323,7 +323,7 @@ Partial Class Frm_Strati
             FGPasso(0, 2) = "Unit weight" & " " & UnitUser.Lm   'Peso di volume Stato Limite Ultimo
 
             ' FGPasso uses the same N160 column rule as FG3.
-            If CheckCalcoloN160.CheckState = 1 Then   'Tensioni efettive
+            If CheckCalcoloN160.CheckState = CheckState.Checked Then   'Tensioni efettive
                 .Cols(13).Visible = True
                 .Cols(14).Visible = True
                 .Cols(15).Visible = True
