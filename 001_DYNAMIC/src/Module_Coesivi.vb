@@ -515,8 +515,8 @@ Module Module_Coesivi
     ''' different ir indices from Coesivi_Calcolo_Cu.
     ''' </summary>
     Sub Coesivi_Calolo_Cu_Step(ByRef Nspt As Single, ByRef Gamma As Single, ByRef z As Single, ByRef Method As Method_Cu, ByRef Cu As Single, ByRef CorCu As String, ByRef Rds As Single)
-        Dim violino As String = ""
-        Dim violo As String = ""
+        Dim cuTesto As String = ""
+        Dim consistenza As String = ""
 
         Select Case Method
             Case Method_Cu.TERZAGHIPECK
@@ -528,8 +528,8 @@ Module Module_Coesivi
                 CorCu = ir(61236)
 
             Case Method_Cu.TERZAGHI_PECK_1948
-                CuConsist_TerZaghiPecK(Nspt, violo, violino)
-                Cu = ValR(violino)
+                CuConsist_TerZaghiPecK(Nspt, consistenza, cuTesto)
+                Cu = ValR(cuTesto)
                 CorCu = ir(61258)
 
             Case Method_Cu.USDMSM
@@ -570,8 +570,8 @@ Module Module_Coesivi
     End Sub
 
     Sub Coesivi_Calcolo_Cu(ByRef strati() As Strato, ByRef Method As Method_Cu)
-        Dim violino As String = ""
-        Dim violo As String = ""
+        Dim cuTesto As String = ""
+        Dim consistenza As String = ""
 
         Dim i As Single
         Select Case Method
@@ -589,10 +589,10 @@ Module Module_Coesivi
 
             Case Method_Cu.TERZAGHI_PECK_1948
                 For i = 1 To UBound(strati)
-                    CuConsist_TerZaghiPecK(strati(i).NsptMedio, violo, violino)
+                    CuConsist_TerZaghiPecK(strati(i).NsptMedio, consistenza, cuTesto)
                     ' Cu is taken from the text Ci set by CuConsist_TerZaghiPecK, converted with
                     ' ValR as in the step version.
-                    strati(i).P_Coesivi.Cu = ValR(violino)
+                    strati(i).P_Coesivi.Cu = ValR(cuTesto)
                     strati(i).P_Coesivi.Correlazione.CorCu = ir(40577)
                 Next
 
@@ -657,8 +657,8 @@ Module Module_Coesivi
                     TCU(2, 1, i) = Cu_Sanglerat(strati(i).NsptMedio, 2)
                     TCU(2, 2, i) = ir(40474)
 
-                    CuConsist_TerZaghiPecK(strati(i).NsptMedio, violo, violino)
-                    TCU(3, 1, i) = violino
+                    CuConsist_TerZaghiPecK(strati(i).NsptMedio, consistenza, cuTesto)
+                    TCU(3, 1, i) = cuTesto
                     TCU(3, 2, i) = ir(40577)
 
                     TCU(4, 1, i) = Cu_USDMSM(strati(i).NsptMedio, 1)
