@@ -345,7 +345,7 @@ Module Module_Draw
     '
     Public Function NewObj(ByRef Id As Integer, ByRef Color As Integer) As Integer
         Dim F As Integer
-        Dim errFF As Boolean = False
+        Dim tempSaveFailed As Boolean = False
 
         ' salvataggio su disco di ObjStack prima di effettuare le modifiche
         Try
@@ -353,12 +353,12 @@ Module Module_Draw
             Put_FileTemp(MDIFORM1.File1)
 
         Catch ex As Exception
-            errFF = True
+            tempSaveFailed = True
         End Try
 
         ' If the temp-file save threw, no object is added and F stays 0. Callers must treat a
         ' return of 0 as "not created", since object indices start at 1.
-        If Not errFF Then
+        If Not tempSaveFailed Then
             ' inserimento del nuovo oggetto
             nObj = nObj + 1
             ReDim Preserve obj(nObj)
