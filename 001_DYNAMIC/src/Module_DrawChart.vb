@@ -690,10 +690,10 @@ Module Module_DrawChart
 
                 'trovo il NumeroColpi Massimo della Singola Prova del gruppo che stò elaborando
                 MaxColpi = 0
-                Dim kkt As Integer = listaIndiciProveSelezionate(nnn)
-                For k = 1 To UBound(ProvaX(kkt).NColpi)
-                    If ProvaX(kkt).NColpi(k) > MaxColpi Then
-                        MaxColpi = ProvaX(kkt).NColpi(k)
+                Dim provaSelezionata As Integer = listaIndiciProveSelezionate(nnn)
+                For k = 1 To UBound(ProvaX(provaSelezionata).NColpi)
+                    If ProvaX(provaSelezionata).NColpi(k) > MaxColpi Then
+                        MaxColpi = ProvaX(provaSelezionata).NColpi(k)
                     End If
                 Next
                 '#######################################
@@ -774,10 +774,10 @@ Module Module_DrawChart
                 plxmis = OrizzPoint
                 If ProvaX(Nprova).Selected = True Then
                     MaxColpi = 0
-                    Dim kkt As Integer = listaIndiciProveSelezionate(nnn)
-                    For k = 1 To UBound(ProvaX(kkt).NColpi)
-                        If ProvaX(kkt).NColpi(k) > MaxColpi Then
-                            MaxColpi = ProvaX(kkt).NColpi(k)
+                    Dim provaSelezionata As Integer = listaIndiciProveSelezionate(nnn)
+                    For k = 1 To UBound(ProvaX(provaSelezionata).NColpi)
+                        If ProvaX(provaSelezionata).NColpi(k) > MaxColpi Then
+                            MaxColpi = ProvaX(provaSelezionata).NColpi(k)
                         End If
                     Next
                     NColpiAN = UBound(ProvaX(Nprova).NColpi)
