@@ -76,16 +76,16 @@ Public NotInheritable Class ClassPub
     ''' Visualizza i dati di contatto
     ''' </summary>
     Public Shared Sub ShowContattiWeb()
-        Dim username As String = "www.azienda.example/contatti_it.aspx"
+        Dim url As String = "www.azienda.example/contatti_it.aspx"
         ' On .NET 8, UseShellExecute must be True for a URL to open in the default browser. Errors
         ' from Process.Start are not caught here.
-        Dim psi As New ProcessStartInfo(username)
+        Dim psi As New ProcessStartInfo(url)
         psi.UseShellExecute = True
         Process.Start(psi)
     End Sub
     Public Shared Sub ShowGeoApp()
-        Dim username As String = "https://apps.apple.com/it/developer/sviluppatore/id0000000000"
-        Dim psi As New ProcessStartInfo(username)
+        Dim url As String = "https://apps.apple.com/it/developer/sviluppatore/id0000000000"
+        Dim psi As New ProcessStartInfo(url)
         psi.UseShellExecute = True
         Process.Start(psi)
     End Sub
