@@ -39,14 +39,10 @@ Public NotInheritable Class ClassPub
 
 #Region "Registro di sistema per statistiche"
     Private Shared Function SessionStart() As String
-        Dim lro As String
-        lro = GetSetting(KEY_APP, KEY_SEC, KEY_USE_SW_START, "")
-        Return lro
+        Return GetSetting(KEY_APP, KEY_SEC, KEY_USE_SW_START, "")
     End Function
     Private Shared Function SessionEnd() As String
-        Dim lro As String
-        lro = GetSetting(KEY_APP, KEY_SEC, KEY_USE_SW_END, "")
-        Return lro
+        Return GetSetting(KEY_APP, KEY_SEC, KEY_USE_SW_END, "")
     End Function
     Public Shared Sub RegisterUseEnd()
         ' In a .NET custom format, "/" becomes the current culture's date separator, so readers
