@@ -759,7 +759,7 @@ Module Module_Draw
                         Qy2 = .Vert(2).Y / Pscala
 
 
-                        p.GetCad().dwDim(Qx1, Qy1, Qx2, Qy2, CType(1, EnumQuoteType), p.FontSize, p.FontSize, ColorTranslator.FromOle(obj(N).Color))
+                        p.GetCad().dwDim(Qx1, Qy1, Qx2, Qy2, EnumQuoteType.EAligned, p.FontSize, p.FontSize, ColorTranslator.FromOle(obj(N).Color))
 
                         If .Selected Then
                             PT.X = Qx1
