@@ -299,9 +299,9 @@ GESTIONE_errori:
             gr = gr + 1
         End If
 
-        Dim swap As String = Format$(gr, ax.ir(51804)) & Format$(mm, ax.ir(51800)) & Format$(ss, ax.ir(51800))
+        Dim gms As String = Format$(gr, ax.ir(51804)) & Format$(mm, ax.ir(51800)) & Format$(ss, ax.ir(51800))
 
-        GrdToGms = IIf(Is_Negative, ax.ir(51967) & swap, swap)
+        GrdToGms = IIf(Is_Negative, ax.ir(51967) & gms, gms)
     End Function
 
     Public Function GmsToGms_p(LLGms As String) As String
@@ -694,12 +694,12 @@ GESTIONE_errori:
         If EllipsoidT(1).Name = "" Then Ellipsoid()
         ' UBound is 23, so the array has 24 slots and slot 0 stays Nothing. List positions
         ' therefore match ReferenceEllipsoid numbers.
-        Dim swap(UBound(EllipsoidT)) As String
-        For i As Integer = 1 To UBound(swap)
-            swap(i) = EllipsoidT(i).Name
+        Dim nomi(UBound(EllipsoidT)) As String
+        For i As Integer = 1 To UBound(nomi)
+            nomi(i) = EllipsoidT(i).Name
         Next i
 
-        ListaRefEllipsoid = swap.Clone()
+        ListaRefEllipsoid = nomi.Clone()
     End Function
 
     Public Function IsUTMZone(UTMZone As String) As Boolean
