@@ -283,7 +283,7 @@ GESTIONE_errori:
     Public Function GrdToGms(LLGrd As Single) As String
 
         Dim Is_Negative As Boolean = (LLGrd < 0)
-        LLGrd = CType(System.Math.Abs(LLGrd), Single)
+        LLGrd = System.Math.Abs(LLGrd)
 
         Dim gr As Integer = CType(Int(LLGrd), Integer)
         Dim mm As Integer = CType(Int(60 * (LLGrd - gr)), Integer)
