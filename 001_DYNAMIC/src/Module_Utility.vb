@@ -434,12 +434,12 @@ Partial Module Module_Utility
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function Findcontrol(ByVal ribbon As C1.Win.Ribbon.C1Ribbon, ByVal tagS() As Integer) As C1.Win.Ribbon.RibbonItem()
-        Dim mitR() As C1.Win.Ribbon.RibbonItem = Nothing
+        Dim matches() As C1.Win.Ribbon.RibbonItem = Nothing
         Dim cont As Integer = 0
 
         ' Slot 0 is never filled, so matches start at index 1 and the array always holds one more
         ' element than the number of matches. With no match it contains a single Nothing element.
-        ReDim mitR(0)
+        ReDim matches(0)
 
         For Each Tagx As Integer In tagS
             For Each tab As C1.Win.Ribbon.RibbonTab In ribbon.Tabs
@@ -450,9 +450,9 @@ Partial Module Module_Utility
                         ' that value, not a String or Long with the same number. An item matching
                         ' several entries of tagS is added once per entry.
                         If Equals(item.Tag, Tagx) Then
-                            cont = mitR.GetUpperBound(0) + 1
-                            ReDim Preserve mitR(cont)
-                            mitR(cont) = item
+                            cont = matches.GetUpperBound(0) + 1
+                            ReDim Preserve matches(cont)
+                            matches(cont) = item
                         End If
 
                     Next
@@ -460,7 +460,7 @@ Partial Module Module_Utility
             Next
         Next
 
-        Return mitR
+        Return matches
     End Function
 
     ''' <summary>
