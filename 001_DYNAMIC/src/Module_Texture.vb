@@ -44,10 +44,10 @@ Module Module_Texture
             ' Subfolders are searched too. Each item's text is its file name without extension.
             FileN = Directory.GetFiles(PathDir & ir(11507), ir(11505), SearchOption.AllDirectories)
 
-            Dim file11 As String
+            Dim descrizione As String
             For i As Integer = 0 To UBound(FileN)
-                file11 = Path.GetFileNameWithoutExtension(FileN(i))
-                AddImg(FileN(i), file11)
+                descrizione = Path.GetFileNameWithoutExtension(FileN(i))
+                AddImg(FileN(i), descrizione)
             Next
         End If
     End Sub
