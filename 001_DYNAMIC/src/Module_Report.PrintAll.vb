@@ -26,7 +26,7 @@ Partial Module Module_Report
     Dim larghezza_miniatura As Single
     Dim r As Short
     Dim sSocietaFooter As String
-    Dim bicorep As String
+    Dim tipoRivestimento As String
     Dim Jprova As Short
     Dim nlayer As Short, NLAYERFALDA As Short
     Dim bar As Boolean
@@ -123,9 +123,9 @@ Partial Module Module_Report
             ReDim valori(1, 1)
 
             If Strumenti([Is]).Rivestimento = 0 Then ' TH
-              bicorep = Lr(736, "")
+              tipoRivestimento = Lr(736, "")
             Else ' BICO
-              bicorep = Lr(737, "")
+              tipoRivestimento = Lr(737, "")
             End If
             Dim equivalente As Single
 
@@ -149,7 +149,7 @@ Partial Module Module_Report
             ' The fixed NSPT coefficient is listed only when the test does not use a variable
             ' one.
             If ProvaX(K).CoefCorrelazVariabile = False Then stringa = stringa + "" + Lr(749, "") + " " & Strumenti([Is]).Coefcorrelaznspt & ""
-            stringa = stringa + "" + Lr(750, "") + " " + bicorep + ""
+            stringa = stringa + "" + Lr(750, "") + " " + tipoRivestimento + ""
             ' The tip opening angle is listed only when it is above 0.
             If Strumenti([Is]).AngoloAperturaPunta > 0 Then stringa = stringa + "" + Lr(743, "") + " " & Strumenti([Is]).AngoloAperturaPunta & ""
             valori(1, 1) = stringa
