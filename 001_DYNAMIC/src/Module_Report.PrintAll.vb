@@ -29,7 +29,7 @@ Partial Module Module_Report
     Dim tipoRivestimento As String
     Dim Jprova As Short
     Dim nlayer As Short, NLAYERFALDA As Short
-    Dim bar As Boolean
+    Dim firmaPresente As Boolean
 
     TablecolorHeading = GetSetting_D("", "")
     TablecolorBack = GetSetting_D("", "")
@@ -162,8 +162,8 @@ Partial Module Module_Report
 
       'FINE CARATTERISTICHE STRUMENTI
       r = 0
-      bar = CBool(FileExists(OpzChart2.NomeFileFirma))
-      bar = CBool(FileExists(OpzChart2.NomeFileFirma))
+      firmaPresente = CBool(FileExists(OpzChart2.NomeFileFirma))
+      firmaPresente = CBool(FileExists(OpzChart2.NomeFileFirma))
       StampaF(TXTextControl1, "", True, False, 0, 0)
     End If
 
