@@ -48,7 +48,7 @@ Partial Module Module_Report
         Dim NuStrato As Short
         Dim i As Short, i1 As Short
         Dim FS_Liquefa As Single
-        Dim satriga As String
+        Dim primoMessaggio As String
         Dim colore As Long
         Dim carfont As Short
         Dim tabellaS(,) As String
@@ -76,17 +76,17 @@ Partial Module Module_Report
         For NuStrato = 1 To UBound(ProvaX(Jprova).strati, 1)
             '//strati incoerenti
             If ProvaX(Jprova).strati(NuStrato).TipoTerr = 1 Or ProvaX(Jprova).strati(NuStrato).TipoTerr = 3 Then
-                satriga = ""
+                primoMessaggio = ""
                 i = i + 1
                 ' Four liquefaction methods fill columns 2 to 5. Each call overwrites stringa and
                 ' FS_Liquefa, so only the first non-empty message is kept for column 6.
                 For i1 = 1 To 4
                     LiqueFazione(Jprova, NuStrato, ProvaX(Jprova).strati(NuStrato).NsptMedio, ProvaX(Jprova).strati(NuStrato).z, i1, FS_Liquefa, stringa)
-                    If Len(stringa) > 0 And Len(satriga) = 0 Then satriga = stringa
+                    If Len(stringa) > 0 And Len(primoMessaggio) = 0 Then primoMessaggio = stringa
                     tabellaS(i + 1, i1 + 1) = FS_Liquefa
                 Next i1
                 tabellaS(i + 1, 1) = Lr(457) & ir(68006) & CStr(NuStrato)
-                tabellaS(i + 1, 6) = satriga
+                tabellaS(i + 1, 6) = primoMessaggio
             End If
         Next NuStrato
 
