@@ -320,15 +320,15 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
     End Function
 
     Private Sub StartUpdate(ByVal UrlDownload As String)
-        Dim Lanuage_ As Integer
+        Dim languageNumber As Integer
         If Language = "IT" Then
-            Lanuage_ = 1
+            languageNumber = 1
         Else
-            Lanuage_ = 2
+            languageNumber = 2
         End If
         Dim UpdatePath As String = (System.Windows.Forms.Application.StartupPath & "\DYNAMIC.Updater.exe")
         If (File.Exists(UpdatePath)) Then
-            Dim args As String = System.Windows.Forms.Application.ExecutablePath & ":" & UrlDownload & ":" & Lanuage_.ToString
+            Dim args As String = System.Windows.Forms.Application.ExecutablePath & ":" & UrlDownload & ":" & languageNumber.ToString
             Dim ProcessStartInfo As New ProcessStartInfo(UpdatePath, args)
             ProcessStartInfo.UseShellExecute = True
             ProcessStartInfo.Verb = "runas"
