@@ -88,7 +88,7 @@ Partial Friend Class FormOutput
         ToggletextRight.Pressed = TextControl1.Selection.ParagraphFormat.Alignment = TXTextControl.HorizontalAlignment.Right
         ToggleTextGiust.Pressed = TextControl1.Selection.ParagraphFormat.Alignment = TXTextControl.HorizontalAlignment.Justify
     End Sub
-    Private Sub RibbonToggleButton4_Click(sender As System.Object, e As System.EventArgs) Handles ToggleTextGiust.Click
+    Private Sub ToggleTextGiust_Click(sender As System.Object, e As System.EventArgs) Handles ToggleTextGiust.Click
         TextControl1.Selection.ParagraphFormat.Alignment = TXTextControl.HorizontalAlignment.Justify
         UpdateToggleParagrafo()
     End Sub
@@ -140,15 +140,15 @@ Partial Friend Class FormOutput
     Private Sub trova()
         TextControl1.Find()
     End Sub
-    Private Sub RibbonButton4_Click(sender As System.Object, e As System.EventArgs) Handles ButtonTrova.Click
+    Private Sub ButtonTrova_Click(sender As System.Object, e As System.EventArgs) Handles ButtonTrova.Click
         trova()
     End Sub
 
-    Private Sub RibbonButton5_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSostituisci.Click
+    Private Sub ButtonSostituisci_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSostituisci.Click
         TextControl1.Replace()
     End Sub
 
-    Private Sub RibbonButton6_Click(sender As System.Object, e As System.EventArgs) Handles ButtonElimina.Click
+    Private Sub ButtonElimina_Click(sender As System.Object, e As System.EventArgs) Handles ButtonElimina.Click
         TextControl1.Clear()
     End Sub
     Private Sub ButtonSelezionaTutto_Click(sender As System.Object, e As System.EventArgs)
@@ -157,23 +157,23 @@ Partial Friend Class FormOutput
     Private Sub Copia()
         TextControl1.Copy()
     End Sub
-    Private Sub RibbonButton3_Click(sender As System.Object, e As System.EventArgs) Handles ButtonCopia.Click
+    Private Sub ButtonCopia_Click(sender As System.Object, e As System.EventArgs) Handles ButtonCopia.Click
         Copia()
     End Sub
     Private Sub incolla()
         TextControl1.Paste()
     End Sub
-    Private Sub RibbonButton1_Click(sender As System.Object, e As System.EventArgs) Handles ButtonIncolla.Click
+    Private Sub ButtonIncolla_Click(sender As System.Object, e As System.EventArgs) Handles ButtonIncolla.Click
         incolla()
     End Sub
     Private Sub taglia()
         TextControl1.Cut()
     End Sub
-    Private Sub RibbonButton2_Click(sender As System.Object, e As System.EventArgs) Handles ButtonTaglia.Click
+    Private Sub ButtonTaglia_Click(sender As System.Object, e As System.EventArgs) Handles ButtonTaglia.Click
         taglia()
     End Sub
 
-    Private Sub RibbonButton8_Click(sender As System.Object, e As System.EventArgs) Handles ButtonAnnulla.Click
+    Private Sub ButtonAnnulla_Click(sender As System.Object, e As System.EventArgs) Handles ButtonAnnulla.Click
         TextControl1.Undo()
     End Sub
 
@@ -219,12 +219,12 @@ Partial Friend Class FormOutput
         End If
     End Sub
 
-    Private Sub RibbonToggleButton1_Click(sender As System.Object, e As System.EventArgs) Handles ButtonLayStampa.Click
+    Private Sub ButtonLayStampa_Click(sender As System.Object, e As System.EventArgs) Handles ButtonLayStampa.Click
         TextControl1.ViewMode = TXTextControl.ViewMode.PrintLayout
         UpdateVisualizza()
     End Sub
 
-    Private Sub RibbonButton3_Click_1(sender As System.Object, e As System.EventArgs) Handles ButtonPaginaIntera.Click
+    Private Sub ButtonPaginaIntera_Click(sender As System.Object, e As System.EventArgs) Handles ButtonPaginaIntera.Click
         TextControl1.ViewMode = TXTextControl.ViewMode.Draft
         UpdateVisualizza()
     End Sub
@@ -296,7 +296,7 @@ Partial Friend Class FormOutput
         RibbonLabelPage.Text = TextControl1.InputPosition.Page
         UpdateCarattereParagrafo()
     End Sub
-    Private Sub ButtonTable_Click(sender As System.Object, e As System.EventArgs) Handles RibbonSplitButtonTabella.Click
+    Private Sub RibbonSplitButtonTabella_Click(sender As System.Object, e As System.EventArgs) Handles RibbonSplitButtonTabella.Click
         Dim DialogVariabili As New frmInsertTable With {
             .Tx = TextControl1
         }
@@ -309,7 +309,7 @@ Partial Friend Class FormOutput
     End Sub
 
 
-    Private Sub RibbonButton3_Click_2(sender As System.Object, e As System.EventArgs) Handles ButtonSelTabella.Click
+    Private Sub ButtonSelTabella_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSelTabella.Click
         ' GetItem returns the table at the input position, or Nothing outside any table, so every
         ' table command below checks it first.
         If TextControl1.Tables.GetItem Is Nothing = False Then
@@ -333,7 +333,7 @@ Partial Friend Class FormOutput
 
     End Sub
 
-    Private Sub RibbonButton5_Click_1(sender As System.Object, e As System.EventArgs) Handles ButtonEliminaColonna.Click
+    Private Sub ButtonEliminaColonna_Click(sender As System.Object, e As System.EventArgs) Handles ButtonEliminaColonna.Click
         If TextControl1.Tables.GetItem Is Nothing = False Then
             TextControl1.Tables.GetItem.Columns.Remove()
         End If
@@ -461,7 +461,7 @@ Partial Friend Class FormOutput
 
     End Sub
 
-    Private Sub RibbonNumericBox2_ValueChanged(sender As System.Object, e As System.EventArgs) Handles RibbonMarginInf.ValueChanged
+    Private Sub RibbonMarginInf_ValueChanged(sender As System.Object, e As System.EventArgs) Handles RibbonMarginInf.ValueChanged
 
     End Sub
 
@@ -538,7 +538,7 @@ Partial Friend Class FormOutput
 
     End Sub
 
-    Private Sub SplitContainer1_Panel2_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles SplitContainer1.Paint
+    Private Sub SplitContainer1_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles SplitContainer1.Paint
 
     End Sub
 
