@@ -439,18 +439,18 @@ Partial Class FormOutput
         op.Filter = b.x(8086)
         Dim ris1 As Windows.Forms.DialogResult = op.ShowDialog
         If ris1 = Windows.Forms.DialogResult.OK Then
-            Dim tipofile As String = op.FileName
+            Dim filePath As String = op.FileName
             ' FilterIndex is 1-based and these cases follow the order of the entries in the
             ' filter. Any other index loads nothing but still clears Modificato.
             Select Case op.FilterIndex
                 Case 1
-                    TextControl1.Load(tipofile, TXTextControl.StreamType.RichTextFormat)
+                    TextControl1.Load(filePath, TXTextControl.StreamType.RichTextFormat)
                 Case 2
-                    TextControl1.Load(tipofile, TXTextControl.StreamType.WordprocessingML)
+                    TextControl1.Load(filePath, TXTextControl.StreamType.WordprocessingML)
                 Case 3
-                    TextControl1.Load(tipofile, TXTextControl.StreamType.MSWord)
+                    TextControl1.Load(filePath, TXTextControl.StreamType.MSWord)
                 Case 4
-                    TextControl1.Load(tipofile, TXTextControl.StreamType.AdobePDF)
+                    TextControl1.Load(filePath, TXTextControl.StreamType.AdobePDF)
             End Select
             _File.Modificato = False
         End If
@@ -463,15 +463,15 @@ Partial Class FormOutput
             Dim ris As Windows.Forms.DialogResult
             Dim op As New SaveFileDialog
             op.Filter = filter
-            Dim tipofile As String = ""
+            Dim filePath As String = ""
             ' A dialog appears only when no file is open yet or ConNome is set. Otherwise the last
             ' path is reused with the default filter ignored.
             If _fileAperto.Length = 0 Or ConNome Then
                 ris = op.ShowDialog
-                tipofile = op.FileName
+                filePath = op.FileName
             Else
                 ris = Windows.Forms.DialogResult.OK
-                tipofile = _fileAperto
+                filePath = _fileAperto
             End If
 
 
@@ -480,19 +480,19 @@ Partial Class FormOutput
                 ' test whose text also occurs inside a later extension must stay below that one.
                 ' An extension matching none writes nothing, yet the name is still recorded and
                 ' Modificato cleared.
-                If IO.Path.GetExtension(tipofile).ToUpper.Contains(b.x(7947)) Then
-                    TextControl1.Save(tipofile, TXTextControl.StreamType.WordprocessingML, ss)
-                ElseIf IO.Path.GetExtension(tipofile).ToUpper.Contains(b.x(7958)) Then
-                    TextControl1.Save(tipofile, TXTextControl.StreamType.MSWord, ss)
+                If IO.Path.GetExtension(filePath).ToUpper.Contains(b.x(7947)) Then
+                    TextControl1.Save(filePath, TXTextControl.StreamType.WordprocessingML, ss)
+                ElseIf IO.Path.GetExtension(filePath).ToUpper.Contains(b.x(7958)) Then
+                    TextControl1.Save(filePath, TXTextControl.StreamType.MSWord, ss)
 
-                ElseIf IO.Path.GetExtension(tipofile).ToUpper.Contains(b.x(7954)) Then
-                    TextControl1.Save(tipofile, TXTextControl.StreamType.RichTextFormat, ss)
-                ElseIf IO.Path.GetExtension(tipofile).ToUpper.Contains(b.x(7966)) Then
-                    TextControl1.Save(tipofile, TXTextControl.StreamType.AdobePDF, ss)
+                ElseIf IO.Path.GetExtension(filePath).ToUpper.Contains(b.x(7954)) Then
+                    TextControl1.Save(filePath, TXTextControl.StreamType.RichTextFormat, ss)
+                ElseIf IO.Path.GetExtension(filePath).ToUpper.Contains(b.x(7966)) Then
+                    TextControl1.Save(filePath, TXTextControl.StreamType.AdobePDF, ss)
                 End If
                 ' Exports also become the current file, so a later plain Save writes again to that
                 ' path in that format.
-                _fileAperto = tipofile
+                _fileAperto = filePath
                 _File.Modificato = False
             End If
         Catch ex As Exception
