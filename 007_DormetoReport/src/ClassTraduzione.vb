@@ -58,14 +58,14 @@ Partial Public Class ClassTraduzione
                 If Not String.IsNullOrEmpty(str) Then
                     ' Only field 0, the number, and field 3, the text, are used;
                     ' "4<tab>Risultati<tab>2<tab>Results" stores 4 -> "Results".
-                    Dim digits() As String = str.Split(vbTab)
+                    Dim fields() As String = str.Split(vbTab)
                     ' Lines with fewer than four tab-separated fields are skipped.
-                    If digits.Length >= 4 Then
+                    If fields.Length >= 4 Then
                         ' A line whose first field is not an integer is skipped.
                         Dim id As Int32
-                        If Not Integer.TryParse(digits(0), id) Then Continue For
+                        If Not Integer.TryParse(fields(0), id) Then Continue For
                         ' When a number repeats within one file, the first line wins.
-                        If Not rows.ContainsKey(id) Then rows.Add(id, digits(3))
+                        If Not rows.ContainsKey(id) Then rows.Add(id, fields(3))
                     End If
                 End If
             Next
@@ -87,10 +87,10 @@ Partial Public Class ClassTraduzione
     ''' <summary>
     ''' Crea il datafile e inserisce la stringa relativa alla lingua italiana
     ''' </summary>
-    Private Shared Sub CreaItaliano(ByVal pathTranslate As String, ByVal v As String)
+    Private Shared Sub CreaItaliano(ByVal pathTranslate As String, ByVal fileName As String)
         ' Written as UTF-8, which ReadAllLines also reads by default, so accented text comes back
         ' unchanged.
-        IO.File.WriteAllLines(pathTranslate & v, New String() {
+        IO.File.WriteAllLines(pathTranslate & fileName, New String() {
                   "1" + vbTab + "Parametri del modello" + vbTab + "0" + vbTab + "Output",
                   "2" + vbTab + "Output" + vbTab + "0" + vbTab + "Output",
                   "3" + vbTab + "Output" + vbTab + "0" + vbTab + "Results",
