@@ -124,8 +124,8 @@ Partial Public Class ClassTranslate
 
         ' Stored by VB SaveSetting under the current user, with the product ID as the
         ' application name.
-        Dim appName As String = GetSetting(CStr(product), "Translator", "CurrentLng", "")
-        If appName.Length = 0 Then
+        Dim languageName As String = GetSetting(CStr(product), "Translator", "CurrentLng", "")
+        If languageName.Length = 0 Then
             ' The picker opens only when there is more than one file. CurrentLanguage is empty
             ' here unless the dialog set it, and then the fallback below applies.
             If Lngs.Count > 1 Then
@@ -135,15 +135,15 @@ Partial Public Class ClassTranslate
                 fLng.StartPosition = FormStartPosition.CenterScreen
                 fLng.TopMost = True
                 fLng.ShowDialog()
-                appName = CurrentLanguage
+                languageName = CurrentLanguage
             Else
-                appName = "it-IT"
+                languageName = "it-IT"
             End If
         End If
 
         ' open the last used language, if it exists
         For Each l As LanguageEntry In Lngs
-            If String.Equals(l.Name, appName, StringComparison.OrdinalIgnoreCase) Then
+            If String.Equals(l.Name, languageName, StringComparison.OrdinalIgnoreCase) Then
                 Attivo = l
                 Exit For
             End If
