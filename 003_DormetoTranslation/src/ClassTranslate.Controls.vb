@@ -18,7 +18,7 @@ Partial Public Class ClassTranslate
             If TypeOf ctl.Tag Is String AndAlso Val(ctl.Tag) > 0 Then ctl.Text = GetText(CInt(Val(ctl.Tag)), ctl.Text)
             If TypeOf ctl Is ToolStrip Then
                 For Each item As ToolStripItem In CType(ctl, ToolStrip).Items
-                    amnt(item)
+                    TranslateMenuItem(item)
                 Next
             End If
             If ctl.ContextMenuStrip IsNot Nothing Then translateContextMenu(ctl.ContextMenuStrip)
@@ -29,25 +29,25 @@ Partial Public Class ClassTranslate
     ''' <summary>
     ''' Translates a menu item and its submenu.
     ''' </summary>
-    Private Sub amnt(ByVal item As ToolStripItem)
+    Private Sub TranslateMenuItem(ByVal item As ToolStripItem)
         Dim mi = TryCast(item, ToolStripMenuItem)
         If mi Is Nothing Then Exit Sub
         mi.Text = GetMenuItemText(mi)
         For Each subItem As ToolStripItem In mi.DropDownItems
-            amnt(subItem)
+            TranslateMenuItem(subItem)
         Next
     End Sub
 
     ''' <summary>
     ''' Translates a C1 menu link whose command Text holds a text ID, and its submenu.
     ''' </summary>
-    Private Sub amnt(ByVal link As C1CommandLink)
+    Private Sub TranslateMenuItem(ByVal link As C1CommandLink)
         Dim cmd As C1Command = link.Command
         If cmd Is Nothing Then Exit Sub
         If Val(cmd.Text) > 0 Then cmd.Text = GetText(CInt(Val(cmd.Text)), cmd.Text)
         If TypeOf cmd Is C1CommandMenu Then
             For Each subLink As C1CommandLink In CType(cmd, C1CommandMenu).CommandLinks
-                amnt(subLink)
+                TranslateMenuItem(subLink)
             Next
         End If
     End Sub

@@ -364,7 +364,7 @@ Partial Public Class ClassTranslate
 
         ' itero gli elementi
         For index As Integer = 0 To (cMenu.CommandLinks.Count) - 1
-            Me.amnt(cMenu.CommandLinks(index))
+            Me.TranslateMenuItem(cMenu.CommandLinks(index))
         Next
     End Sub
 
@@ -375,7 +375,7 @@ Partial Public Class ClassTranslate
     Public Sub translateContextMenu(ByVal cMenu As ContextMenuStrip) Implements ITranslate.translateContextMenu
         ' itero gli elementi
         For index As Integer = 0 To (cMenu.Items.Count) - 1
-            Me.amnt(cMenu.Items(index))
+            Me.TranslateMenuItem(cMenu.Items(index))
         Next
     End Sub
 
