@@ -78,7 +78,7 @@ Partial Public Class FormLng
     ''' <summary>
     ''' Also runs on the selection made in FormLng_Load.
     ''' </summary>
-    Private Sub ComboBox1_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles LanguageComboBox.TextChanged
+    Private Sub LanguageComboBox_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles LanguageComboBox.TextChanged
         DeterminoLabel()
     End Sub
 
