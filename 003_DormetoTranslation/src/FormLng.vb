@@ -21,9 +21,8 @@ Partial Public Class FormLng
         ' Lanciata quando si Preme il pulsante Ok
         '
 
-        Dim appo As ClassTranslate = ClassTranslate.Translate()
         ' With DropDownList style, Text is always one of the listed languages.
-        appo.CurrentLanguage = LanguageComboBox.Text
+        ClassTranslate.Translate().CurrentLanguage = LanguageComboBox.Text
 
         Me.Close()
 

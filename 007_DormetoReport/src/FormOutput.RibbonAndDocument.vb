@@ -156,8 +156,7 @@ Partial Class FormOutput
         ' Margins are entered in centimetres and converted to hundredths of an inch for
         ' PageMargins: 2 cm gives 2 * 0.3937 * 100 = 78.74. Only the section at the input position
         ' changes.
-        Dim Margins As TXTextControl.PageMargins = New TXTextControl.PageMargins(MargSin * 0.3937 * 100, MargSup * 0.3937 * 100, MargDes * 0.3937 * 100, MargInf * 0.3937 * 100)
-        Section.Format.PageMargins = Margins
+        Section.Format.PageMargins = New TXTextControl.PageMargins(MargSin * 0.3937 * 100, MargSup * 0.3937 * 100, MargDes * 0.3937 * 100, MargInf * 0.3937 * 100)
 
         ' Writing back to the boxes shows the defaults set by RibbonMargini.
         RibbonMarginDx.Value = MargDes
