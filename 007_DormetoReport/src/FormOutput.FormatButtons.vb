@@ -35,9 +35,9 @@ Partial Friend Class FormOutput
         ' The two values below belong together: UpdateCarattereParagrafo shows the button pressed
         ' for any value other than the one written when it is released.
         If ToggleUnderline.Pressed = True Then
-            TextControl1.Selection.Underline = 16912 '&H4210
+            TextControl1.Selection.Underline = TXTextControl.FontUnderlineStyle.Single '&H4210
         Else
-            TextControl1.Selection.Underline = 20992 '&H5200
+            TextControl1.Selection.Underline = TXTextControl.FontUnderlineStyle.None '&H5200
         End If
     End Sub
 
@@ -120,7 +120,7 @@ Partial Friend Class FormOutput
         ToggleItalic.Pressed = TextControl1.Selection.Italic
         ' The button is pressed unless Underline holds exactly the value ToggleUnderline_Click
         ' writes for no underline.
-        ToggleUnderline.Pressed = CBool(TextControl1.Selection.Underline <> 20992)
+        ToggleUnderline.Pressed = CBool(TextControl1.Selection.Underline <> TXTextControl.FontUnderlineStyle.None)
 
         UpdateToggleParagrafo()
     End Sub
