@@ -120,7 +120,7 @@ Partial Friend Class FormOutput
         ToggleItalic.Pressed = TextControl1.Selection.Italic
         ' The button is pressed unless Underline holds exactly the value ToggleUnderline_Click
         ' writes for no underline.
-        ToggleUnderline.Pressed = CBool(TextControl1.Selection.Underline <> TXTextControl.FontUnderlineStyle.None)
+        ToggleUnderline.Pressed = TextControl1.Selection.Underline <> TXTextControl.FontUnderlineStyle.None
 
         UpdateToggleParagrafo()
     End Sub
@@ -205,8 +205,8 @@ Partial Friend Class FormOutput
     ''' </summary>
     Private Sub UpdateVisualizza()
         ' ButtonPaginaIntera is pressed exactly when the view is Draft.
-        ButtonLayStampa.Pressed = CBool(TextControl1.ViewMode = TXTextControl.ViewMode.PrintLayout)
-        ButtonPaginaIntera.Pressed = CBool(TextControl1.ViewMode = TXTextControl.ViewMode.Draft)
+        ButtonLayStampa.Pressed = TextControl1.ViewMode = TXTextControl.ViewMode.PrintLayout
+        ButtonPaginaIntera.Pressed = TextControl1.ViewMode = TXTextControl.ViewMode.Draft
 
         ZoomTracker.Value = TextControl1.ZoomFactor
         RibbonZoomTracker.Value = TextControl1.ZoomFactor
