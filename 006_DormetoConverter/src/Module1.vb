@@ -160,7 +160,7 @@ Friend Module Module1
         ' With no point the whole text is read as decimal degrees.
         If IPU <= 0 Then
             ' ABS serve per situazioni in cui compaiono segni "-" casuali
-            GR = Math.Abs(CDbl(Val(AN))) * Segno
+            GR = Math.Abs(Val(AN)) * Segno
             RAD = GR * PI / 180.0
             '
             Exit Sub
@@ -168,11 +168,11 @@ Friend Module Module1
         ' For example, "12.30455" gives 12 degrees, 30 minutes and 45.5 seconds, which is 45045.5
         ' arc seconds times PI / 648000.
         Gradi = AN.Substring(0, [Math].Min(IPU - 1, AN.Length))
-        GR = Math.Abs(CDbl(Val(Gradi)))
+        GR = Math.Abs(Val(Gradi))
         Primi = AN.Substring(IPU, [Math].Min(2, AN.Length - IPU))
-        PR = CDbl(Val(Primi))
+        PR = Val(Primi)
         Secondi = AN.Substring(IPU + 2, [Math].Min(2, AN.Length - (IPU + 2))) + "." + AN.Substring(IPU + 4, [Math].Min(3, AN.Length - (IPU + 4)))
-        SE = Math.Abs(CDbl(Val(Secondi)))
+        SE = Math.Abs(Val(Secondi))
         RAD = (SE + PR * 60.0 + GR * 3600.0) * PI / 648000.0
         '
         RAD *= Segno
