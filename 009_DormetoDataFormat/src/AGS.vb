@@ -378,7 +378,7 @@ Public Class AGS
         Dim Aa As String
         Dim Bb As String
         Dim Arr
-        Dim GEOL_NUM_PROFONDITA As Int16
+        Dim LOCA_Index As Int16
         Dim GEOL_Index As Integer = 0
         Dim GRUPPO_ATTUALE As String = ""
         Dim Dimensione As Integer
@@ -405,13 +405,13 @@ Public Class AGS
                 If Bb = "LOCA" Then
                     GRUPPO_ATTUALE = "LOCA"
                     ' Reset so the first LOCA DATA row is stored at index 1.
-                    GEOL_NUM_PROFONDITA = 0
+                    LOCA_Index = 0
                 End If
                 If Bb = "GEOL" Then
                     GRUPPO_ATTUALE = "GEOL"
                     ' Starts at 1 because locations were stored from index 1 and index 0 is never
                     ' filled.
-                    GEOL_NUM_PROFONDITA = 1
+                    LOCA_Index = 1
                     GEOL_Index = 0
                 End If
                 If Bb = "DCPG" Then GRUPPO_ATTUALE = "DCPG"
@@ -447,13 +447,13 @@ Public Class AGS
                     End If
                 ElseIf GRUPPO_ATTUALE = "LOCA" Then
                     If Aa = "DATA" Then
-                        GEOL_NUM_PROFONDITA += 1
+                        LOCA_Index += 1
                         ' Each DATA row adds one location, so the first lands at index 1. The
                         ' one-element GEOL array leaves index 0 empty so layers can be stored from
                         ' 1.
-                        ReDim Preserve Probing(GEOL_NUM_PROFONDITA)
-                        ReDim Preserve Probing(GEOL_NUM_PROFONDITA).GEOL(0)
-                        With Probing(GEOL_NUM_PROFONDITA).LOCA
+                        ReDim Preserve Probing(LOCA_Index)
+                        ReDim Preserve Probing(LOCA_Index).GEOL(0)
+                        With Probing(LOCA_Index).LOCA
                             Dimensione = UBound(Arr)
                             ' Seven fields (the DATA tag plus six) are read as a short row of id,
                             ' type, X, Y, Z and final depth. Valr turns decimal commas into points
@@ -485,15 +485,15 @@ Public Class AGS
                     If Aa = "DATA" Then
                         ' Each row is added after the layers already read for the location with its
                         ' id; a row whose id no LOCA row had is skipped.
-                        For GEOL_NUM_PROFONDITA = 1 To Probing.GetUpperBound(0)
-                            If Arr(1) = Probing(GEOL_NUM_PROFONDITA).LOCA.Id Then Exit For
+                        For LOCA_Index = 1 To Probing.GetUpperBound(0)
+                            If Arr(1) = Probing(LOCA_Index).LOCA.Id Then Exit For
                         Next
-                        If GEOL_NUM_PROFONDITA <= Probing.GetUpperBound(0) Then
-                            GEOL_Index = UBound(Probing(GEOL_NUM_PROFONDITA).GEOL) + 1
-                            ReDim Preserve Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index)
-                            Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).Top = Arr(2)
-                            Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).BASE = Arr(3)
-                            Probing(GEOL_NUM_PROFONDITA).GEOL(GEOL_Index).DESC = Arr(4)
+                        If LOCA_Index <= Probing.GetUpperBound(0) Then
+                            GEOL_Index = UBound(Probing(LOCA_Index).GEOL) + 1
+                            ReDim Preserve Probing(LOCA_Index).GEOL(GEOL_Index)
+                            Probing(LOCA_Index).GEOL(GEOL_Index).Top = Arr(2)
+                            Probing(LOCA_Index).GEOL(GEOL_Index).BASE = Arr(3)
+                            Probing(LOCA_Index).GEOL(GEOL_Index).DESC = Arr(4)
                         End If
                     End If
                 End If
