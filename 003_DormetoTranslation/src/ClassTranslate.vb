@@ -24,7 +24,7 @@ Partial Public Class ClassTranslate
 #End Region
 
 #Region " Private variables "
-    Private lp As String = Nothing
+    Private languageFolder As String = Nothing
     Private ContieneLng As Boolean = False
     Private Lngs As List(Of LanguageEntry)
     Private Attivo As LanguageEntry
@@ -68,7 +68,7 @@ Partial Public Class ClassTranslate
     Public Sub Init(ByVal productID As Integer, ByVal BasePath As String, Optional ByVal sep As String = ";",
                     Optional ByVal replaceNewLine As Boolean = False) Implements ITranslate.Init
         fSep = sep
-        lp = BasePath
+        languageFolder = BasePath
         ContieneLng = True
         product = productID
         _multiLines = replaceNewLine
@@ -80,7 +80,7 @@ Partial Public Class ClassTranslate
 
 
     Private Sub TrovaLng()
-        Dim dirInfo As New DirectoryInfo(lp)
+        Dim dirInfo As New DirectoryInfo(languageFolder)
 
         ' Cleared so that a choice from an earlier Init does not survive a rescan.
         Attivo = Nothing         ' azzeriamo il file di default
