@@ -297,11 +297,11 @@ Partial Friend Class FormOutput
         UpdateCarattereParagrafo()
     End Sub
     Private Sub RibbonSplitButtonTabella_Click(sender As System.Object, e As System.EventArgs) Handles RibbonSplitButtonTabella.Click
-        Dim DialogVariabili As New frmInsertTable With {
+        Dim DialogTabella As New frmInsertTable With {
             .Tx = TextControl1
         }
         ' The table tab is enabled and brought forward only when the dialog returns OK.
-        If DialogVariabili.ShowDialog() = DialogResult.OK Then
+        If DialogTabella.ShowDialog() = DialogResult.OK Then
             TabTabella_.Enabled = True
             TabTabella_.Selected = True
         End If
@@ -397,14 +397,14 @@ Partial Friend Class FormOutput
     Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem1.Click
         ' A new panel is created on every click, and because it is shown modeless, several can be
         ' open at once.
-        Dim DialogVariabili As New FormSegnalibri
-        DialogVariabili.StartPosition = FormStartPosition.Manual
+        Dim PannelloSegnalibri As New FormSegnalibri
+        PannelloSegnalibri.StartPosition = FormStartPosition.Manual
         ' Left and Top are screen coordinates worked out from this form's position and size.
         ' With a 1200-pixel-wide form at the screen's left edge and a 250-pixel panel, Left is 920.
-        DialogVariabili.Left = Me.Left + Me.Width - DialogVariabili.Width - 30
-        DialogVariabili.Top = Me.Top + Me.Height - DialogVariabili.Height
-        DialogVariabili.TopMost = True
-        DialogVariabili.Show()
+        PannelloSegnalibri.Left = Me.Left + Me.Width - PannelloSegnalibri.Width - 30
+        PannelloSegnalibri.Top = Me.Top + Me.Height - PannelloSegnalibri.Height
+        PannelloSegnalibri.TopMost = True
+        PannelloSegnalibri.Show()
     End Sub
 
     Private Sub TagliaToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles TagliaToolStripMenuItem1.Click
