@@ -904,7 +904,7 @@ ND:
         j = CShort(N)
 
         For i = 1 To j
-            mRGB(i) = RGB(255, CShort(k * i), CShort(k * i))
+            mRGB(i) = RGB(255, k * i, k * i)
         Next
 
     End Sub
@@ -916,8 +916,8 @@ ND:
 
         ' Bez(1) and Bez(2) are the points at 1/3 and 2/3 of the way from cor(j2) to
         ' cor(j2+1). Example: (0,0) to (3,6) gives (1,2) and (2,4). cor(j2+1) must exist.
-        r1 = CDbl(Math.Abs(Cc(j1).cor(j2).x - Cc(j1).cor(j2 + 1).x) / 3)
-        r2 = CDbl(Math.Abs(Cc(j1).cor(j2).y - Cc(j1).cor(j2 + 1).y) / 3)
+        r1 = Math.Abs(Cc(j1).cor(j2).x - Cc(j1).cor(j2 + 1).x) / 3
+        r2 = Math.Abs(Cc(j1).cor(j2).y - Cc(j1).cor(j2 + 1).y) / 3
 
         If Cc(j1).cor(j2).x < Cc(j1).cor(j2 + 1).x Then
             Bez(1).x = Cc(j1).cor(j2).x + r1
@@ -975,22 +975,22 @@ ND:
         ' When points 1 and 2 share y, their bisector is the vertical line x=(x1+x2)/2, which
         ' avoids dividing by zero in the slope.
         If Math.Abs(y2 - y1) < EPSILON Then
-            m2 = CDbl(-((x3 - x2) / (y3 - y2)))
+            m2 = -((x3 - x2) / (y3 - y2))
             mx2 = (x2 + x3) / 2.0
             my2 = (y2 + y3) / 2.0
             Xc = (x2 + x1) / 2.0
             Yc = m2 * (Xc - mx2) + my2
 
         ElseIf Math.Abs(y3 - y2) < EPSILON Then
-            m1 = CDbl(-((x2 - x1) / (y2 - y1)))
+            m1 = -((x2 - x1) / (y2 - y1))
             mx1 = (x1 + x2) / 2.0
             my1 = (y1 + y2) / 2.0
             Xc = (x3 + x2) / 2.0
             Yc = m1 * (Xc - mx1) + my1
         Else
 
-            m1 = CDbl(-((x2 - x1) / (y2 - y1)))
-            m2 = CDbl(-((x3 - x2) / (y3 - y2)))
+            m1 = -((x2 - x1) / (y2 - y1))
+            m2 = -((x3 - x2) / (y3 - y2))
             mx1 = (x1 + x2) / 2.0
             mx2 = (x2 + x3) / 2.0
             my1 = (y1 + y2) / 2.0

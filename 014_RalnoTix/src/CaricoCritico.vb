@@ -40,13 +40,13 @@ Public Class CaricoCritico
 
         Dim P As Single
 
-        P = CSng(W * Dp)                                                                'in [N]
+        P = W * Dp                                                                      'in [N]
         ' pk = 2*sqrt(P*e*i), with P = W*Dp. A negative P yields NaN.
         pk = CSng(2 * Sqrt((P * e * i)))
         ' When P is not positive, lambda and M keep the values the caller passed in.
         If P > 0 Then
             lambda = CSng(PI * (e * i / P) ^ 0.25)
-            M = CSng(l / lambda)
+            M = l / lambda
         End If
 
     End Sub
