@@ -768,8 +768,7 @@ Public Class Canvas
                         ' From the second click on, the document holds the shape under
                         ' construction. The previous copy is removed by ID and the updated
                         ' TempPoly is added again, so the drawing shows every vertex so far.
-                        Dim idx As Integer = TempPoly.ID
-                        _ActiveDocument.RemoveObjectByID(idx)
+                        _ActiveDocument.RemoveObjectByID(TempPoly.ID)
                         _ActiveDocument.AddObject(TempPoly)
                     End If
                     _ActiveDocument.DrawAll()
@@ -778,8 +777,7 @@ Public Class Canvas
                     ' A right click ends the shape. The live copy is removed first, then a clone
                     ' is added for polylines, splines and closed polygons; nothing is added for
                     ' ETraslate.
-                    Dim idx As Integer = TempPoly.ID
-                    _ActiveDocument.RemoveObjectByID(idx)
+                    _ActiveDocument.RemoveObjectByID(TempPoly.ID)
 
                     If Tool = DirectCAD.EnumTool.EPolyLine Then
                         TempPoly.IsPolyLine = True

@@ -99,8 +99,7 @@ Public Class CPFEM
             NRC = 0
             ReDim H(NM + 1),
             xi(NM + 1), NXZERO(0), Xspec(0), KsNodo(0), ksValore(0), Sk(0)
-            Dim Max As Integer = 2 * NM + 2 + 4
-            ReDim P(Max, 20)
+            ReDim P(2 * NM + 2 + 4, 20)
         End Set
     End Property
 

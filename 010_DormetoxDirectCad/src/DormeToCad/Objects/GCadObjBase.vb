@@ -132,8 +132,7 @@ Namespace DormeToCad.Objects
     End Property
 
     Private Function Unhandled() As Boolean
-        Dim Result As Boolean = False
-        Return Result
+        Return False
     End Function
 
     ''' <summary>
