@@ -382,9 +382,9 @@ Public Class DXFManager
         ' empty GCadDim, which the caller adds to the list.
         Select Case o.DimensionType
             Case DimensionType.Aligned
-                Dim algined As AlignedDimension = CType(o, AlignedDimension)
-                gcDim.FirstPoint = New GCadPoint(algined.FirstReferencePoint.X, algined.FirstReferencePoint.Y, 0)
-                gcDim.SecondPoint = New GCadPoint(algined.SecondReferencePoint.X, algined.SecondReferencePoint.Y, 0)
+                Dim aligned As AlignedDimension = CType(o, AlignedDimension)
+                gcDim.FirstPoint = New GCadPoint(aligned.FirstReferencePoint.X, aligned.FirstReferencePoint.Y, 0)
+                gcDim.SecondPoint = New GCadPoint(aligned.SecondReferencePoint.X, aligned.SecondReferencePoint.Y, 0)
                 gcDim.QuoteType = EnumQuoteType.EAligned
                 gcDim.LineOffset = o.Style.ArrowSize
                 gcDim.Height = o.Style.TextStyle.Height
@@ -394,7 +394,7 @@ Public Class DXFManager
                     gcDim.Height = 1
                 End If
                 gcDim.Color = o.Color.ToColor()
-                gcDim.Text = algined.UserText.Replace(StringLookup.kc(22595), StringLookup.kc(31134))
+                gcDim.Text = aligned.UserText.Replace(StringLookup.kc(22595), StringLookup.kc(31134))
         End Select
         Return gcDim
     End Function

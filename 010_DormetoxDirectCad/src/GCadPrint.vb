@@ -953,8 +953,8 @@ Public Class GCadPrint
         ' The queue is cleared first. A failure part-way returns False and leaves only the entries
         ' added so far.
         queueMulti.Clear()
-        Dim splinted As String() = t.Split({","}, StringSplitOptions.None)
-        For Each part As String In splinted
+        Dim parts As String() = t.Split({","}, StringSplitOptions.None)
+        For Each part As String In parts
             If part.Contains("-") Then
                 If Not addRangeToQueue(Regex.Replace(part, "[-]", ".")) Then
                     Return False

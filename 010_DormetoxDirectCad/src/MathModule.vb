@@ -186,24 +186,24 @@ Module MathModule
 
         Dim rx As Single
         Dim ry As Single
-        Dim ssTart As Single
-        Dim eeNd As Single
+        Dim startRad As Single
+        Dim endRad As Single
         rx = Radius
         ry = Radius
 
         ' A negative angle is used by its size.
-        ssTart = Math.Abs(Sdeg)
-        ssTart = Rad(ssTart)
+        startRad = Math.Abs(Sdeg)
+        startRad = Rad(startRad)
 
-        eeNd = Math.Abs(Edeg)
-        eeNd = Rad(eeNd)
+        endRad = Math.Abs(Edeg)
+        endRad = Rad(endRad)
 
         ' Adding a full turn does not move v1, since cos and sin repeat every 2π.
-        If eeNd >= ssTart Then ssTart = ssTart + 2 * Math.PI
-        v1.X = xc + rx * Math.Cos(ssTart)
-        v1.Y = yc + ry * Math.Sin(ssTart)
-        v2.X = xc + rx * Math.Cos(eeNd)
-        v2.Y = yc + ry * Math.Sin(eeNd)
+        If endRad >= startRad Then startRad = startRad + 2 * Math.PI
+        v1.X = xc + rx * Math.Cos(startRad)
+        v1.Y = yc + ry * Math.Sin(startRad)
+        v2.X = xc + rx * Math.Cos(endRad)
+        v2.Y = yc + ry * Math.Sin(endRad)
 
         L = Dist(v1.X, v1.Y, v2.X, v2.Y)
 
@@ -374,16 +374,16 @@ Module MathModule
 
     Public Function CalcolaAngolo(ByRef p1 As PointF, ByRef p2 As PointF, ByRef p3 As PointF) As Single
 
-        Dim temppleX As Coord
-        temppleX.X = p1.X
-        temppleX.Y = p1.Y
-        Dim TemplePsY As Coord
-        TemplePsY.X = p2.X
-        TemplePsY.Y = p2.Y
-        Dim templepz As Coord
-        templepz.X = p3.X
-        templepz.Y = p3.Y
-        Return CalcolaAngolo(temppleX, TemplePsY, templepz)
+        Dim coord1 As Coord
+        coord1.X = p1.X
+        coord1.Y = p1.Y
+        Dim coord2 As Coord
+        coord2.X = p2.X
+        coord2.Y = p2.Y
+        Dim coord3 As Coord
+        coord3.X = p3.X
+        coord3.Y = p3.Y
+        Return CalcolaAngolo(coord1, coord2, coord3)
     End Function
 
     Public Function NormalizeAngle360(ByRef An As Single) As Single

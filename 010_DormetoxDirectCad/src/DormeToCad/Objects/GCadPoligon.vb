@@ -454,7 +454,7 @@ Namespace DormeToCad.Objects
                             Dim ImgFile As New Bitmap(FillTexture)
                             Dim Img As New Bitmap(ImgFile)
                             ImgFile.Dispose()
-                            Dim bmush As New TextureBrush(Img, WrapMode.Clamp)
+                            Dim fillBrush As New TextureBrush(Img, WrapMode.Clamp)
                             If Transparency <> 100.0F Then
                                 'gestione trasparenza immagine
                                 Dim bm0 = CType(Img.Clone(), Bitmap)
@@ -480,8 +480,8 @@ Namespace DormeToCad.Objects
                                 ' default wrap mode, unlike the brush it replaces.
                                 g.Dispose()
                                 imgAtt.Dispose()
-                                bmush.Dispose()
-                                bmush = New TextureBrush(bm0)
+                                fillBrush.Dispose()
+                                fillBrush = New TextureBrush(bm0)
                                 bm0.Dispose()
                             End If
 
@@ -491,7 +491,7 @@ Namespace DormeToCad.Objects
                             ' the image moves with it instead of staying fixed to the drawing
                             ' surface origin.
                             m.Translate(_Vertici(0).xPix, _Vertici(0).yPix)
-                            bmush.MultiplyTransform(m)
+                            fillBrush.MultiplyTransform(m)
                             Dim PX As Single = 1
                             Dim PY As Single = 1
                             colour.Dispose()
@@ -504,13 +504,13 @@ Namespace DormeToCad.Objects
                                 ' In print preview the texture is scaled by the same factor on
                                 ' both axes after the translation, so the offset to the first
                                 ' vertex is kept.
-                                bmush.ScaleTransform(PX, PY)
+                                fillBrush.ScaleTransform(PX, PY)
                             End If
 
-                            grp.FillPolygon(bmush, vertices)
+                            grp.FillPolygon(fillBrush, vertices)
                             grp.DrawPolygon(colour, vertices)
                             colour.Dispose()
-                            bmush.Dispose()
+                            fillBrush.Dispose()
                             Img.Dispose()
 
                         Case ClassEnum.EnumFill.Color

@@ -302,7 +302,7 @@ Namespace DormeToCad.Objects
 
             ' The translation is applied to the shared Graphics, so it must be undone with Restore
             ' before any other object draws.
-            Dim ddd = gr.Save()
+            Dim savedState = gr.Save()
             gr.TranslateTransform(xdiff, ydiff)
 
             If AlphaPercent <> 100 Then
@@ -312,7 +312,7 @@ Namespace DormeToCad.Objects
             Else
                 gr.DrawImage(DIB, r2, r1, GraphicsUnit.Pixel)
             End If
-            gr.Restore(ddd)
+            gr.Restore(savedState)
 
         End Sub
 
