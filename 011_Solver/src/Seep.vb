@@ -7,7 +7,7 @@ Public Class Seep
     ''' </summary>
     Public Sub CalcSeep(ByRef Ult As Short, ByRef Prm() As Short, ByRef Nde() As Single)
 
-        Dim Temp As Single
+        Dim Node2AtPassStart As Single
         Dim i As Short, j As Short, k As Short
         Dim mult As Short
         mult = Prm(1)
@@ -17,7 +17,7 @@ Public Class Seep
             i = i + 1
             ' The loop ends once node 2 moves less than 1% of its value at the start of the pass,
             ' so that value must be positive.
-            Temp = Nde(2)
+            Node2AtPassStart = Nde(2)
             '*************************************************************'
             ' Equazione valida solo nel caso di CC ai Dirichlet
             '
@@ -35,7 +35,7 @@ Public Class Seep
                 ' The first row copies the node two rows below.
                 If Nde(j) <> 0 And Nde(j) <> 100 Then Nde(j) = Nde(j + mult * 2)
             Next
-        Loop While Not (Math.Abs(Temp - Nde(2)) < 1 / 100 * Temp)
+        Loop While Not (Math.Abs(Node2AtPassStart - Nde(2)) < 1 / 100 * Node2AtPassStart)
         '--------------------------------------------------------------------'
     End Sub
 
