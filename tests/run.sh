@@ -10,13 +10,14 @@ failed=0 log=$(mktemp)
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   # each test class in a process of its own, with a fresh home and temp folder: the program's screens keep
   # static state, and Mono's file dialog keeps its last folder in ~/.mono and hangs on folders full of images
-  # A class whose run ends with no summary (libgdiplus now and then aborts in native font code) runs once more.
+  # A class whose run fails or ends with no summary (libgdiplus now and then aborts in native code, at times
+  # after the summary) runs once more.
   for cls in $(grep -l "<Fact" "${dll%%/bin/*}"/*.vb | xargs sed -n 's/^Public Class \([A-Za-z0-9_]*\).*/\1/p'); do
     for try in 1 2; do
       home=$(mktemp -d); mkdir "$home/tmp"
       HOME="$home" TMPDIR="$home/tmp" timeout 300 xvfb-run -a mono "$runner" "$dll" -noappdomain -parallel none -method "*.$cls.*" > "$home/out" 2>&1
       rc=$?; cat "$home/out"; rm -rf "$home/tmp"
-      grep -q "Total:" "$home/out" && break
+      [ $rc -eq 0 ] && grep -q "Total:" "$home/out" && break
       [ $try -eq 2 ] || rm -rf "$home"
     done
     grep "Total:" "$home/out" >> "$log" || rc=1
