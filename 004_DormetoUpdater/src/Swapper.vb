@@ -196,10 +196,7 @@ Public Module Swapper
             ' Se lo spostamento delle voci va a meta', ripristinare prima del return
             ' cosi' install torna com'era e la cartella .old-* non lascia macerie
             ' per la prossima corsa.
-            RollbackMoved(moved)
-            If Not moved.Any(Function(m) File.Exists(m(1)) OrElse Directory.Exists(m(1))) Then
-                TryDeleteDir(backupDir)
-            End If
+            If RollbackMoved(moved) Then TryDeleteDir(backupDir)
             Return False
         End Try
 
@@ -214,10 +211,7 @@ Public Module Swapper
             ' CopyDir, ripristina dal backup e rimuovi il backup solo se ogni voce e'
             ' tornata in install; altrimenti il backup resta con le voci non ripristinate.
             TryClearDirContents(installDir)
-            RollbackMoved(moved)
-            If Not moved.Any(Function(m) File.Exists(m(1)) OrElse Directory.Exists(m(1))) Then
-                TryDeleteDir(backupDir)
-            End If
+            If RollbackMoved(moved) Then TryDeleteDir(backupDir)
             Return False
         End Try
 
@@ -261,9 +255,9 @@ Public Module Swapper
 
     ''' <summary>
     ''' Annulla gli spostamenti tracciati, dall'ultimo al primo, ricreando se serve
-    ''' la cartella di origine prima di ogni Move.
+    ''' la cartella di origine prima di ogni Move. Restituisce True se ogni voce e' tornata.
     ''' </summary>
-    Private Sub RollbackMoved(moved As List(Of String()))
+    Private Function RollbackMoved(moved As List(Of String())) As Boolean
         ' Reverse order undoes nested moves before the moves of the folders that contain them.
         For i As Integer = moved.Count - 1 To 0 Step -1
             Try
@@ -282,7 +276,8 @@ Public Module Swapper
             Catch
             End Try
         Next
-    End Sub
+        Return Not moved.Any(Function(m) File.Exists(m(1)) OrElse Directory.Exists(m(1)))
+    End Function
 
     Private Sub TryClearDirContents(dir As String)
         Try
