@@ -27,10 +27,6 @@ Namespace CoordinateSharp
             Return True
         End Function
 
-        Public Sub Unlock_UTM_MGRS_Zone()
-            _lockedZone = 0
-        End Sub
-
         Public ReadOnly Property UTM As UniversalTransverseMercator
             Get
                 Return UniversalTransverseMercator.FromLatLong(Latitude.DecimalDegree, Longitude.DecimalDegree, _lockedZone)
