@@ -14,17 +14,22 @@ Public Class ObjectsInfo
 
     Public canvas As Canvas
     Public Objects As List(Of GCadObjBase)
-    ''' <summary>
-    ''' Objects must be assigned before the form loads. ReDim grows every control array to indices
-    ''' 0..BufferSize, which is 251 slots.
-    ''' </summary>
-    Private Sub ObjectsInfo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    ' Grows every control array to indices 0..BufferSize.
+    Private Sub SizeBuffers()
         ReDim panels(BufferSize)
         ReDim labels(BufferSize)
         ReDim buttons(BufferSize)
         ReDim Me.Texts(BufferSize)
         ReDim DD(BufferSize)
         ReDim CheckBoxes(BufferSize)
+    End Sub
+
+    ''' <summary>
+    ''' Objects must be assigned before the form loads. SizeBuffers grows every control array to indices
+    ''' 0..BufferSize, which is 251 slots.
+    ''' </summary>
+    Private Sub ObjectsInfo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        SizeBuffers()
 
         ObjectTree.Nodes.Add("All")
         Dim Points = ObjectTree.Nodes.Add("Point")
@@ -119,12 +124,7 @@ Public Class ObjectsInfo
         If obj.Type = EnumObjectType.EText Then nVert = CType(obj, GCadText).Vertex.Length
         If 250 + 2 * nVert > BufferSize Then
             BufferSize = 250 + 2 * nVert
-            ReDim panels(BufferSize)
-            ReDim labels(BufferSize)
-            ReDim buttons(BufferSize)
-            ReDim Me.Texts(BufferSize)
-            ReDim DD(BufferSize)
-            ReDim CheckBoxes(BufferSize)
+            SizeBuffers()
         End If
 
         For i = 0 To BufferSize
