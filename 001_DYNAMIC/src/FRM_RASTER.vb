@@ -73,7 +73,6 @@ Public Class FRM_RASTER
             ' The old image is disposed before it is replaced so its memory is released, unless a
             ' raster entry still uses it.
             If Not imgCorrente Is Nothing AndAlso Not ImmagineCondivisa(imgCorrente) Then imgCorrente.Dispose()
-            imgCorrente = Nothing
             imgCorrente = LoadImageNoLock(OFD.FileName)
         End Using
 
