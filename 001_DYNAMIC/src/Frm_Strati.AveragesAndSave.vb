@@ -287,8 +287,7 @@ PROC_ERR:
         Dim z As Single
         Dim QuotaFalda As Single
         Dim Zrif As Single
-        Dim I, J As Integer
-        Dim DentroFalda As Boolean
+        Dim I As Integer
         Dim Sigma, s_primo, R As Single
         Dim Spessore(Numstrati) As Single
         Dim GammaUmido(Numstrati) As Single
@@ -316,11 +315,7 @@ PROC_ERR:
 
             ' A midpoint outside every groundwater interval gets effective stress equal to total
             ' stress.
-            DentroFalda = (UBound(Qfalda) < 1)
-            For J = 1 To UBound(Qfalda)
-                If z >= Qfalda(J).Qi * 100 And z <= Qfalda(J).Qs * 100 Then DentroFalda = True
-            Next J
-            If Not DentroFalda Then
+            If UBound(Qfalda) >= 1 And Not InFalda(z, Qfalda) Then
                 s_primo = Sigma
                 R = 0
 
@@ -329,6 +324,15 @@ PROC_ERR:
             strati(I).Sigmap = s_primo
         Next I
     End Sub
+
+    ' True when the depth zCm (cm) lies inside one of the water table intervals (given in m).
+    Private Shared Function InFalda(zCm As Single, Qfalda() As QuoteFd) As Boolean
+        For J As Integer = 1 To UBound(Qfalda)
+            If zCm >= Qfalda(J).Qi * 100 And zCm <= Qfalda(J).Qs * 100 Then Return True
+        Next J
+        Return False
+    End Function
+
     Sub salvaLetture()
         Dim Num_Letture As Integer
         With ProvaX(JAnalysis)

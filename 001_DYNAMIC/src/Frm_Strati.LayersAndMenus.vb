@@ -48,7 +48,6 @@ Partial Friend Class Frm_Strati
         Dim Sigmapalda As Single, DeltaP As Single
         Dim z As Single, P As Single
         Dim np As Short
-        Dim J As Short
 
         Dim qfalda(ProvaX(JAnalysis).Qfalda.GetUpperBound(0)) As QuoteFd
         Dim Presefalda As Boolean
@@ -101,13 +100,7 @@ Partial Friend Class Frm_Strati
         CalcPress(Prof, y, yp, I, zi * 100, DeltaP, Sigmapalda * 100, R, Sigmap, P)
         ' If zi lies outside every water table interval, Sigmap is replaced by R and P is
         ' zeroed.
-        Dim Infalda As Boolean = False
-        For J = 1 To UBound(qfalda)
-            If zi * 100 >= qfalda(J).Qi * 100 And zi * 100 <= qfalda(J).Qs * 100 Then
-                Infalda = True
-            End If
-        Next J
-        If Not Infalda And UBound(qfalda) >= 1 Then
+        If UBound(qfalda) >= 1 And Not InFalda(zi * 100, qfalda) Then
             Sigmap = R
             P = 0
         End If
