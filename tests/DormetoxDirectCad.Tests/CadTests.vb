@@ -36,6 +36,11 @@ Public Class CadTests
         Return RectangleF.FromLTRB(CSng(Math.Round(x0, 3)), CSng(Math.Round(y0, 3)), CSng(Math.Round(x1, 3)), CSng(Math.Round(y1, 3)))
     End Function
 
+    ' The colour on the document buffer at a world point.
+    Private Shared Function Pixel(d As DirectCAD, x As Double, y As Double) As Integer
+        Return d.DrawBuffer.GetPixel(CInt(d.xToPix(x)), CInt(d.yToPix(y))).ToArgb()
+    End Function
+
     <Fact>
     Public Sub DrawsEveryObjectKind()
         Dim d = NewCanvas().ActiveDocument
@@ -54,11 +59,10 @@ Public Class CadTests
         Assert.Equal(12, d.GetObjectList.Count)
         ' DrawObjects after its licence check: every object draws itself on the document buffer.
         d.GetObjectList.ForEach(Sub(o) o.Draw())
-        Dim px = Function(x As Double, y As Double) d.DrawBuffer.GetPixel(CInt(d.xToPix(x)), CInt(d.yToPix(y))).ToArgb()
-        Assert.Equal(Color.Red.ToArgb(), px(10, 50))
-        Assert.Equal(Color.Blue.ToArgb(), px(50, 70))
-        Assert.Equal(Color.Yellow.ToArgb(), px(20, 15))
-        Assert.Equal(Color.Orange.ToArgb(), px(75, 75))
+        Assert.Equal(Color.Red.ToArgb(), Pixel(d, 10, 50))
+        Assert.Equal(Color.Blue.ToArgb(), Pixel(d, 50, 70))
+        Assert.Equal(Color.Yellow.ToArgb(), Pixel(d, 20, 15))
+        Assert.Equal(Color.Orange.ToArgb(), Pixel(d, 75, 75))
     End Sub
 
     <Fact>
@@ -230,7 +234,7 @@ Public Class CadTests
         Dim d = NewCanvas().ActiveDocument
         d.dwPoint(50, 50, Color.Red, 0)
         d.GetObjectList.ForEach(Sub(o) o.Draw())
-        Assert.Equal(Color.Red.ToArgb(), d.DrawBuffer.GetPixel(CInt(d.xToPix(50)), CInt(d.yToPix(50))).ToArgb())
+        Assert.Equal(Color.Red.ToArgb(), Pixel(d, 50, 50))
     End Sub
 
     <Fact>
@@ -242,8 +246,7 @@ Public Class CadTests
         End Using
         d.dwPicture(0, 25, b, 100, 50, 6) ' a 2:1 box, a 4:3 picture: fitted to the height
         d.GetObjectList.ForEach(Sub(o) o.Draw())
-        Dim px = Function(x As Double, y As Double) d.DrawBuffer.GetPixel(CInt(d.xToPix(x)), CInt(d.yToPix(y))).ToArgb()
-        Assert.Equal(Color.Red.ToArgb(), px(50, 50))
-        Assert.NotEqual(Color.Red.ToArgb(), px(5, 50))
+        Assert.Equal(Color.Red.ToArgb(), Pixel(d, 50, 50))
+        Assert.NotEqual(Color.Red.ToArgb(), Pixel(d, 5, 50))
     End Sub
 End Class
