@@ -144,8 +144,8 @@ Partial Friend Class FRM_DISEGNO
                     WriteLine(Fh, ax.ir(33522), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)) 'peso volume
                     WriteLine(Fh, ax.ir(33548), Conversion.SdMetricConvert_Weigth(sTeschi(j).P_Incoerenti.Peso_unita_di_volume_Saturo, ClsMetricConvert.sdConversionTypeWeigth.TonnMetriCubo_To_KNewMetriCubo)) 'peso volume saturo
                     WriteLine(Fh, ax.ir(33562), CstrR(sTeschi(j).P_Incoerenti.Angolo_Attrito)) 'angolo d'attrito
-                    WriteLine(Fh, ax.ir(33600), ax.ir(33595))
-                    WriteLine(Fh, ax.ir(33587), Conversion.SdMetricConvert_Pressure(ValR(sTeschi(j).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
+                    WriteLine(Fh, ax.ir(33587), ax.ir(33595))
+                    WriteLine(Fh, ax.ir(33600), Conversion.SdMetricConvert_Pressure(ValR(sTeschi(j).P_Coesivi.Cu), ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri))
                     WriteLine(Fh, ax.ir(33618), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Young, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'modulo di young
                     WriteLine(Fh, ax.ir(33647), Conversion.SdMetricConvert_Pressure(sTeschi(j).P_Incoerenti.Modulo_Edometrico, ClsMetricConvert.sdConversionTypePressure.KgCentimetriQuadri_To_KNewMetriQuadri)) 'modulo edometrico
                     WriteLine(Fh, ax.ir(33644), CstrR(sTeschi(j).P_Incoerenti.Modulo_Poisson)) 'modulo di poisson
