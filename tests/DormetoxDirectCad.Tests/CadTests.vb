@@ -230,6 +230,14 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub BezierBoundsLeaveItsPoints()
+        Dim d = NewCanvas().ActiveDocument
+        Dim b = d.AddBezier(80, 10, 60, 40, 40, 40, 20, 30, Color.Red)
+        b.Rectangle()
+        Assert.Equal({80.0F, 10, 20, 30}, {b.P0.X, b.P0.Y, b.P3.X, b.P3.Y})
+    End Sub
+
+    <Fact>
     Public Sub PointOfDefaultWidthIsDrawnAtOnce()
         Dim d = NewCanvas().ActiveDocument
         d.dwPoint(50, 50, Color.Red, 0)

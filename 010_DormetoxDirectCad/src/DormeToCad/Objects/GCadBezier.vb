@@ -32,19 +32,21 @@ Namespace DormeToCad.Objects
         End Sub
 
         ''' <summary>
-        ''' Swaps the stored endpoints when P3 lies left of P0, so calling this reorders P0 and P3
-        ''' on the object. Width and height are absolute differences of the endpoints, and the
-        ''' control points P1 and P2 are not included. Example: P0=(10,5) and P3=(4,9) become
-        ''' P0=(4,9) and P3=(10,5), giving width 6 and height 4.
+        ''' Swaps local copies of the endpoints when P3 lies left of P0, so the object keeps its
+        ''' points. Width and height are absolute differences of the endpoints, and the
+        ''' control points P1 and P2 are not included. Example: P0=(10,5) and P3=(4,9) give
+        ''' X 4, width 6 and height 4.
         ''' </summary>
         Public Overrides Function Rectangle() As RectangleF
             Dim p As GCadPoint = New GCadPoint
-            If _P3.X < _P0.X Then
-                p = _P0
-                _P0 = _P3
-                _P3 = p
+            Dim q0 As GCadPoint = _P0
+            Dim q3 As GCadPoint = _P3
+            If q3.X < q0.X Then
+                p = q0
+                q0 = q3
+                q3 = p
             End If
-            Return New RectangleF(_P0.X, _P0.Y, Abs(_P3.X - _P0.X), Abs(_P3.Y - _P0.Y))
+            Return New RectangleF(q0.X, q0.Y, Abs(q3.X - q0.X), Abs(q3.Y - q0.Y))
         End Function
 
 
