@@ -322,7 +322,7 @@ Public NotInheritable Class ClassPub
 
     Public Shared Function MandaErroreDormeTo(e As System.Threading.ThreadExceptionEventArgs) As Boolean
         Dim mittente = ClassRegistrazione.LicenzaGPA_WP.Email
-        Dim destinatario = "BugReport Assistenza"
+        Dim destinatario = "BugReport Assistenza <support@vendor.example>"
         Dim oggetto = "Errore in programma " & Application.ProductName & " " & Application.ProductVersion
         Dim note = ""
         Dim corpo = e.Exception.Message & Environment.NewLine & Environment.NewLine & e.Exception.StackTrace & Environment.NewLine & Environment.NewLine & note

@@ -90,4 +90,29 @@ Public Class ScreensAndCallsTests
         Assert.Equal(TutorialArea.Stati.INATTIVO, area.Stato)
     End Sub
 
+    <Fact>
+    Public Sub ErrorReportReachesTheMailServer()
+        ' A mail server on this machine that refuses at once: the report reaches it only when both
+        ' addresses are valid.
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0) : l.Start()
+        Dim server = Task.Run(Sub()
+                                  Using c = l.AcceptTcpClient(), w As New IO.StreamWriter(c.GetStream())
+                                      w.Write("554 no service" & vbCrLf) : w.Flush()
+                                  End Using
+                              End Sub)
+        Dim vars = {"UserNameMail", "UserPasswordMail", "UserSmtpMail", "UserPortaMail"}
+        Dim values = {"user", "pw", "127.0.0.1", CStr(CType(l.LocalEndpoint, Net.IPEndPoint).Port)}
+        CalculationTests.LicenceAsSubMain()
+        ClassRegistrazione.LicenzaGPA_WP.Email = "user@site.example"
+        Try
+            For i = 0 To 3 : Environment.SetEnvironmentVariable(vars(i), values(i)) : Next
+            Assert.False(ClassPub.MandaErroreDormeTo(New Threading.ThreadExceptionEventArgs(New Exception("x"))))
+            Assert.True(server.Wait(5000))
+        Finally
+            For Each v In vars : Environment.SetEnvironmentVariable(v, Nothing) : Next
+            ClassRegistrazione.LicenzaGPA_WP.Email = ""
+            l.Stop()
+        End Try
+    End Sub
+
 End Class
