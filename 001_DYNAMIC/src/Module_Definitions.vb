@@ -60,7 +60,7 @@ Module Module_Definitions
     Public Const ID_VISUALIZZA_ZOOM120 As Short = 3024 'label
     Public Const ID_VISUALIZZA_ZOOM75 As Short = 3026 'label
     Public Const ID_VISUALIZZA_ZOOM50 As Short = 3028 'label
-    Public Const ID_VISUALIZZA_ZOOM25 As Short = 3028 'label
+    Public Const ID_VISUALIZZA_ZOOM25 As Short = 3030 'label
     Public Const ID_VISUALIZZA_ZOOM_TUTTO As Short = 273
     Public Const ID_VISUALIZZA_ZOOM_PIU As Short = 330
     Public Const ID_VISUALIZZA_ZOOM_MENO As Short = 331
