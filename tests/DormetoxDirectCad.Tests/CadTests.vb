@@ -233,7 +233,7 @@ Public Class CadTests
     Public Sub BezierBoundsLeaveItsPoints()
         Dim d = NewCanvas().ActiveDocument
         Dim b = d.AddBezier(80, 10, 60, 40, 40, 40, 20, 30, Color.Red)
-        b.Rectangle()
+        Assert.Equal(New RectangleF(20, 10, 60, 20), b.Rectangle())
         Assert.Equal({80.0F, 10, 20, 30}, {b.P0.X, b.P0.Y, b.P3.X, b.P3.Y})
     End Sub
 

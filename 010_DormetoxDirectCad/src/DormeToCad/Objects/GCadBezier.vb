@@ -35,7 +35,7 @@ Namespace DormeToCad.Objects
         ''' Swaps local copies of the endpoints when P3 lies left of P0, so the object keeps its
         ''' points. Width and height are absolute differences of the endpoints, and the
         ''' control points P1 and P2 are not included. Example: P0=(10,5) and P3=(4,9) give
-        ''' X 4, width 6 and height 4.
+        ''' X 4, Y 5, width 6 and height 4.
         ''' </summary>
         Public Overrides Function Rectangle() As RectangleF
             Dim p As GCadPoint = New GCadPoint
@@ -46,7 +46,7 @@ Namespace DormeToCad.Objects
                 q0 = q3
                 q3 = p
             End If
-            Return New RectangleF(q0.X, q0.Y, Abs(q3.X - q0.X), Abs(q3.Y - q0.Y))
+            Return New RectangleF(q0.X, Min(q0.Y, q3.Y), Abs(q3.X - q0.X), Abs(q3.Y - q0.Y))
         End Function
 
 
