@@ -138,16 +138,18 @@ Partial Public Class MDIFORM1
             FileOpen(LineNum, Stringa, OpenMode.Input)
 
             ' Arrays are 1-based and index 0 stays unused. Errnum ends up as the number of lines
-            ' read.
+            ' read that hold at least two fields.
             Try
             Do Until EOF(LineNum)
                 Dim Arr
                 StrScpt = LineInput(LineNum)   ' Legge una riga di testo
                 Arr = Split(StrScpt, strSeparator)
+                ' A line with fewer than two fields, such as an empty last line, is skipped.
+                If UBound(Arr) < 1 Then Continue Do
                 Errnum = Errnum + 1
                 ReDim Preserve Prof(Errnum)
                 ReDim Preserve qc(Errnum)
-                ' Each line must hold at least two fields: depth first, then the blow count.
+                ' The first field is the depth, the second the blow count.
                 Prof(Errnum) = Arr(0)
                 qc(Errnum) = Arr(1)
             Loop

@@ -152,6 +152,15 @@ Public Class ReportsExportsOptionsTests
     End Sub
 
     <Fact>
+    Public Sub ImportOfReadingsSkipsLinesWithFewerThanTwoFields()
+        Progetto()
+        Dim f As String = Nome() & ".cfg", m As New MDIFORM1()
+        ' The separators it looks for are hidden strings (blank here), so every line reads as one field.
+        IO.File.WriteAllLines(f, {"0.2;3", "0.4;5", "0.6;8", ""})
+        Assert.Null(Record.Exception(Sub() ConFile(f, Sub() m.ImportaFile())))
+    End Sub
+
+    <Fact>
     Public Sub PlanExportsToDxfPdfImageAndClipboard()
         Progetto()
         Dim p As New FRM_DISEGNO(), f As String = Nome()
