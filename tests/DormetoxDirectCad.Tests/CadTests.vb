@@ -238,6 +238,17 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub LineDrawsBetweenItsEndsAndGuideLineAcross()
+        Dim d = NewCanvas().ActiveDocument
+        d.dwLine(40, 50, 60, 50, Color.Red)
+        d.dwLine(40, 20, 60, 20, Color.Blue).Tag = "linea con infinito" ' as the guide line tool tags it
+        d.GetObjectList.ForEach(Sub(o) o.Draw())
+        Assert.Equal(Color.Red.ToArgb(), Pixel(d, 50, 50))
+        Assert.NotEqual(Color.Red.ToArgb(), Pixel(d, 10, 50))
+        Assert.Equal(Color.Blue.ToArgb(), Pixel(d, 10, 20))
+    End Sub
+
+    <Fact>
     Public Sub PointOfDefaultWidthIsDrawnAtOnce()
         Dim d = NewCanvas().ActiveDocument
         d.dwPoint(50, 50, Color.Red, 0)

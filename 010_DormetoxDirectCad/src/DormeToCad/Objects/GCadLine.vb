@@ -173,14 +173,14 @@ Namespace DormeToCad.Objects
             Dim x2 As Single = _P1.xPix
             Dim y2 As Single = _P1.yPix
 
-            If Tag <> "" Then
+            If Tag <> "linea con infinito" Then
                 g.DrawLine(p, x1, y1, x2, y2)
             Else
 
                 Dim pPointA As Coord
                 Dim pPointB As Coord
                 pPointA.X = 0
-                ' This branch extends the line across the whole draw buffer. Y is taken from
+                ' A guide line extends across the whole draw buffer. Y is taken from
                 ' MathModule.Get_y at pixel x = 0 and at x = DrawBuffer.Width.
                 Dim t As Double = MathModule.Get_y(x1, y1, x2, y2, 0)
                 pPointA.Y = t
