@@ -1055,8 +1055,9 @@ Public Class GCadPrint
                 Return _language
             End Get
             Set(value As String)
-                ' Stored upper-cased. Assigning Nothing throws on ToUpper.
-                _language = value.ToUpper
+                ' Stored lower-cased, as the form's language cases are written. Assigning Nothing
+                ' throws on ToLower.
+                _language = value.ToLower
             End Set
         End Property
 

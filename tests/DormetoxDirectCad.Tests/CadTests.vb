@@ -166,6 +166,14 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub PrintFormSpeaksTheSettingsLanguage()
+        Dim d = NewCanvas().ActiveDocument
+        Dim pages = New List(Of List(Of GCadObjBase)) From {New List(Of GCadObjBase)}
+        Assert.Equal("Print", New GCadPrint(d, pages, New GCadPrint.GCadPrintSettings("en", PrintValues.DrawMeasureUnits.METERS)).Text)
+        Assert.Equal("Stampa", New GCadPrint(d, pages, New GCadPrint.GCadPrintSettings("IT", PrintValues.DrawMeasureUnits.METERS)).Text)
+    End Sub
+
+    <Fact>
     Public Sub ObjectsInfoListsAndShowsProperties()
         Dim d = NewCanvas().ActiveDocument
         d.dwCircle(5, 5, 20, Color.Blue, Color.Transparent)
