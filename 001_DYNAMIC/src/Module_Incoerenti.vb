@@ -185,7 +185,7 @@ Module Module_Incoerenti
                 Else
                     ' 98.0665 converts kg/cm² to kPa. A zero σ' is rejected above because it
                     ' appears under a square root in a denominator.
-                    Er = 10 * System.Math.Sqrt((Nsptcorretto * System.Math.Sqrt(98.0! / (TensioneEfficace * 98.0665))) / (32 + 0.288 * (TensioneEfficace * 98.0665)))
+                    Er = 100 * System.Math.Sqrt((Nsptcorretto * System.Math.Sqrt(98.0! / (TensioneEfficace * 98.0665))) / (32 + 0.288 * (TensioneEfficace * 98.0665)))
                 End If
         End Select
         If Er > 100 Then Er = 100

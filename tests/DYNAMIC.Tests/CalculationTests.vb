@@ -55,6 +55,8 @@ Public Class CalculationTests
     Public Sub GranularDensityAndFrictionFromN160()
         Assert.Equal(45.88F, Module_Incoerenti_N160.Densita_Skempton_N160(20, 1), 2)
         Assert.Equal(0F, Module_Incoerenti_N160.Densita_Skempton_N160(20, 3))
+        ' Sand in general, in percent like clean sand: N = 20 at 1 kg/cm² gives 100·√(20·√(98/98.07)/60.24).
+        Assert.Equal(57.61F, Module_Incoerenti.Densita_Skempton(20, 1, 2), 2)
         Assert.Equal(26.4F, Module_Incoerenti_N160.FiN160_Kulhawy_Mayne(0), 2)
         Assert.Equal(40F, Module_Incoerenti_N160.FiN160_Hutanaka_Uchida(20), 2)
         Dim s(1) As Main_Mod.Strato
