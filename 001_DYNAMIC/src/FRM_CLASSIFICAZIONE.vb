@@ -42,18 +42,17 @@ Friend Class FRM_CLASSIFICAZIONE
         Dim MaxStestorrato As Short
         MaxStestorrato = UBound(ProvaXCat(JAnalysis).NColpi)
 
-        ' The scan stops at the first layer whose base is deeper than 30 m, keeping the layers
-        ' above it. It also stops at the first layer of 800 m/s or more whose base is above 30 m;
-        ' that layer is the seismic bedrock and is itself excluded. A base at exactly 30 m matches
-        ' neither branch.
+        ' The scan stops at the first layer of 800 m/s or more whose top is above 30 m, wherever
+        ' its base lies; that layer is the seismic bedrock and is itself excluded. Otherwise it
+        ' stops at the first layer whose base is deeper than 30 m, keeping the layers above it.
         For i = 1 To UBound(ProvaXCat(JAnalysis).NColpi)
 
-            If ProvaXCat(JAnalysis).z(i) > 30 Then
+            If ProvaXCat(JAnalysis).VS(i) >= 800 And ProvaXCat(JAnalysis).z(i - 1) < 30 Then
+                SubstratoSismico = True
                 MaxStestorrato = i - 1
                 Exit For
 
-            ElseIf ProvaXCat(JAnalysis).VS(i) >= 800 And ProvaXCat(JAnalysis).z(i) < 30 Then
-                SubstratoSismico = True
+            ElseIf ProvaXCat(JAnalysis).z(i) > 30 Then
                 MaxStestorrato = i - 1
                 Exit For
             End If

@@ -302,17 +302,23 @@ Public Class CalculationTests
         Module_CategorieSuolo.LoadTerrenoCategoriaNTC2018(Module_CategorieSuolo.TerrenoCategoriaNTC2018)
         Module_CategorieSuolo.CategoriaSuoloNormativa = 1
         Dim n = New Single(2) {}
-        Module_CategorieSuolo.ProvaXCat = {New Module_CategorieSuolo.ProvaCategoriaSuolo, New Module_CategorieSuolo.ProvaCategoriaSuolo With {
-            .Id = 1, .ParamGeotecAssegnati = 1, .z = {0, 8, 12}, .VS = {0, 250, 900}, .NColpi = n, .Nspt = n.Clone(), .Cu = n.Clone(), .Tipo = n.Clone(),
-            .CoefCorrelazione = n.Clone(), .IndiceOthaGoto = n.Clone(), .IndiceEtaDeposito = n.Clone(), .IndiceAutoreCu = n.Clone(), .Descrizione = New String(2) {}, .TipoDescrizione = New String(2) {}}}
-        Quiet(Sub()
-                  Dim f As New FRM_CLASSIFICAZIONE
-                  f.Show()
-                  f.PushButton1.PerformClick()
-              End Sub)
-        ' 0-8 m at 250 m/s over 900 m/s bedrock at 12 m: Vs,eq = 250 over Heq = 8.
-        Assert.Equal(250.0F, Module_CategorieSuolo.ProvaXCat(1).Vs30)
-        Assert.Equal(Module_CategorieSuolo.ProvaXCat(1).CategoriaSuolo, Main_Mod.ProvaX(1).Note2)
+        For Each bedrockBase As Single In {12, 30, 40}
+            Module_CategorieSuolo.ProvaXCat = {New Module_CategorieSuolo.ProvaCategoriaSuolo, New Module_CategorieSuolo.ProvaCategoriaSuolo With {
+                .Id = 1, .ParamGeotecAssegnati = 1, .z = {0, 8, bedrockBase}, .VS = {0, 250, 900}, .NColpi = n, .Nspt = n.Clone(), .Cu = n.Clone(), .Tipo = n.Clone(),
+                .CoefCorrelazione = n.Clone(), .IndiceOthaGoto = n.Clone(), .IndiceEtaDeposito = n.Clone(), .IndiceAutoreCu = n.Clone(), .Descrizione = New String(2) {}, .TipoDescrizione = New String(2) {}}}
+            Dim heq = ""
+            Quiet(Sub()
+                      Dim f As New FRM_CLASSIFICAZIONE
+                      f.Show()
+                      heq = f.Label1.Text
+                      f.PushButton1.PerformClick()
+                  End Sub)
+            ' 0-8 m at 250 m/s over 900 m/s bedrock from 8 m, whether its base is above, at or below 30 m:
+            ' Vs,eq = 250 over Heq = 8 (the label's caption is a hidden string, so it shows the number alone).
+            Assert.Equal(250.0F, Module_CategorieSuolo.ProvaXCat(1).Vs30)
+            Assert.Equal("8", heq)
+            Assert.Equal(Module_CategorieSuolo.ProvaXCat(1).CategoriaSuolo, Main_Mod.ProvaX(1).Note2)
+        Next
     End Sub
 
     <Fact>
