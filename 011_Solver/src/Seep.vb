@@ -15,8 +15,8 @@ Public Class Seep
         '--------------------------------------------------------------------'
         Do
             i = i + 1
-            ' The loop ends once node 2 moves less than 1% of its value at the start of the pass,
-            ' so that value must be positive.
+            ' The loop ends once node 2 moves no more than 1% of the size of its value at the
+            ' start of the pass, so a node 2 fixed at 0 ends it after one pass.
             Node2AtPassStart = Nde(2)
             '*************************************************************'
             ' Equazione valida solo nel caso di CC ai Dirichlet
@@ -35,7 +35,7 @@ Public Class Seep
                 ' The first row copies the node two rows below.
                 If Nde(j) <> 0 And Nde(j) <> 100 Then Nde(j) = Nde(j + mult * 2)
             Next
-        Loop While Not (Math.Abs(Node2AtPassStart - Nde(2)) < 1 / 100 * Node2AtPassStart)
+        Loop While Not (Math.Abs(Node2AtPassStart - Nde(2)) <= 1 / 100 * Math.Abs(Node2AtPassStart))
         '--------------------------------------------------------------------'
     End Sub
 

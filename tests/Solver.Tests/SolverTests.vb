@@ -13,6 +13,12 @@ Public Class SolverTests
         Call New Seep().CalcSeep(20, prm, nde)
         Assert.True(nde(11) > nde(12) AndAlso nde(12) > nde(13) AndAlso nde(13) > nde(14) AndAlso nde(14) > nde(15))
         Assert.Equal(nde(12), nde(2))
+        ' Node 2 fixed at 0 never moves: the relaxation still ends, keeping it at 0.
+        For j = 1 To 25
+            nde(j) = If(j Mod 5 = 1, 100, If(j Mod 5 = 0 OrElse j = 2, 0, 50))
+        Next
+        Assert.True(Task.Run(Sub() Call New Seep().CalcSeep(20, prm, nde)).Wait(10000))
+        Assert.Equal(0, nde(2))
     End Sub
 
     <Fact>
