@@ -44,6 +44,14 @@ Partial Class FRM_DISEGNO
                 ProvaXPasso(i) = ProvaXPasso(i + 1)
             Next i
             ReDim Preserve ProvaXPasso(c - 1)
+            ' The foundation records are per test as well (mnunuova_Click grows them with
+            ' ProvaX), so they shift and shrink with it.
+            ReDim Preserve Fondaz(c) : ReDim Preserve FondazP(c)
+            For i = Provacorrente To c - 1
+                Fondaz(i) = Fondaz(i + 1)
+                FondazP(i) = FondazP(i + 1)
+            Next i
+            ReDim Preserve Fondaz(c - 1) : ReDim Preserve FondazP(c - 1)
             If Provacorrente > c - 1 Then Provacorrente = CShort(c - 1)
             ReDim CollSezione(0)
             Dim i32 As Integer = 0

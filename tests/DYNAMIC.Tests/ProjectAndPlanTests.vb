@@ -269,6 +269,20 @@ Public Class ProjectAndPlanTests
     End Sub
 
     <Fact>
+    Public Sub DeletingATestMovesTheFoundationsOfTheNextTestWithIt()
+        MakeProject()
+        ReDim Preserve Module_PortanzaMod.Fondaz(2) : Module_PortanzaMod.Fondaz(2).Larghezza = 3
+        ReDim Module_PortanzaMod.FondazP(2) : Module_PortanzaMod.FondazP(2).Diametro = 0.6F
+        Main_Mod.Provacorrente = 1
+        Using f As New FRM_DISEGNO
+            Record.Exception(Sub() f.mnuelimina_Click(Nothing, EventArgs.Empty)) ' the redraw stops at DirectCAD's licence
+        End Using
+        Assert.Equal("P2", Main_Mod.ProvaX(1).SiglaProva)
+        Assert.Equal({1, 1}, {UBound(Module_PortanzaMod.Fondaz), UBound(Module_PortanzaMod.FondazP)})
+        Assert.Equal({3, 0.6F}, {Module_PortanzaMod.Fondaz(1).Larghezza, Module_PortanzaMod.FondazP(1).Diametro})
+    End Sub
+
+    <Fact>
     Public Sub PlanKeysDeleteSelectedObjectsAndEscapeLeavesTheTool()
         MakeProject()
         ReDim Preserve Main_Mod.ProvaX(0)
