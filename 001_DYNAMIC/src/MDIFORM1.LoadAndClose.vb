@@ -127,7 +127,7 @@ Partial Public Class MDIFORM1
             Stratigraphy(i).LOCA.LOCZ = Format(ProvaX(c).Vert(1).z, "0.00")
             Stratigraphy(i).LOCA.lat = ProvaX(c).Vert(0).x
             Stratigraphy(i).LOCA.LON = ProvaX(c).Vert(0).Y
-            Stratigraphy(i).LOCA.GL = Format(ProvaX(c).Vert(0).z, "0.00")
+            Stratigraphy(i).LOCA.GL = Format(ProvaX(c).Vert(1).z, "0.00")
             Stratigraphy(i).LOCA.LLZ = "EPSG:4326"
             Stratigraphy(i).LOCA.STAR = CDate(ProvaX(c).Data).ToString("yyyy-MM-dd")
             '***geol

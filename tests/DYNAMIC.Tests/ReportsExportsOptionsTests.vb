@@ -135,6 +135,7 @@ Public Class ReportsExportsOptionsTests
     Public Sub Ags4ExportedProjectImportsBackItsTestsAndLayers()
         Progetto()
         Dim f As String = Nome() & ".ags4", m As New MDIFORM1()
+        Main_Mod.ProvaX(2).Vert(1).z = 1.5 ' ground level
         ConFile(f, Sub() m.mnu_ags4_export())
         Assert.Contains("""LOCA""", IO.File.ReadAllText(f))
         Assert.Contains("""45.48"",""9.19""", IO.File.ReadAllText(f)) ' LOCA_LAT, LOCA_LON
@@ -145,7 +146,7 @@ Public Class ReportsExportsOptionsTests
         Assert.Equal(2, UBound(Main_Mod.ProvaX))
         Assert.Equal({"P1", "P2"}, {Main_Mod.ProvaX(1).SiglaProva, Main_Mod.ProvaX(2).SiglaProva})
         With Main_Mod.ProvaX(2)
-            Assert.Equal({45.48, 9.19, 20}, {.Vert(0).x, .Vert(0).Y, .Vert(1).x})
+            Assert.Equal({45.48, 9.19, 20, 1.5}, {.Vert(0).x, .Vert(0).Y, .Vert(1).x, .Vert(1).z})
             Assert.Equal({"Argilla", "Sabbia"}, {.strati(1).Descrizione, .strati(2).Descrizione})
             Assert.Equal(4.0F, .strati(2).z)
         End With
