@@ -96,6 +96,8 @@ Friend Partial Class Form_ProvaContinuo
         Next
 
         'conto quante quote falda ci sono
+        ' With every row numeric, no row ends the count and all of them are levels.
+        qt = FG3.Rows.Count - 1
         For L = 1 To FG3.Rows.Count - 1
             If Not IsNumeric(FG3.Item(L, 0)) Then
                 qt = L - 1

@@ -51,6 +51,22 @@ Public Class ContinuousTestDialogTests
     End Sub
 
     <Fact>
+    Public Sub WaterLevelsFillingEveryGridRowAreAllStored()
+        Dim n = 0
+        Nuova("P1", Sub(f)
+                        n = f.FG3.Rows.Count - 1
+                        For r = 1 To n
+                            f.FG3(r, 0) = r & ".0" : f.FG3(r, 1) = r & ".5"
+                        Next
+                        f._Text1_4.Text = CStr(n + 1)
+                    End Sub)
+        With Main_Mod.ProvaX(1)
+            Assert.Equal("P1", .SiglaProva)
+            Assert.Equal({n, n + 0.5F}, {UBound(.Qfalda), .Qfalda(UBound(.Qfalda)).Qs})
+        End With
+    End Sub
+
+    <Fact>
     Public Sub SecondTestWithTheSameCodeIsRefusedAndTheDialogStaysOpen()
         Nuova("P1")
         Dim rifiuto = ""
