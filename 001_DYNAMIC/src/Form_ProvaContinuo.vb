@@ -106,6 +106,10 @@ Friend Partial Class Form_ProvaContinuo
         Next
 
         'output
+        ' The record as it was, put back when a check below rejects the save. Vert is copied
+        ' because its points are written in place.
+        Dim Prima As ProvaSCPT = ProvaX(JAnalysis)
+        Prima.Vert = CType(Prima.Vert.Clone(), Coord())
         ReDim Preserve ProvaX(JAnalysis).Qfalda(qt)
 
 
@@ -168,6 +172,7 @@ Friend Partial Class Form_ProvaContinuo
                 ' the grid row that failed.
                 If .Qfalda(L).Qi >= .Qfalda(L).Qs Then
                     GMsgBox(Lr(822) & L, MsgBoxStyle.Information)
+                    ProvaX(JAnalysis) = Prima
                     Return False
                 End If
                 'controlla la profondita e con la maggiore la scrive
@@ -180,11 +185,12 @@ Friend Partial Class Form_ProvaContinuo
             ' The deepest water level may not be below the test depth.
             If ProfOld > .Prof Then
                 GMsgBox(Lr(560), MsgBoxStyle.ApplicationModal)
+                ProvaX(JAnalysis) = Prima
                 Return False
             End If
 
             If .Prof > 60 Then
-                If GMsgBox(Lr(823), MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then Return False
+                If GMsgBox(Lr(823), MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then ProvaX(JAnalysis) = Prima : Return False
             End If
 
             ' With no level rows, PreseFalda is forced off whatever the combo says.

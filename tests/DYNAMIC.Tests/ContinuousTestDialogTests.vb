@@ -67,6 +67,24 @@ Public Class ContinuousTestDialogTests
     End Sub
 
     <Fact>
+    Public Sub RejectedWaterLevelsLeaveTheStoredTestAsItWas()
+        Nuova("P1")
+        Dim lat = CStr(Main_Mod.ProvaX(1).Vert(0).x)
+        p.Rispondi(Of Form_ProvaContinuo)(Sub(f)
+                                            f._Text1_0.Text = "P9" : f._Text1_4.Text = "8" : f.lab_lat.Text = "45.5"
+                                            f.FG3(1, 0) = "2.0" : f.FG3(1, 1) = "1.0"
+                                            f.cmdok.PerformClick() ' refused: top below bottom (the fixture closes its message box)
+                                            f.FG3(1, 0) = "8.5" : f.FG3(1, 1) = "9.0"
+                                            f.cmdok.PerformClick() ' refused: level below the test depth
+                                            f.BtnCancel.PerformClick()
+                                        End Sub)
+        p.Esegui(Sub() p.Pianta.mnugenerali.PerformClick())
+        With Main_Mod.ProvaX(1)
+            Assert.Equal({"P1", "5.4", "0", lat}, {.SiglaProva, CStr(.Prof), CStr(UBound(.Qfalda)), CStr(.Vert(0).x)})
+        End With
+    End Sub
+
+    <Fact>
     Public Sub SecondTestWithTheSameCodeIsRefusedAndTheDialogStaysOpen()
         Nuova("P1")
         Dim rifiuto = ""
