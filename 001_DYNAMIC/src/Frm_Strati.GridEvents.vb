@@ -27,9 +27,10 @@ Partial Class Frm_Strati
             .FileName = Mid(FileName, 1, Len(FileName) - 4) + UNDERSCORE_$ + Replace(ProvaX(JAnalysis).SiglaProva, "-", "")
         End With
 
-        saveFileDialog1.ShowDialog(Me)
+        ' Cancel leaves the suggested name in FileName, so only OK goes on to the export.
+        If saveFileDialog1.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         Application.DoEvents()
-        ' An empty name means the dialog was cancelled. Any earlier error also skips the export.
+        ' An empty name or any earlier error also skips the export.
         If Len(saveFileDialog1.FileName) = 0 Then
         ElseIf Err.Number Then
         Else

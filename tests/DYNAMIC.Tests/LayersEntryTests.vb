@@ -105,9 +105,9 @@ Public Class LayersEntryTests
     Private Shared ReadOnly Corsa As New Lazy(Of Dictionary(Of String, String))(AddressOf Esegui)
 
     ''' <summary>The user's session, once for all tests: from the plan, the layer screen of P1 (a reading typed, a boundary
-    ''' inserted by a click on the chart, a fill colour, the chart's DXF, OK) reopened; then the readings of borehole P2, OK, reopened.</summary>
+    ''' inserted by a click on the chart, a fill colour, the chart's DXF, a DXF dialog cancelled, OK) reopened; then the readings of borehole P2, OK, reopened.</summary>
     Private Shared Function Esegui() As Dictionary(Of String, String)
-        Dim r As New Dictionary(Of String, String), st As Frm_Strati = Nothing, foro As Integer
+        Dim r As New Dictionary(Of String, String), st As Frm_Strati = Nothing, foro As Integer, annulla As Boolean
         Dim dxf = IO.Path.Combine(IO.Path.GetTempPath(), "hc_layers.dxf")
         IO.File.Delete(dxf)
         Dim strati = Function(g As C1.Win.FlexGrid.C1FlexGrid) String.Join(";", Enumerable.Range(1, 5).Select(Function(i) g(i, 0) & "/" & g.GetCellCheck(i, 4)))
@@ -145,6 +145,16 @@ Public Class LayersEntryTests
                 r("trial") = (st.FGPasso(1, 0) Is Nothing) & " " & Main_Mod.ProvaX(1).EsclusioneNc(1)
                 st.canvasVD.ExportGraphic(Module_Pub.ActiveFile) ' what mnusolograficidxf does behind its licence gate
             End Sub,
+            Sub()
+                Dim af = Module_Pub.ActiveFile, proposto = IO.Path.Combine(IO.Path.GetTempPath(), "hc_layers_P1")
+                IO.File.Delete(proposto)
+                Module_Pub.ActiveFile = IO.Path.Combine(IO.Path.GetTempPath(), "hc_layers.gpa")
+                annulla = True
+                st.mnudxf_Click(Nothing, EventArgs.Empty) ' the layer chart's DXF, proposing hc_layers_P1; its dialog cancelled
+                annulla = False
+                Module_Pub.ActiveFile = af
+                r("cancelled dxf") = IO.File.Exists(proposto).ToString()
+            End Sub,
             Sub() st.cmdok.PerformClick(),
             Sub()
                 r("left open") = st.Visible.ToString() ' OK's redraw of the plan meets DirectCAD's licence
@@ -163,6 +173,10 @@ Public Class LayersEntryTests
                 piano.mnuimmissionedati_Click(Nothing, EventArgs.Empty)
             End Sub},
             Sub(f)
+                If annulla AndAlso TypeOf ReportsExportsOptionsTests.DialogoDi(f) Is Windows.Forms.FileDialog Then
+                    CType(GetType(Windows.Forms.FileDialog).GetField("cancelButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(ReportsExportsOptionsTests.DialogoDi(f)), Button).PerformClick()
+                    Return
+                End If
                 If Dialogo(f, dxf) Then Return
                 If TypeOf f Is Form_Riempimento Then
                     CType(f, Form_Riempimento).B_Color.PerformClick()
@@ -214,7 +228,12 @@ Public Class LayersEntryTests
     Public Sub TrialRefusesStepStratigraphyAndChartDxfMenu_ExclusionOfAReadingIsKept()
         Dim r = Corsa.Value
         Assert.Equal("True 5", r("trial"))
-        Assert.Equal(2, r("log").Split("|"c).Count(Function(x) x.Trim() = "DialogForm")) ' the colour dialog and ExportGraphic's DXF dialog; none from the refused menu
+        Assert.Equal(3, r("log").Split("|"c).Count(Function(x) x.Trim() = "DialogForm")) ' the colour dialog, ExportGraphic's DXF dialog and the cancelled one of mnudxf; none from the refused menu
+    End Sub
+
+    <Fact>
+    Public Sub CancelInTheLayerChartDxfDialogExportsNothing()
+        Assert.Equal("False", Corsa.Value("cancelled dxf"))
     End Sub
 
     <Fact>
