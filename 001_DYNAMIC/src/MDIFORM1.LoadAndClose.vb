@@ -159,7 +159,8 @@ Partial Public Class MDIFORM1
             ' Suggests a file name built from the open project. Replace changes every "gpa" in
             ' the path, not just the extension.
             .FileName = ActiveFile.Replace("gpa", "xml")
-            .ShowDialog(Me)
+            ' Cancel leaves the suggested name in FileName, so only OK goes on to the export.
+            If .ShowDialog(Me) <> DialogResult.OK Then dlgg.Dispose() : Exit Sub
         End With
         RWG.AGS4_CREATE(dlgg.FileName, PROJ, TRAN, Stratigraphy)
         dlgg.Dispose()

@@ -99,7 +99,7 @@ Public Class ReportsExportsOptionsTests
         Return IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.GetTempPath() & "dynamic_files").FullName, IO.Path.GetRandomFileName())
     End Function
 
-    ''' <summary>Runs a step whose file dialog a timer answers with file (Mono's dialog form holds its dialog in "owner": the name goes in its box, then its button) and whose other dialogs it closes.</summary>
+    ''' <summary>Runs a step whose file dialog a timer answers with file (Nothing cancels it; Mono's dialog form holds its dialog in "owner": the name goes in its box, then its button) and whose other dialogs it closes.</summary>
     Friend Shared Sub ConFile(file As String, passo As Action)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick,
@@ -108,6 +108,7 @@ Public Class ReportsExportsOptionsTests
                     Dim d = TryCast(DialogoDi(f), FileDialog)
                     If d IsNot Nothing Then
                         Dim c = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
+                        If file Is Nothing Then CType(c("cancelButton"), Button).PerformClick() : Continue For
                         CType(c("fileNameComboBox"), Control).Text = file : CType(c("openSaveButton"), Button).PerformClick()
                     ElseIf f.Modal Then
                         f.Close() ' DirectCAD's licence prompt and its refusal
@@ -136,6 +137,9 @@ Public Class ReportsExportsOptionsTests
         Progetto()
         Dim f As String = Nome() & ".ags4", m As New MDIFORM1()
         Main_Mod.ProvaX(2).Vert(1).z = 1.5 ' ground level
+        Module_Pub.ActiveFile = f & ".gpa"
+        ConFile(Nothing, Sub() m.mnu_ags4_export())
+        Assert.False(IO.File.Exists(f & ".xml")) ' cancelled: not written under the suggested name
         ConFile(f, Sub() m.mnu_ags4_export())
         Assert.Contains("""LOCA""", IO.File.ReadAllText(f))
         Assert.Contains("""45.48"",""9.19""", IO.File.ReadAllText(f)) ' LOCA_LAT, LOCA_LON
