@@ -10,18 +10,18 @@ failed=0 log=$(mktemp)
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   # each test class in a process of its own, with a fresh home and temp folder: the program's screens keep
   # static state, and Mono's file dialog keeps its last folder in ~/.mono and hangs on folders full of images
-  # A class whose run fails or ends with no summary (libgdiplus now and then aborts in native code, at times
-  # after the summary) runs once more.
+  # A class is judged by its summary, not by the exit code: libgdiplus, and Mono's timer thread at exit, now
+  # and then abort the process after the summary. A class whose run ends with no summary or a failure runs once more.
   for cls in $(grep -l "<Fact" "${dll%%/bin/*}"/*.vb | xargs sed -n 's/^Public Class \([A-Za-z0-9_]*\).*/\1/p'); do
     for try in 1 2; do
       home=$(mktemp -d); mkdir "$home/tmp"
       HOME="$home" TMPDIR="$home/tmp" timeout 300 xvfb-run -a mono "$runner" "$dll" -noappdomain -parallel none -method "*.$cls.*" > "$home/out" 2>&1
-      rc=$?; cat "$home/out"; rm -rf "$home/tmp"
-      [ $rc -eq 0 ] && grep -q "Total:" "$home/out" && break
+      cat "$home/out"; rm -rf "$home/tmp"
+      grep -q "Total:" "$home/out" && ! grep -q "Total:.*\(Errors\|Failed\): *[1-9]" "$home/out" && break
       [ $try -eq 2 ] || rm -rf "$home"
     done
-    grep "Total:" "$home/out" >> "$log" || rc=1
-    [ $rc -eq 0 ] || failed=1
+    grep "Total:" "$home/out" >> "$log" || failed=1
+    grep -q "Total:.*\(Errors\|Failed\): *[1-9]" "$home/out" && failed=1
     rm -rf "$home"
   done
 done
