@@ -921,6 +921,16 @@ Public Class DXF
         PrintLine(hDXF, ConvStr(TextHeight, 0))
         PrintLine(hDXF, "50")
         PrintLine(hDXF, ConvStr(Angle, 0))
+        ' Left, Center, Right are 72 codes 0, 1, 2; Top, Middle, Bottom are 73 codes 3, 2, 1.
+        ' With these codes set, the text is placed by the alignment point 11/21.
+        PrintLine(hDXF, "72")
+        PrintLine(hDXF, CStr(CInt(HAligh)))
+        PrintLine(hDXF, "73")
+        PrintLine(hDXF, CStr(3 - CInt(VAlign)))
+        PrintLine(hDXF, "11")
+        PrintLine(hDXF, ConvStr(x, 0))
+        PrintLine(hDXF, "21")
+        PrintLine(hDXF, ConvStr(y, 0))
     End Sub
 
     Public Sub PrintThickness()

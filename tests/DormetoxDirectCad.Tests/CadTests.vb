@@ -138,6 +138,17 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub DxfTextKeepsItsAlignment()
+        Dim f = Path.GetTempFileName()
+        Dim x As New DXF
+        x.OpenForOutput(f)
+        x.WriteText(10, 20, "abc", 5, 0, GCadText.HEnumAlign.Center, GCadText.VEnumAlign.Top)
+        x.CloseFile()
+        Dim lines = File.ReadAllLines(f)
+        Assert.Equal({"72", "1", "73", "3", "11", "10", "21", "20"}, lines.Skip(Array.IndexOf(lines, "72")).Take(8))
+    End Sub
+
+    <Fact>
     Public Sub OldDxfGoesToTheTextParser()
         Dim f = Path.GetTempFileName()
         Dim doc As New netDxf.DxfDocument(netDxf.Header.DxfVersion.AutoCad12)
