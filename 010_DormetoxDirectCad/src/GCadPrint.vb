@@ -470,8 +470,9 @@ Public Class GCadPrint
     End Sub
 
     Private Sub LoadPosition(cb As ComboBox)
-        cb.Items.Add(textDict(21))
+        ' List position is the DrawingPosition value: centered (CENTER) first, then standard.
         cb.Items.Add(textDict(22))
+        cb.Items.Add(textDict(21))
         cb.SelectedIndex = settings.DrawPositioning
     End Sub
 

@@ -185,6 +185,19 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub PrintPositionListSetsWhatItsEntriesSay()
+        Dim d = NewCanvas().ActiveDocument
+        Dim s As New GCadPrint.GCadPrintSettings("en", PrintValues.DrawMeasureUnits.METERS)
+        Using p As New GCadPrint(d, New List(Of List(Of GCadObjBase)) From {New List(Of GCadObjBase)}, s)
+            CType(p, Form).Show()
+            Dim cb = CType(Member(p, "CB_Position"), ComboBox)
+            Assert.Equal("Centered", cb.Text) ' the settings' default, CENTER
+            cb.SelectedItem = "Standard"
+            Assert.Equal(PrintValues.DrawingPosition.STANDARD, s.DrawPositioning)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ObjectsInfoListsAndShowsProperties()
         Dim d = NewCanvas().ActiveDocument
         d.dwCircle(5, 5, 20, Color.Blue, Color.Transparent)
