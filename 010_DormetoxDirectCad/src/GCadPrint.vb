@@ -751,9 +751,9 @@ Public Class GCadPrint
                 dPrint.Print(False, 0, 0)
             End If
             dPrint.PrintDocument.Dispose()
-            ' The dialog is disposed after a successful print. On an invalid printer
-            ' configuration, it stays open.
-            Me.Dispose()
+            ' The dialog is closed after a successful print, so Closing hands the default-CAD
+            ' role back to the source. On an invalid printer configuration, it stays open.
+            Me.Close()
         Else
             MessageBox.Show("Invalid printer configuration falls back to previous")
         End If
