@@ -236,6 +236,18 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub MovingACopiedArrowLeavesTheOriginal()
+        Dim d = NewCanvas().ActiveDocument
+        Dim a = d.dwArrow(0, 0, 20, 20, 1, 3, Color.Black)
+        Dim e = NewCanvas().ActiveDocument
+        e.ImportObjects(d.GetObjectList)
+        e.GetObjectList(0).ShowGrips = True
+        e.Traslate(5, 5)
+        Assert.Equal(New RectangleF(5, 5, 20, 20), e.GetObjectList(0).Rectangle())
+        Assert.Equal(New RectangleF(0, 0, 20, 20), a.Rectangle())
+    End Sub
+
+    <Fact>
     Public Sub ArcInLowerLeftQuarterIsPicked()
         Dim d = NewCanvas().ActiveDocument
         Dim a = d.dwArc(50, 50, 30, 180, 270, Color.Black)

@@ -81,8 +81,8 @@ Namespace DormeToCad.Objects
         Public Overrides Function Clone() As Object
 
             Return New GCadArrow() With {
-                .StartPoint = Me.StartPoint,
-                .EndPoint = Me.EndPoint,
+                .StartPoint = CType(Me.StartPoint.Clone(), GCadPoint),
+                .EndPoint = CType(Me.EndPoint.Clone(), GCadPoint),
                 .ArrowModel = Me.ArrowModel,
                 .ArrowSize = Me.ArrowSize,
                 .BorderColor = Me.BorderColor,
