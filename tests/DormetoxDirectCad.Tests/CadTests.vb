@@ -282,6 +282,16 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub EditingACopiedBezierLeavesTheOriginal()
+        Dim d = NewCanvas().ActiveDocument
+        Dim b = d.AddBezier(80, 10, 60, 40, 40, 40, 20, 30, Color.Red)
+        Dim e = NewCanvas().ActiveDocument
+        e.ImportObjects(d.GetObjectList)
+        CType(e.GetObjectList(0), GCadBezier).P3.X = 0
+        Assert.Equal(20.0F, b.P3.X)
+    End Sub
+
+    <Fact>
     Public Sub LineDrawsBetweenItsEndsAndGuideLineAcross()
         Dim d = NewCanvas().ActiveDocument
         d.dwLine(40, 50, 60, 50, Color.Red)

@@ -114,15 +114,15 @@ Namespace DormeToCad.Objects
         End Function
 
         ''' <summary>
-        ''' The points are assigned as they are, whereas GCadCircle.Clone clones its Center. ID is
-        ''' not copied.
+        ''' The points are cloned, as GCadCircle.Clone clones its Center, so editing the copy leaves
+        ''' the original alone. ID is not copied.
         ''' </summary>
         Public Overrides Function Clone() As Object
             Dim t As GCadBezier = New GCadBezier()
-            t.P0 = P0
-            t.P1 = P1
-            t.P2 = P2
-            t.P3 = P3
+            t.P0 = CType(P0.Clone(), GCadPoint)
+            t.P1 = CType(P1.Clone(), GCadPoint)
+            t.P2 = CType(P2.Clone(), GCadPoint)
+            t.P3 = CType(P3.Clone(), GCadPoint)
             ' Assigning Colore also clears ColorByLayer on the copy.
             t.Colore = Colore
             t.BorderWidth = BorderWidth
