@@ -707,8 +707,8 @@ Public Class Canvas
     Private Sub Canvas_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
     End Sub
 
-    Private Sub Canvas_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
-        If Control.ModifierKeys = Keys.Cancel Then
+    Private Sub Canvas_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+        If e.KeyCode = Keys.Delete Then
             ActiveDocument.RemoveSelectedObjects()
         End If
     End Sub

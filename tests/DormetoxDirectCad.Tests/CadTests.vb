@@ -236,6 +236,15 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub DeleteKeyRemovesTheSelection()
+        Dim c = NewCanvas()
+        c.ActiveDocument.dwLine(0, 0, 10, 10, Color.Red).ShowGrips = True
+        c.ActiveDocument.dwLine(0, 10, 10, 0, Color.Red)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {New KeyEventArgs(Keys.Delete)})
+        Assert.Equal(1, c.ActiveDocument.GetObjectList.Count)
+    End Sub
+
+    <Fact>
     Public Sub MovingACopiedArrowLeavesTheOriginal()
         Dim d = NewCanvas().ActiveDocument
         Dim a = d.dwArrow(0, 0, 20, 20, 1, 3, Color.Black)
