@@ -601,8 +601,8 @@ fine:
         Dim xt, yt As Single
         Dim Dist, dalf As Single
 
-        If n <> 0 Then
-            ' With n = 0, alfa stays 0, so the search line runs parallel to the N axis.
+        If n <> 0 Or M <> 0 Then
+            ' With n = 0 and M <> 0, alfa is +-90 degrees, so the search line runs along the M axis.
             alfa = Atan2(M, n)
         End If
         Poligono = CalcoloDominioNM_EDistanza(10, CSng(n), CSng(M), Dist, dalf, CSng(alfa * 180 / Math.PI), Nu1, Mu1)

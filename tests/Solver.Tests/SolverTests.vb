@@ -157,6 +157,17 @@ Public Class SolverTests
     End Sub
 
     <Fact>
+    Public Sub SezCMista_PureBendingSafetyFactorAlongM()
+        ' 8 bars alone resist 151.7 at N = 0 (see above), so M = 100 with N = 0 has a factor of 1.517.
+        Dim s As New ClassSezCMista(), cf As String = "", ct As String = "", nd(), md() As Double
+        Dim nr As Short, db, fsf, tu, fst, nu1, mu1 As Double, np As Short
+        s.PreProcessing(8, 0.05, 0.6, 0.02, 400000, 0.3, 0.3, 0.01, 0.01, 0, 0)
+        s.OutPutPerParatie(0, 100, 10, nr, db, cf, fsf, tu, fst, ct, np, nd, md, nu1, mu1)
+        Assert.Equal(1.517, fsf, 2)
+        Assert.Equal(151.7, mu1, 1)
+    End Sub
+
+    <Fact>
     Public Sub SezCMista_ProfileOutsideConcreteRefused()
         Dim cf As String = "", ct As String = "", nd(), md() As Double
         Assert.False(Verify(8, 14000, 300000, 0.7, -1, 0.01, -0.001, 0, 100, 10, cf, ct, nd, md))
