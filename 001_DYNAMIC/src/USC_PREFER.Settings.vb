@@ -487,8 +487,8 @@ Partial Public Class USC_PREFER
                 Await System.Threading.Tasks.Task.Run(Sub() prs.WaitForExit(TimeoutInstallazione))
                 If Not prs.HasExited Then
                     If prs.Responding Then
-                        prs.CloseMainWindow()
-                        Await System.Threading.Tasks.Task.Delay(4000)
+                        ' Still at work (or waiting on the user): closing it could abort the installation midway.
+                        Await System.Threading.Tasks.Task.Run(Sub() prs.WaitForExit())
                     Else
                         prs.Kill()
                         MessageBox.Show((translateForms(103305)))
