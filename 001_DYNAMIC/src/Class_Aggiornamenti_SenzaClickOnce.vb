@@ -332,7 +332,11 @@ Public Class Class_Aggiornamenti_SenzaClickOnce
             Dim ProcessStartInfo As New ProcessStartInfo(UpdatePath, args)
             ProcessStartInfo.UseShellExecute = True
             ProcessStartInfo.Verb = "runas"
-            System.Diagnostics.Process.Start(ProcessStartInfo)
+            Try
+                System.Diagnostics.Process.Start(ProcessStartInfo)
+            Catch ex As System.ComponentModel.Win32Exception When ex.NativeErrorCode = 1223
+                ' 1223 (ERROR_CANCELLED): the user declined the elevation prompt, so no update starts.
+            End Try
         Else
 
             MessageBox.Show(testi(7) & " ", GetProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
