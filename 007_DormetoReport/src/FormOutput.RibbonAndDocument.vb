@@ -32,8 +32,10 @@ Partial Class FormOutput
 
                         Case ButtonApri.Name
                             Apri()
-                        Case RibbonSalva.Name, RibbonButtonSalva.Name, RibbonButtonSalvaConNome.Name
+                        Case RibbonSalva.Name, RibbonButtonSalva.Name
                             Save(False, b.x(4380))
+                        Case RibbonButtonSalvaConNome.Name
+                            Save(True, b.x(4380))
                         Case RibbonWord.Name
                             Save(True, b.x(4241))
                         Case RibbonRTF.Name

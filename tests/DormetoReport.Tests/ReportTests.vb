@@ -19,6 +19,42 @@ Public Class ReportTests
         c.showForm(FormWindowState.Normal)
     End Sub
 
+    ''' <summary>Runs passo while a timer answers each file dialog with file and closes every other dialog.
+    ''' Returns the number of message boxes.</summary>
+    Private Function Dialoghi(file As String, passo As Action) As Integer
+        Dim n As Integer, visti As New HashSet(Of Form), t As New Timer With {.Interval = 200}
+        Dim nascosto = Function(o As Object, ty As Type, nome As String) ty.GetField(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(o)
+        AddHandler t.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso Not visti.Contains(x)).ToArray()
+                    visti.Add(f)
+                    Dim d As FileDialog = Nothing, ty As Type = f.GetType()
+                    While ty IsNot Nothing AndAlso d Is Nothing
+                        d = TryCast(nascosto(f, ty, "owner"), FileDialog) : ty = ty.BaseType
+                    End While
+                    If f.GetType().Name = "MessageBoxForm" Then n += 1
+                    If d IsNot Nothing Then
+                        CType(nascosto(d, GetType(FileDialog), "fileNameComboBox"), Control).Text = file
+                        f.BeginInvoke(Sub() CType(nascosto(d, GetType(FileDialog), "openSaveButton"), Button).PerformClick())
+                    Else
+                        f.BeginInvoke(Sub() f.Close())
+                    End If
+                Next
+            End Sub
+        t.Start()
+        Try
+            passo()
+        Finally
+            t.Dispose()
+        End Try
+        Return n
+    End Function
+
+    ''' <summary>Makes file the report's open file.</summary>
+    Private Sub Aperto(file As String)
+        frm.GetType().GetField("_fileAperto", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, file)
+    End Sub
+
     Private Function Tabella(ByRef id As Integer) As String(,)
         Dim m(3, 2) As String, a(3, 2) As ClassPrintReport.EnumAlign
         For r As Integer = 1 To 3
@@ -132,6 +168,17 @@ Public Class ReportTests
         c.TableAssignvalue(99, 1, 1, "nessuna", 0)
         Assert.Equal("r1c1", tx.Tables.GetItem(a).Cells.GetItem(1, 1).Text)
         Assert.Equal("B", tx.Tables.GetItem(b).Cells.GetItem(1, 1).Text)
+    End Sub
+
+    ' With a file already open, save with name still asks for the name and writes there.
+    <Fact>
+    Public Sub SaveWithNameAsksForANameWhenAFileIsOpen()
+        Shown()
+        c.Write("testo")
+        Dim vecchio As String = IO.Path.GetTempFileName(), nuovo As String = vecchio & ".docx"
+        Aperto(vecchio)
+        Dialoghi(nuovo, Sub() W("RibbonButtonSalvaConNome").PerformClick())
+        Assert.True(IO.File.Exists(nuovo))
     End Sub
 
 End Class
