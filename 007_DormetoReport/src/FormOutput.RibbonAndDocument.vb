@@ -497,7 +497,7 @@ Partial Class FormOutput
                 _File.Modificato = False
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Application.ProductName)
         End Try
     End Sub
     Public Sub Print()

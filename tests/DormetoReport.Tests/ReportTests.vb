@@ -181,4 +181,13 @@ Public Class ReportTests
         Assert.True(IO.File.Exists(nuovo))
     End Sub
 
+    ' A save that fails says so.
+    <Fact>
+    Public Sub FailedSaveShowsAMessage()
+        Shown()
+        c.Write("testo")
+        Aperto(IO.Path.Combine(IO.Path.GetTempPath(), "manca_" & Guid.NewGuid().ToString("N"), "report.docx"))
+        Assert.Equal(1, Dialoghi("", Sub() W("RibbonSalva").PerformClick()))
+    End Sub
+
 End Class
