@@ -125,4 +125,18 @@ Public Class AgsTests
         Assert.Equal("P1", p.Id) : Assert.Equal(1, UBound(s)) : Assert.Equal("A", s(1).LOCA.Id) : Assert.Null(s(1).LOCA.FDEP)
         FileOpen(1, file, OpenMode.Output) : FileClose(1)
     End Sub
+
+    ' The DICT group lists the user-defined groups and headings as its DATA rows. File 1 is opened
+    ' for the library itself, as the VB runtime keeps file numbers per assembly.
+    <Fact>
+    Public Sub Export_DictEntriesAreDataRows()
+        Dim libreria = GetType(AGS).Assembly, nascosto = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        GetType(FileSystem).GetMethod("vbIOOpenFile", nascosto).Invoke(Nothing, {libreria, 1, file, OpenMode.Output, OpenAccess.Default, OpenShare.Default, -1})
+        Call New AGS().Group_Name_DICT_User_Defined_Groups_Headings()
+        GetType(FileSystem).GetMethod("CloseAllFiles", nascosto, Nothing, {GetType(Reflection.Assembly)}, Nothing).Invoke(Nothing, {libreria})
+        Dim lines = IO.File.ReadAllLines(file).Where(Function(l) l <> "").ToArray()
+        Assert.Equal({"""GROUP""", """HEADING""", """UNIT""", """TYPE"""}, lines.Take(4).Select(Function(l) l.Split(","c)(0)))
+        Assert.All(lines.Skip(4), Sub(l) Assert.StartsWith("""DATA"",", l))
+        Assert.Contains("""DATA"",""GROUP"",""GRPH"","""","""","""",""Graph Data"","""","""",""""", lines)
+    End Sub
 End Class
