@@ -309,7 +309,7 @@ Public Class AGS
         WriteLine(1, "DATA", "HEADING", "GRPH", "GRPH_VAL", "OTHER", "U", "Value", "", "", "")
 
         WriteLine(1, "DATA", "GROUP", "GPHY", "", "", "", "Graph Data", "", "", "")
-        WriteLine(1, "DATA", "HEADING", "GRPH", "LOCA_ID", "KEY", "X", "Location identifier", "", "", "")
+        WriteLine(1, "DATA", "HEADING", "GPHY", "LOCA_ID", "KEY", "X", "Location identifier", "", "", "")
         WriteLine(1, "DATA", "HEADING", "GPHY", "GPHY_NAME", "KEY", "X", "Graph Name", "", "", "")
         WriteLine(1, "DATA", "HEADING", "GPHY", "GPHY_DPTH", "OTHER", "2DP", "Depth", "m", "", "")
         WriteLine(1, "DATA", "HEADING", "GPHY", "GPHY_VAL", "OTHER", "U", "Value", "", "", "")

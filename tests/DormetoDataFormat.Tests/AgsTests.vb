@@ -138,5 +138,6 @@ Public Class AgsTests
         Assert.Equal({"""GROUP""", """HEADING""", """UNIT""", """TYPE"""}, lines.Take(4).Select(Function(l) l.Split(","c)(0)))
         Assert.All(lines.Skip(4), Sub(l) Assert.StartsWith("""DATA"",", l))
         Assert.Contains("""DATA"",""GROUP"",""GRPH"","""","""","""",""Graph Data"","""","""",""""", lines)
+        Assert.Contains(lines, Function(l) l.StartsWith("""DATA"",""HEADING"",""GPHY"",""LOCA_ID"","))
     End Sub
 End Class
