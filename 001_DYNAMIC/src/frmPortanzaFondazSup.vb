@@ -62,7 +62,7 @@ Friend Class FRM_PortanzaFondazSup
 
             Flex_HeaderGriglia(FG2, TextAlignEnum.CenterBottom, 50)
             ' Row 0 is the header and layer rows start at 1, so the grid needs UBound + 1 rows.
-            If UBound(ProvaX(JFond).strati) > .Rows.Count Then
+            If UBound(ProvaX(JFond).strati) >= .Rows.Count Then
                 .Rows.Count = UBound(ProvaX(JFond).strati) + 1
             End If
 

@@ -234,6 +234,19 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Public Sub ShallowFoundationSptViewHasARowForEveryLayer()
+        OneTest()
+        Module_PortanzaMod.Fondaz = New Module_PortanzaMod.Fondazione(1) {}
+        Using f As New FRM_PortanzaFondazSup
+            Dim n = f.FG2.Rows.Count                                         ' as many layers as the grid has rows
+            Main_Mod.ProvaX(1).Qfalda = {New Main_Mod.QuoteFd} : Main_Mod.ProvaX(1).strati = Enumerable.Range(0, n + 1).Select(Function(i) New Main_Mod.Strato With {.z = i, .TipoTerr = 1}).ToArray()
+            f.Show()
+            GetType(Windows.Forms.TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.Trv, {New Windows.Forms.TreeNodeMouseClickEventArgs(f.Trv.Nodes.Find("SPT", True)(0), Windows.Forms.MouseButtons.Left, 1, 0, 0)})
+            Assert.EndsWith(" " & n, CStr(f.FG2(n, 0)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PileScreenStoresCapacityInFondazP()
         Module_PortanzaMod.FondazP = {New Module_PortanzaMod.FondazProfonde, New Module_PortanzaMod.FondazProfonde With {
             .Lunghezza = 10, .Diametro = 1.2, .NsptMedioP = 40, .NsptMedioL = 15, .CoefP = 3, .CoefL = 2}}
