@@ -18,9 +18,9 @@ Friend Class FRM_PortanzaFondazSup
     End Sub
 
     Private Sub Command1_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles _Command1_1.Click
-        ' A zero method means nothing was double-clicked. The dialog stays open and nothing is
-        ' stored.
-        If Fondaz(JFond).CorrelazioneUsare = 0 Then
+        ' A zero method means nothing was double-clicked, and a negative one the root or a group
+        ' node, which is no method. The dialog stays open and nothing is stored.
+        If Fondaz(JFond).CorrelazioneUsare <= 0 Then
             GMsgBox(Lr(802), MsgBoxStyle.Information, Nothing)
             Exit Sub
         End If

@@ -247,6 +247,17 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Public Sub ShallowFoundationOkWithAGroupNodeStoredAsksForAMethod()
+        OneTest()
+        Module_PortanzaMod.Fondaz = {New Module_PortanzaMod.Fondazione, New Module_PortanzaMod.Fondazione With {.CorrelazioneUsare = -2}}
+        Using f As New FRM_PortanzaFondazSup
+            f.Show()
+            Quiet(Sub() f._Command1_1.PerformClick())
+            Assert.True(f.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PileScreenStoresCapacityInFondazP()
         Module_PortanzaMod.FondazP = {New Module_PortanzaMod.FondazProfonde, New Module_PortanzaMod.FondazProfonde With {
             .Lunghezza = 10, .Diametro = 1.2, .NsptMedioP = 40, .NsptMedioL = 15, .CoefP = 3, .CoefL = 2}}
