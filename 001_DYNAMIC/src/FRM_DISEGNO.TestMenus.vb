@@ -345,9 +345,9 @@ Partial Class FRM_DISEGNO
                 Select Case .Id
                     Case 13
                         a = .Vert(1)
-                        ' The half-side of the square is the horizontal distance from Vert(1) to
-                        ' Vert(2).
-                        L = Math.Abs(.Vert(2).x - a.x)
+                        ' The half-side of the square is the distance from Vert(1) to Vert(2), the
+                        ' circle's radius.
+                        L = Distanza(a.x, a.y, .Vert(2).x, .Vert(2).y)
                         If x > a.x - L And x < a.x + L And y > a.y - L And y < a.y + L Then .Selected = True
 
 

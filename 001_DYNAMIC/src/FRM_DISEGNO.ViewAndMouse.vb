@@ -221,9 +221,9 @@ Partial Friend Class FRM_DISEGNO
                 End If
             Case tTools.T_CERCHIO
                 If OnDraw = True Then
-                    ' The radius uses only the horizontal offset. For example, Sx=10 and X=13 give
-                    ' radius 3 whatever the Y.
-                    tmpObj2 = canvasVD.dwCircle(Sx, Sy, Math.Abs(Sx - X), 0, 0, 0)
+                    ' The radius is the distance from the centre to the cursor. For example, Sx=10,
+                    ' Sy=0 and X=13, Y=4 give radius 5.
+                    tmpObj2 = canvasVD.dwCircle(Sx, Sy, Distanza(Sx, Sy, X, Y), 0, 0, 0)
                     canvasVD.GetCad().RemoveLastObject()
                     VD.dwTempObject(New List(Of GCadObjBase) From {tmpObj2})
                 End If

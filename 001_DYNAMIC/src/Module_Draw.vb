@@ -774,12 +774,12 @@ Module Module_Draw
 
                     Case 13
 
-                        ' The radius is only the X distance between the two vertices; Y is
-                        ' ignored. Example: centre (0,0) and second point (3,5) give radius 3.
+                        ' The radius is the distance between the two vertices. Example: centre
+                        ' (0,0) and second point (3,4) give radius 5.
                         If obj(N).nv > 1 Then
                             P1 = obj(N).Vert(1)
                             P2 = obj(N).Vert(2)
-                            p.dwCircle(P1.X, P1.Y, Math.Abs(P2.X - P1.X), 0, obj(N).Color, 0)
+                            p.dwCircle(P1.X, P1.Y, Distanza(P1.X, P1.Y, P2.X, P2.Y), 0, obj(N).Color, 0)
                             If .Selected Then
                                 PT = P1
                                 Gosub_Knots(p, PT)

@@ -210,6 +210,15 @@ Public Class SitePlanTests
     End Sub
 
     <Fact>
+    Public Sub CircleToAPointAboveItsCentreHasThatDistanceAsRadius()
+        Comando(3060) : Clic(1, 1) : Clic(1, 4)
+        Dim r As Single, v = Main_Mod.obj.Last().Vert                    ' the clicks, as drawing points
+        p.Esegui(Sub() r = Pianta.VD.ActiveDocument.Entities.OfType(Of Dormeto.xDirectCad.DormeToCad.Objects.GCadCircle)().
+                     OrderBy(Function(c) Module_Math.Distanza(c.Center.X, c.Center.Y, 1, 1)).First().Radius)
+        Assert.Equal(Module_Math.Distanza(v(1).X, v(1).Y, v(2).X, v(2).Y), r, 3)
+    End Sub
+
+    <Fact>
     Public Sub SectionFromPickedTests_WrittenByCreateSection()
         Comando(880) : Clic(10, 10) : Clic(20, 10) : Clic(10, 10) : Clic(10, 10)
         Assert.Equal({0S, 2S, 1S}, Main_Mod.CollSezione)
