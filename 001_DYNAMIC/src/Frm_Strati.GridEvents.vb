@@ -339,9 +339,9 @@ Partial Class Frm_Strati
             End If
         End With
         skip = False
-        ' Runs a single recalculation and redraw for the whole block, as if column 1 of row 1 had
-        ' been edited.
-        Fg2_AfterEdit(Fg2, New RowColEventArgs(1, 1))
+        ' Runs a single recalculation and redraw for the whole block, as if column 1 of its first
+        ' row had been edited; AfterEdit goes on to the end of the selection.
+        Fg2_AfterEdit(Fg2, New RowColEventArgs(Fg2.Row, 1))
 
     End Sub
     Private Sub Fg2_AfterEdit(sender As Object, e As RowColEventArgs) Handles Fg2.AfterEdit
@@ -352,15 +352,18 @@ Partial Class Frm_Strati
         el = e.Row
         If e.Col = 1 Then
 
-            Call Calcolo_ResD_Vmed((Fg2.Row), (Fg2.Row), False)
-            ' Rounds the depth up to the next whole index, with a 0.01 tolerance. For example 2.3
-            ' gives 3, 2.0 gives 2 and 2.005 gives 2. The array must have an entry for the deepest
-            ' reading.
-            a = Int(CSng(ValR(Fg2.Item(el, 0))) + 0.99)
-            If a > UBound(Coefcorrelaznspt) Then a = UBound(Coefcorrelaznspt)
-            ' Column 5 is the column 1 reading times the coefficient for that depth step, rounded
-            ' to 3 decimals.
-            Fg2.Item(el, 5) = Math.Round(ValR(Fg2.Item(el, 1)) * Coefcorrelaznspt(a), 3)
+            ' The edited row and, after a block is cleared or pasted, the rows selected below it.
+            Call Calcolo_ResD_Vmed((el), (Math.Max(el, Fg2.RowSel)), False)
+            For el = e.Row To Math.Max(e.Row, Fg2.RowSel)
+                ' Rounds the depth up to the next whole index, with a 0.01 tolerance. For example
+                ' 2.3 gives 3, 2.0 gives 2 and 2.005 gives 2. The array must have an entry for the
+                ' deepest reading.
+                a = Int(CSng(ValR(Fg2.Item(el, 0))) + 0.99)
+                If a > UBound(Coefcorrelaznspt) Then a = UBound(Coefcorrelaznspt)
+                ' Column 5 is the column 1 reading times the coefficient for that depth step,
+                ' rounded to 3 decimals.
+                Fg2.Item(el, 5) = Math.Round(ValR(Fg2.Item(el, 1)) * Coefcorrelaznspt(a), 3)
+            Next
 
             canvasVD.dwCLS()
             Call FillMatrix(JAnalysis, PassoStrumento, Fg2, Fg2R, FG3, canvasVD)

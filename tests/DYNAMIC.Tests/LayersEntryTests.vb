@@ -164,6 +164,8 @@ Public Class LayersEntryTests
             Sub() apri(),
             Sub()
                 r("reopen") = strati(st.FG3) & " " & st.Fg2(3, 1) & " " & Module_FlexC1.Flex_Get_Colore(st.Fg2, 5, 1).Name
+                st.Fg2.Select(st.Fg2.GetCellRange(6, 1, 7, 1)) : Su(st.Fg2, "KeyDown", New KeyEventArgs(Keys.Delete)) ' two readings cleared at once
+                r("cleared") = st.Fg2(6, 5) & "/" & st.Fg2(7, 5)
                 st.cmdannulla.PerformClick()
                 Main_Mod.Provacorrente = 2
                 piano.mnuimmissionedati_Click(Nothing, EventArgs.Empty)
@@ -214,6 +216,11 @@ Public Class LayersEntryTests
         Assert.Equal("True", r("left open"))
         Assert.Equal("25 1/1;1.5/1;2/2;3/1 Orange", r("saved"))
         Assert.Equal("1/1;1.5/1;2/2;3/1;/2 25 GreenYellow", r("reopen")) ' the excluded reading is shaded
+    End Sub
+
+    <Fact>
+    Public Sub ClearingABlockOfReadingsRecomputesNsptOfEachRow()
+        Assert.Equal("0/0", Corsa.Value("cleared"))
     End Sub
 
     <Fact>
