@@ -249,14 +249,20 @@ Errore:
         Dim coe As Single
         Dim tipoLitologico As Single
         Dim j As Integer
+        Dim a As Single
 
         If Me.ActiveControl.Name = "Fg2" Then
             skip = True
             Flex_Copia_Incolla_Seleziona(Fg2, OPERAZIONEFLEX.flxINCOLLA, False)
             skip = False
-            ' Strengths and averages are recomputed over readings 1 to NumeroLetture before the
-            ' chart is redrawn.
+            ' Strengths and averages, and the Nspt of column 5 as in Fg2_AfterEdit, are
+            ' recomputed over readings 1 to NumeroLetture before the chart is redrawn.
             Calcolo_ResD_Vmed(1, NumeroLetture, False)
+            For j = 1 To NumeroLetture
+                a = Int(CSng(ValR(Fg2.Item(j, 0))) + 0.99)
+                If a > UBound(Coefcorrelaznspt) Then a = UBound(Coefcorrelaznspt)
+                Fg2.Item(j, 5) = Math.Round(ValR(Fg2.Item(j, 1)) * Coefcorrelaznspt(a), 3)
+            Next
             canvasVD.dwCLS()
             Call FillMatrix(JAnalysis, PassoStrumento, Fg2, Fg2R, FG3, canvasVD)
             Call Draw_Mod(canvasVD, JAnalysis, PassoStrumento, Rivestimento, Yop, plscala, False, False, True)

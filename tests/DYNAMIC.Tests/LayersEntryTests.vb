@@ -166,6 +166,9 @@ Public Class LayersEntryTests
                 r("reopen") = strati(st.FG3) & " " & st.Fg2(3, 1) & " " & Module_FlexC1.Flex_Get_Colore(st.Fg2, 5, 1).Name
                 st.Fg2.Select(st.Fg2.GetCellRange(6, 1, 7, 1)) : Su(st.Fg2, "KeyDown", New KeyEventArgs(Keys.Delete)) ' two readings cleared at once
                 r("cleared") = st.Fg2(6, 5) & "/" & st.Fg2(7, 5)
+                Clipboard.SetText("4" & vbTab & vbCrLf & "6" & vbTab & vbCrLf) : st.ActiveControl = st.Fg2 : st.Fg2.Select(8, 1)
+                st.mnuincolla.PerformClick() ' two readings pasted through the Edit menu
+                r("pasted") = st.Fg2(8, 1) & "/" & st.Fg2(8, 5) & " " & st.Fg2(9, 1) & "/" & st.Fg2(9, 5)
                 st.cmdannulla.PerformClick()
                 Main_Mod.Provacorrente = 2
                 piano.mnuimmissionedati_Click(Nothing, EventArgs.Empty)
@@ -221,6 +224,11 @@ Public Class LayersEntryTests
     <Fact>
     Public Sub ClearingABlockOfReadingsRecomputesNsptOfEachRow()
         Assert.Equal("0/0", Corsa.Value("cleared"))
+    End Sub
+
+    <Fact>
+    Public Sub PastingABlockOfReadingsFromTheMenuRecomputesNsptOfEachRow()
+        Assert.Equal("4/6 6/9", Corsa.Value("pasted"))
     End Sub
 
     <Fact>
