@@ -11,14 +11,15 @@ for dll in tests/*/bin/Debug/*.Tests.dll; do
   # each test class in a process of its own, with a fresh home and temp folder: the program's screens keep
   # static state, and Mono's file dialog keeps its last folder in ~/.mono and hangs on folders full of images
   # A class is judged by its summary, not by the exit code: libgdiplus, and Mono's timer thread at exit, now
-  # and then abort the process after the summary. A class whose run ends with no summary or a failure runs once more.
+  # and then abort the process after the summary. A class whose run ends with a failure runs once more; one whose run
+  # ends with no summary (libgdiplus now and then corrupts its heap and the process dies) up to three times more.
   for cls in $(grep -l "<Fact" "${dll%%/bin/*}"/*.vb | xargs sed -n 's/^Public Class \([A-Za-z0-9_]*\).*/\1/p'); do
-    for try in 1 2; do
+    for try in 1 2 3 4; do
       home=$(mktemp -d); mkdir "$home/tmp"
       HOME="$home" TMPDIR="$home/tmp" timeout 300 xvfb-run -a mono "$runner" "$dll" -noappdomain -parallel none -method "*.$cls.*" > "$home/out" 2>&1
       cat "$home/out"; rm -rf "$home/tmp"
-      grep -q "Total:" "$home/out" && ! grep -q "Total:.*\(Errors\|Failed\): *[1-9]" "$home/out" && break
-      [ $try -eq 2 ] || rm -rf "$home"
+      grep -q "Total:" "$home/out" && { ! grep -q "Total:.*\(Errors\|Failed\): *[1-9]" "$home/out" || [ $try -ge 2 ]; } && break
+      [ $try -eq 4 ] || rm -rf "$home"
     done
     grep "Total:" "$home/out" >> "$log" || failed=1
     grep -q "Total:.*\(Errors\|Failed\): *[1-9]" "$home/out" && failed=1
